@@ -1,0 +1,121 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmAirBackRestore
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmAirBackRestore))
+        Me.ImageListForIcon = New System.Windows.Forms.ImageList(components)
+        Me.ImageListForTreeView = New System.Windows.Forms.ImageList(components)
+        Me.ImageListForSelect = New System.Windows.Forms.ImageList(components)
+        Me.ToolTipUser = New System.Windows.Forms.ToolTip(components)
+        Me.btnEnd = New System.Windows.Forms.Button()
+        Me.SettingRestore = New SettingRestore.SettingRestore()
+        Me.SuspendLayout()
+        '
+        'ImageListForIcon
+        '
+        Me.ImageListForIcon.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit
+        Me.ImageListForIcon.ImageSize = New System.Drawing.Size(16, 16)
+        Me.ImageListForIcon.TransparentColor = System.Drawing.Color.Transparent
+        '
+        'ImageListForTreeView
+        '
+        Me.ImageListForTreeView.ImageStream = CType(resources.GetObject("ImageListForTreeView.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageListForTreeView.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageListForTreeView.Images.SetKeyName(0, "LockFolder.ico")
+        Me.ImageListForTreeView.Images.SetKeyName(1, "Desktop.ico")
+        Me.ImageListForTreeView.Images.SetKeyName(2, "My Documents.ico")
+        Me.ImageListForTreeView.Images.SetKeyName(3, "Music.ico")
+        Me.ImageListForTreeView.Images.SetKeyName(4, "Pictures.ico")
+        Me.ImageListForTreeView.Images.SetKeyName(5, "Mail.ico")
+        Me.ImageListForTreeView.Images.SetKeyName(6, "Internet.ico")
+        Me.ImageListForTreeView.Images.SetKeyName(7, "CloseFolder.ico")
+        Me.ImageListForTreeView.Images.SetKeyName(8, "OpenFolder.ico")
+        '
+        'ImageListForSelect
+        '
+        Me.ImageListForSelect.ImageStream = CType(resources.GetObject("ImageListForSelect.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageListForSelect.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageListForSelect.Images.SetKeyName(0, "HardDisk.ico")
+        Me.ImageListForSelect.Images.SetKeyName(1, "USB.ico")
+        Me.ImageListForSelect.Images.SetKeyName(2, "Network.ico")
+        '
+        'ToolTipUser
+        '
+        Me.ToolTipUser.AutomaticDelay = 250
+        Me.ToolTipUser.AutoPopDelay = 0
+        Me.ToolTipUser.InitialDelay = 200
+        Me.ToolTipUser.ReshowDelay = 50
+        Me.ToolTipUser.ShowAlways = True
+        '
+        'btnEnd
+        '
+        Me.btnEnd.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnEnd.BackColor = System.Drawing.Color.FromArgb(CType(CType(75, Byte), Integer), CType(CType(129, Byte), Integer), CType(CType(153, Byte), Integer))
+        Me.btnEnd.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnEnd.ForeColor = System.Drawing.Color.White
+        Me.btnEnd.Location = New System.Drawing.Point(689, 585)
+        Me.btnEnd.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.btnEnd.Name = "btnEnd"
+        Me.btnEnd.Size = New System.Drawing.Size(90, 30)
+        Me.btnEnd.TabIndex = 1
+        Me.btnEnd.Text = "終了"
+        Me.btnEnd.UseVisualStyleBackColor = False
+        '
+        'SettingRestore
+        '
+        Me.SettingRestore._RestoreOrDelete = Nothing
+        Me.SettingRestore.BackColor = System.Drawing.Color.FromArgb(CType(CType(237, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(245, Byte), Integer))
+        Me.SettingRestore.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.SettingRestore.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.SettingRestore.Location = New System.Drawing.Point(0, 0)
+        Me.SettingRestore.Name = "SettingRestore"
+        Me.SettingRestore.Size = New System.Drawing.Size(792, 626)
+        Me.SettingRestore.TabIndex = 0
+        '
+        'frmAirBackRestore
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(237, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(245, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(792, 626)
+        Me.Controls.Add(Me.btnEnd)
+        Me.Controls.Add(Me.SettingRestore)
+        Me.Font = New System.Drawing.Font("Meiryo UI", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.MinimumSize = New System.Drawing.Size(808, 664)
+        Me.Name = "frmAirBackRestore"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "{0} リストア"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents ImageListForTreeView As System.Windows.Forms.ImageList
+    Friend WithEvents ImageListForIcon As System.Windows.Forms.ImageList
+    Friend WithEvents ImageListForSelect As System.Windows.Forms.ImageList
+    Friend WithEvents ToolTipUser As System.Windows.Forms.ToolTip
+    Friend WithEvents SettingRestore As SettingRestore.SettingRestore
+    Friend WithEvents btnEnd As System.Windows.Forms.Button
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmHome
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblPanel8Fix6 As System.Windows.Forms.Label
+    Friend WithEvents TrackBarLv As System.Windows.Forms.TrackBar
+    Friend WithEvents picLoad As System.Windows.Forms.PictureBox
+    Friend WithEvents lblPanel8Lv0 As System.Windows.Forms.Label
+    Friend WithEvents lblPanel8Lv1 As System.Windows.Forms.Label
+    Friend WithEvents SplitContainerCommon2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents btnSetCommon2 As System.Windows.Forms.Button
+    Friend WithEvents btnSetCommon3 As System.Windows.Forms.Button
+    Friend WithEvents ManagedPanel7 As PanelController.Controls.ManagedPanel
+    Friend WithEvents PanelOption3 As System.Windows.Forms.Panel
+    Friend WithEvents grpBoxMail As System.Windows.Forms.GroupBox
+    Friend WithEvents btnSendTest3 As System.Windows.Forms.Button
+    Friend WithEvents btnSendTest2 As System.Windows.Forms.Button
+    Friend WithEvents btnSendTest1 As System.Windows.Forms.Button
+    Friend WithEvents txtAddrSend As System.Windows.Forms.TextBox
+    Friend WithEvents lblFix106 As System.Windows.Forms.Label
+    Friend WithEvents txtAddrRecv3 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFix109 As System.Windows.Forms.Label
+    Friend WithEvents txtAddrRecv2 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFix108 As System.Windows.Forms.Label
+    Friend WithEvents txtAddrRecv1 As System.Windows.Forms.TextBox
+    Friend WithEvents lblFix107 As System.Windows.Forms.Label
+    Friend WithEvents grpBoxSMTP1 As System.Windows.Forms.GroupBox
+    Friend WithEvents grpBoxSMTP12 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtSecurityPass As System.Windows.Forms.TextBox
+    Friend WithEvents lblFix104 As System.Windows.Forms.Label
+    Friend WithEvents cmbSelAttestation As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFix105 As System.Windows.Forms.Label
+    Friend WithEvents chkBoxAttestation As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSecurityUser As System.Windows.Forms.TextBox
+    Friend WithEvents lblFix103 As System.Windows.Forms.Label
+    Friend WithEvents chkBoxUseSecurity As System.Windows.Forms.CheckBox
+    Friend WithEvents grpBoxSMTP11 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtServerPort As System.Windows.Forms.TextBox
+    Friend WithEvents txtServerName As System.Windows.Forms.TextBox
+    Friend WithEvents lblFix102 As System.Windows.Forms.Label
+    Friend WithEvents lblFix101 As System.Windows.Forms.Label
+    Friend WithEvents btnPanel7OK As System.Windows.Forms.Button
+    Friend WithEvents btnPanel7Cancel As System.Windows.Forms.Button
+    Friend WithEvents grpBoxAgent As System.Windows.Forms.GroupBox
+    Friend WithEvents txtAccountName As System.Windows.Forms.TextBox
+    Friend WithEvents btnLoginTest As System.Windows.Forms.Button
+    Friend WithEvents lblFix53 As System.Windows.Forms.Label
+    Friend WithEvents rdbUseAccount2 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbUseAccount1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtAccountPass As System.Windows.Forms.TextBox
+    Friend WithEvents tmrChgBtn As System.Windows.Forms.Timer
+    Friend WithEvents grpBoxSendMail As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbSendMM As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFix62 As System.Windows.Forms.Label
+    Friend WithEvents cmbSendHH As System.Windows.Forms.ComboBox
+End Class
