@@ -1225,6 +1225,20 @@ NEXT_I:
     End Function
 
     ''' <summary>
+    ''' DumpKindFolder で書いた数値を列挙値に戻す
+    ''' </summary>
+    Private Function GetEnumBackupKindFolder(ByVal value As Integer) As enmBackupKindFolder
+        Return CType(value, enmBackupKindFolder)
+    End Function
+
+    ''' <summary>
+    ''' DumpMediaType で書いた数値を列挙値に戻す
+    ''' </summary>
+    Private Function GetEnumMediaType(ByVal value As Integer) As enmMediaType
+        Return CType(value, enmMediaType)
+    End Function
+
+    ''' <summary>
     ''' Copies the settings of destination index into FolderRI under that destination: a
     ''' common.cfg and the separate file, each built in the temp folder and then copied. It
     ''' shows modal message boxes, so it needs an interactive UI. Returns False on Cancel or an

@@ -17,6 +17,34 @@ Public Class AccessLog
         BACKUP = 2
         ''' <summary>リストアログ</summary>
         RESTORE = 3
+        '呼び出し側での別名
+        ERR = OPERATION
+        ErrOnly = OPERATION
+        Close = OPERATION
+        Trace = OPERATION
+        FileOnly = OPERATION
+        Sys = OPERATION
+        sysKind = OPERATION
+        SYS_LOG = OPERATION
+        ERR_LOG = OPERATION
+        EXCEPTION_ERR = OPERATION
+        Exception = OPERATION
+        Execute = OPERATION
+        AppLog = OPERATION
+        TraceLog = OPERATION
+        Debug = OPERATION
+        AOP_INFO = OPERATION
+        SOD_INFO = OPERATION
+        Fault_Log = OPERATION
+        Nml = OPERATION
+        SystemInformation = OPERATION
+        client = OPERATION
+        Start = OPERATION
+        Op = OPERATION
+        AllUser = RESTORE
+        Summary = RESTORE
+        OutRestoreLogID = RESTORE
+        OutBackupLogID = BACKUP
     End Enum
 
     ''' <summary>
@@ -31,6 +59,27 @@ Public Class AccessLog
         ALERT = 2
         ''' <summary>エラー</summary>
         ERR = 3
+        '呼び出し側での別名
+        Infomation = INFORMATION
+        INFO = INFORMATION
+        MSGL_INFO = INFORMATION
+        Info_Message = INFORMATION
+        NORMAL_MSG = INFORMATION
+        Level0 = INFORMATION
+        None = INFORMATION
+        Warning = WARNNING
+        Level1 = WARNNING
+        ATTENTION = ALERT
+        [Error] = ERR
+        Errs = ERR
+        ERR_STOP = ERR
+        ERR_LEVEL3 = ERR
+        fatal = ERR
+        MESSAGE_ERROR = ERR
+        MSGL_ERROR = ERR
+        Err_Message = ERR
+        DebugError = ERR
+        Level3 = ERR
     End Enum
 
     ''' <summary>
@@ -202,10 +251,10 @@ Public Class AccessLog
                         ByVal MessageLevel As enmMessageLevel, _
                         ByVal SourceProg As String, _
                         ByVal GeneratedPart As String, _
-                        ByVal ErrorCode As Integer, _
-                        ByVal CorrespondCode As Integer, _
-                        ByVal RunTimeErrCode As Integer, _
-                        ByVal BackupSet As String, _
+                        Optional ByVal ErrorCode As Integer = 0, _
+                        Optional ByVal CorrespondCode As Integer = 0, _
+                        Optional ByVal RunTimeErrCode As Integer = 0, _
+                        Optional ByVal BackupSet As String = "", _
                         Optional ByVal OtherSrc As String = "", _
                         Optional ByVal OtherDst As String = "", _
                         Optional ByVal mainIndex As String = "", _
@@ -252,6 +301,8 @@ Public Class AccessLog
                     ' IOException, for example when the file is held by another writer, is retried
                     ' after 50 ms. Any other exception is rethrown at once.
                     sw = New IO.StreamWriter(LogFileName, True, System.Text.Encoding.UTF8)
+                    ' Records end in CR LF on every platform, as ReadLogVarReverse expects.
+                    sw.NewLine = vbCrLf
                     Exit While
                 Catch ex As System.IO.IOException
                     i = i + 1

@@ -1,0 +1,17 @@
+#!/bin/bash
+# すべてのパートをビルドし、テストを Mono (Xvfb 上) で実行する。最後に「N passed, N failed」を表示する
+set -o pipefail
+cd "$(dirname "$0")"
+. ./env.sh
+dotnet build Backup.slnx -nologo -v q || exit 1
+RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+xvfb-run -a mono "$RUNNER" bin/UnitTests.dll -noshadow -noappdomain -nologo 2>&1 | tee bin/test.log
+rc=$?
+line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" bin/test.log | tail -1)
+total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line")
+errors=$(sed -E 's/.*Errors: ([0-9]+).*/\1/' <<<"$line")
+failed=$(sed -E 's/.*Failed: ([0-9]+).*/\1/' <<<"$line")
+skipped=$(sed -E 's/.*Skipped: ([0-9]+).*/\1/' <<<"$line")
+[ -z "$line" ] && { echo "0 passed, 1 failed"; exit 1; }
+echo "$((total - failed - skipped)) passed, $((failed + errors)) failed"
+[ $rc -eq 0 ] && [ "$failed" = 0 ] && [ "$errors" = 0 ]

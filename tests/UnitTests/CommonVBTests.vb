@@ -1,0 +1,41 @@
+Imports System.Windows.Forms
+Imports CommonVB
+
+Public Class CommonVBTests
+
+    Private Shared Function Item(ByVal key As String, ByVal text As String) As ListViewItem
+        Dim lvi As New ListViewItem(text)
+        lvi.SubItems(0).Name = key
+        Return lvi
+    End Function
+
+    Private Shared Function Sorted(ByVal comparer As ListViewItemComparer, ByVal ParamArray items() As ListViewItem) As String
+        Array.Sort(items, comparer)
+        Return String.Join(",", items.Select(Function(i) i.Text))
+    End Function
+
+    <Fact>
+    Public Sub SizeColumnSortsByNumberNotText()
+        Dim cmp As New ListViewItemComparer(0, SortOrder.Ascending, ListViewItemComparer.enmSortItem.Size)
+        Assert.Equal("5 KB,12 KB,100 KB", Sorted(cmp, Item("", "12 KB"), Item("", "100 KB"), Item("", "5 KB")))
+        cmp = New ListViewItemComparer(0, SortOrder.Descending, ListViewItemComparer.enmSortItem.Size)
+        Assert.Equal("100 KB,12 KB,5 KB", Sorted(cmp, Item("", "12 KB"), Item("", "100 KB"), Item("", "5 KB")))
+    End Sub
+
+    <Fact>
+    Public Sub NameColumnPutsFoldersBeforeFiles()
+        ' 名前列のキーはフォルダ "0"、ファイル "1"
+        Dim cmp As New ListViewItemComparer(0, SortOrder.Ascending, ListViewItemComparer.enmSortItem.Name1)
+        Assert.Equal("b,z,a.txt", Sorted(cmp, Item("1", "a.txt"), Item("0", "z"), Item("0", "b")))
+    End Sub
+
+    <Fact>
+    Public Sub DriveListHoldsTheRootDrive()
+        Dim drives As Collection = SingletonDrives.GetInstance().DriveNames()
+        Dim root As String = IO.Path.GetPathRoot(IO.Path.GetTempPath())
+        Assert.Contains(root, drives.Cast(Of String))
+        Dim reverse As Collection = SingletonDrives.GetInstance().DriveNamesReverse()
+        Assert.Equal(drives.Cast(Of String).Reverse(), reverse.Cast(Of String))
+    End Sub
+
+End Class
