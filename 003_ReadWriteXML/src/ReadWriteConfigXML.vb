@@ -1235,6 +1235,190 @@ Partial Public Class ReadWriteConfigXML
     End Function
 
     ''' <summary>
+    ''' クラスの設定をXMLデータ(SettingPath\AirBackFS.xml)に書き込む（Readの逆変換）
+    ''' IsWriteSeparate=False：主設定(setting)を書き込む。ファイルにないバックアップ先(backup)は追加する
+    ''' IsWriteSeparate=True ：Index番目のバックアップ先を置き換える（ない場合はそこまでのバックアップ先を追加する）
+    ''' ファイル（フォルダ）がない場合は新規に作成する
+    ''' </summary>
+    Public Function Write(ByVal SettingPath As String, ByVal tSettingMain As clsSettingMain, ByVal tSettingsSeparate() As clsSeparateSettings, ByRef errMsg As String, ByVal IsWriteSeparate As Boolean, ByVal Index As Integer) As Boolean
+
+        Try
+            'フォルダがない場合は作成してEveryone権限を追加する
+            If Directory.Exists(SettingPath) = False Then
+                Directory.CreateDirectory(SettingPath)
+                AddAccessControlToFolder(SettingPath)
+            End If
+
+            'ログ番号が空白のタスクに発番し、最大番号を主設定に保存する（呼び出し元のクラスも更新される）
+            Dim recMax As Integer = tSettingMain.MaxLogNo
+            ReEditLogPrefix(tSettingsSeparate, recMax)
+            Dim isNewLogNo As Boolean = (recMax <> tSettingMain.MaxLogNo)
+            tSettingMain.MaxLogNo = recMax
+
+            Dim setPath As String = Path.Combine(SettingPath, "AirBackFS.xml")
+            Dim xmlDocument As New Xml.XmlDocument
+            If File.Exists(setPath) Then
+                xmlDocument.Load(setPath)
+            Else
+                xmlDocument.AppendChild(xmlDocument.CreateXmlDeclaration("1.0", "utf-8", Nothing))
+                xmlDocument.AppendChild(xmlDocument.CreateElement("AirBackFS"))
+            End If
+            Dim xmlRoot As Xml.XmlElement = xmlDocument.DocumentElement
+            Dim eleSetting As Xml.XmlElement = CType(xmlRoot.GetElementsByTagName("setting").Item(0), Xml.XmlElement)
+
+            '主設定（Readと同じ要素名・順序。genFreeProceedは反転して保存する）
+            If IsWriteSeparate = False OrElse eleSetting Is Nothing Then
+                Dim newSetting As Xml.XmlElement = xmlDocument.CreateElement("setting")
+                With tSettingMain
+                    AddXmlChild(newSetting, "edition", .Edition)
+                    AddXmlChild(newSetting, "maxLogNo", .MaxLogNo)
+                    AddXmlChild(newSetting, "loglevel", .LogLevel)
+                    AddXmlChild(newSetting, "logsavedays", .LogSaveDays)
+                    AddXmlChild(newSetting, "compareOption", .CompareOption)
+                    AddXmlChild(newSetting, "exceptHidefile", .ExceptHideFile)
+                    AddXmlChild(newSetting, "exceptExt", CombineStrWithComma(.ExceptExt))
+                    AddXmlChild(newSetting, "exceptFolder", CombineStrWithComma(.ExceptFolder))
+                    AddXmlChild(newSetting, "genFreeProceed", Not .GenFreeProceed)      '反転(0：継続、１：中止）
+                    AddXmlChild(newSetting, "backupSpeed", .BackupSpeed)
+                    AddXmlChild(newSetting, "backupSpeedAC", .BackupSpeedAC)
+                    AddXmlChild(newSetting, "backupACSchedule", .backupACSchedule)
+                    AddXmlChild(newSetting, "backupACFirstAct", .backupACFirstAct)
+                    AddXmlChild(newSetting, "backupACFromPreviousEnd", .backupACFromPreviousEnd)
+                    AddXmlChild(newSetting, "backupACScheduleWeekday", .backupACScheduleWeekday)
+                    AddXmlChild(newSetting, "backupACScheduleTime", .backupACScheduleTime)
+                    AddXmlChild(newSetting, "periodicDelete", .periodicDelete)
+                    AddXmlChild(newSetting, "periodicDeleteWeekday", .periodicDeleteWeekday)
+                    AddXmlChild(newSetting, "periodicDeleteTime", .periodicDeleteTime)
+                    AddXmlChild(newSetting, "trackingDriveLetter", .trackingDriveLetter)
+                    AddXmlChild(newSetting, "debug", .IsDebug)
+                    AddXmlChild(newSetting, "totalupdate", .TotalUpdate)
+                End With
+                If eleSetting Is Nothing Then
+                    xmlRoot.PrependChild(newSetting)
+                Else
+                    eleSetting.ParentNode.ReplaceChild(newSetting, eleSetting)
+                End If
+                eleSetting = newSetting
+            ElseIf isNewLogNo Then
+                'バックアップ先のみの書込みでも、発番したログ番号の最大数は主設定に反映する
+                Dim eleMaxLogNo As Xml.XmlNode = eleSetting.SelectSingleNode("maxLogNo")
+                If eleMaxLogNo Is Nothing Then eleMaxLogNo = eleSetting.AppendChild(xmlDocument.CreateElement("maxLogNo"))
+                eleMaxLogNo.InnerText = tSettingMain.MaxLogNo.ToString
+            End If
+
+            'ファイルのeditionがサーバー版の場合、Readは暗号化・圧縮・スクリプトをタスク毎に読む
+            Dim isFS As Boolean = False
+            Dim eleEdition As Xml.XmlNode = eleSetting.SelectSingleNode("edition")
+            If eleEdition IsNot Nothing Then
+                Select Case CInt(eleEdition.InnerText)
+                    Case enmMode.ForFS, enmMode.LBFileBackup3Server, enmMode.PlusServer
+                        isFS = True
+                End Select
+            End If
+
+            'バックアップ先（既存のbackupは残し、置換対象とファイルにない分だけ作成する）
+            Dim xmlListBackup As Xml.XmlNodeList = xmlRoot.GetElementsByTagName("backup")
+            Dim existCount As Integer = xmlListBackup.Count
+            Dim lastIndex As Integer = Index
+            If IsWriteSeparate = False Then lastIndex = If(tSettingsSeparate Is Nothing, -1, tSettingsSeparate.Length - 1)
+            For j As Integer = 0 To lastIndex
+                If j >= existCount Then
+                    xmlRoot.AppendChild(MakeBackupElement(xmlDocument, tSettingMain, tSettingsSeparate(j), j, isFS))
+                ElseIf IsWriteSeparate AndAlso j = Index Then
+                    xmlListBackup(j).ParentNode.ReplaceChild(MakeBackupElement(xmlDocument, tSettingMain, tSettingsSeparate(j), j, isFS), xmlListBackup(j))
+                End If
+            Next
+
+            xmlDocument.Save(setPath)
+            Return True
+
+        Catch ex As Exception
+            errMsg = ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod.Name
+            Return False
+        End Try
+
+    End Function
+
+    ''' <summary>
+    ''' バックアップ先１件分のbackup要素を作成する（Readが読む要素名・順序・値の逆変換）
+    ''' </summary>
+    Private Function MakeBackupElement(ByVal xmlDocument As Xml.XmlDocument, ByVal tSettingMain As clsSettingMain, ByVal tSeparate As clsSeparateSettings, ByVal Index As Integer, ByVal isFS As Boolean) As Xml.XmlElement
+
+        Dim sepFile As New clsSeparateFile
+        sepFile.Initialize()
+        If Index < tSettingMain.tSeparateFile.Count Then sepFile = tSettingMain.tSeparateFile(Index)
+
+        Dim eleBackup As Xml.XmlElement = xmlDocument.CreateElement("backup")
+        AddXmlChild(eleBackup, "dst", sepFile.Dst)
+        AddXmlChild(eleBackup, "enable", sepFile.Enable)
+        AddXmlChild(eleBackup, "cloud", sepFile.Cloud)
+        AddXmlChild(eleBackup, "mediatype", CInt(tSeparate.MediaType))          '0：bluRay、1：Local、2：CDROM、3：DVDROM、4：Network、5：ICCard、6：WebDrive
+        AddXmlChild(eleBackup, "fileversion", tSeparate.FileVersion)
+        AddXmlChild(eleBackup, "separateUpdate", tSeparate.SeparateUpdate)
+
+        'enmBackupKindの順（Desktop～StickyNote）のsrcコード
+        Dim kindCodes() As String = {"DT", "MD", "MM", "MP", "MV", "OE", "OL", "TB", "WM", "WL", "BK", "IE", "FF", "GC", "EG", "SF"}
+        For Each tSet As clsSetting In tSeparate.tSetting
+            Dim eleTask As Xml.XmlElement = xmlDocument.CreateElement("task")
+            'srcは必ず先頭（Readはsrcでタスクを初期化する）。フォルダはパス、共有フォルダは「<id>パス」
+            If CInt(tSet.BackupKind) < kindCodes.Length Then
+                AddXmlChild(eleTask, "src", kindCodes(CInt(tSet.BackupKind)))
+            ElseIf tSet.myShare Then
+                AddXmlChild(eleTask, "src", "<>" & tSet.BackupObject)
+            Else
+                AddXmlChild(eleTask, "src", tSet.BackupObject)
+            End If
+            AddXmlChild(eleTask, "networkdrive", tSet.isNetworkDrive)
+            AddXmlChild(eleTask, "sfs", tSet.kindSfs)
+            AddXmlChild(eleTask, "enable", tSet.IsDoAct)
+            AddXmlChild(eleTask, "logfilePrefix", tSet.logPrefix)
+            AddXmlChild(eleTask, "rejectMailTrash", tSet.IsRejectTrash)
+            AddXmlChild(eleTask, "cycle", CInt(tSet.BackupMode))                '0：Mirroring、1：SaveInBackupgen、2：ReflectionManagementgen、3：CompressSave
+            AddXmlChild(eleTask, "schedule", ConvertSettingToSchedule(tSet))
+            AddXmlChild(eleTask, "intervalHour", tSet.BackupInterval)
+            AddXmlChild(eleTask, "gen", tSet.SaveGeneration)
+            '暗号化・圧縮はサーバー版ではタスク毎、それ以外はバックアップ先毎の値をタスク毎に書く
+            If isFS Then
+                AddXmlChild(eleTask, "crypt", tSet.IsEncryption)
+                AddXmlChild(eleTask, "compress", tSet.IsCompress)
+                AddXmlChild(eleTask, "cryptPhrase", tSet.PassPhrase)
+            Else
+                AddXmlChild(eleTask, "crypt", sepFile.Crypt)
+                AddXmlChild(eleTask, "compress", sepFile.Compress)
+                AddXmlChild(eleTask, "cryptPhrase", sepFile.CryptPhrase)
+            End If
+            AddXmlChild(eleTask, "vss", tSet.IsVSS)
+            AddXmlChild(eleTask, "syncdelete", tSet.DeleteMode)
+            AddXmlChild(eleTask, "ignoreSyncgendelete", tSet.IgnoreSyncGenDelete)
+            AddXmlChild(eleTask, "exceptFiles", CombineStrWithComma(tSet.RejectFile))
+            AddXmlChild(eleTask, "exceptFolders", CombineStrWithComma(tSet.RejectFolder))
+            'スクリプトはサーバー版のみ
+            If isFS Then
+                AddXmlChild(eleTask, "script_domain", tSet.scriptDomain)
+                AddXmlChild(eleTask, "script_user", tSet.scriptUser)
+                AddXmlChild(eleTask, "script_password", tSet.scriptPassword)
+                AddXmlChild(eleTask, "script_preScriptpath", tSet.scriptPrePath)
+                AddXmlChild(eleTask, "script_preScriptParam", tSet.scriptPreParam)
+                AddXmlChild(eleTask, "script_postScriptpath", tSet.scriptPostPath)
+                AddXmlChild(eleTask, "script_postScriptParam", tSet.scriptPostParam)
+            End If
+            eleBackup.AppendChild(eleTask)
+        Next
+
+        Return eleBackup
+
+    End Function
+
+    ''' <summary>
+    ''' 子要素を追加する（Booleanは"1"/"0"、空白の値は書かない：Readは空白の要素を読めない項目があるため）
+    ''' </summary>
+    Private Sub AddXmlChild(ByVal parent As Xml.XmlElement, ByVal name As String, ByVal value As Object)
+        If TypeOf value Is Boolean Then value = If(CBool(value), "1", "0")
+        If value Is Nothing OrElse value.ToString = "" Then Return
+        parent.AppendChild(parent.OwnerDocument.CreateElement(name)).InnerText = value.ToString
+    End Sub
+
+    ''' <summary>
     ''' 指定したパスが現在のコンピュータでアクセス可能な場合は、このパスのディレクトリにEveryone権限を追加する
     ''' </summary>
     Private Function AddAccessControlToFolder(ByVal path As String) As Boolean
