@@ -39,7 +39,7 @@ Partial Class frmSupport
         Me.UserControlSupport.logDirectory = ""
         Me.UserControlSupport.Margin = New System.Windows.Forms.Padding(41, 22, 41, 22)
         Me.UserControlSupport.MinimumSize = New System.Drawing.Size(450, 433)
-        Me.UserControlSupport.ModeAirBack = CommonVB.clsActivation.enmAirBack.ForPC
+        Me.UserControlSupport.ModeAirBack = AirBackSupport.clsActivation.enmAirBack.ForPC
         Me.UserControlSupport.ModeDebug = False
         Me.UserControlSupport.Name = "UserControlSupport"
         Me.UserControlSupport.proxyPass = ""

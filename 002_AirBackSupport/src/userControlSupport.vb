@@ -27,10 +27,12 @@ Public Class userControlSupport
     Public Enum enmRegistedLicence
         NO
         YES
+        [Nothing] = NO
     End Enum
     Public Enum enmTimeLimit
         BEFORE
         AFTER
+        OutOfLimit = AFTER
     End Enum
     Public Enum enmQtyLicence
         UNDER
@@ -57,12 +59,20 @@ Public Class userControlSupport
         BETA
         RC
         REGULAR
+        ' 008 の旧い呼び名
+        Server = REGULAR
+        PRO = REGULAR
+        FileServer3 = REGULAR
     End Enum
     Public Enum enmMode
         AtStart
         AtNormal
         AtSimple
         AtDummy
+        ' 008 の旧い呼び名
+        ServiceApplication = AtStart
+        プロダクトキー = AtNormal
+        pnlLicense = AtSimple
     End Enum
     Public Event ReturnMenu(ByVal isActivated As Boolean)
     Public Event KickAgent(ByVal isNoRebootAgent As Boolean)
@@ -560,6 +570,20 @@ Public Class userControlSupport
         End Try
     End Sub
     ''' <summary>
+    ''' 008 の旧い形の Init（iniFile が先頭、isDebug と rm なし）
+    ''' </summary>
+    Public Sub Init(ByVal iniFile As String, _
+                    Optional ByVal isReqGetLicenseStatus As Boolean = False, Optional ByVal isReqGetUserInfo As Boolean = False, _
+                    Optional ByVal isReqDownLoadModule As Boolean = False, Optional ByVal isReqGetTrialLimit As Boolean = False, _
+                    Optional ByRef eRegistedLicence As enmRegistedLicence = enmRegistedLicence.NO, Optional ByRef eTimeLimit As enmTimeLimit = enmTimeLimit.AFTER, _
+                    Optional ByRef eQtyLicence As enmQtyLicence = enmQtyLicence.OVER, Optional ByRef eRegistedUserinfo As enmRegistedUserInfo = enmRegistedUserInfo.NO, _
+                    Optional ByRef proxyUser As String = "", Optional ByRef proxyPass As String = "", Optional ByRef proxyHost As String = "", _
+                    Optional ByRef isUseIESetting As Boolean = False, Optional ByRef isConnected As Boolean = False, _
+                    Optional ByRef isNewestVersionForMSSQL As Boolean = False)
+        Init(_modeDebug, iniFile, isReqGetLicenseStatus, isReqGetUserInfo, isReqDownLoadModule, isReqGetTrialLimit, Nothing, _
+             eRegistedLicence, eTimeLimit, eQtyLicence, eRegistedUserinfo, proxyUser, proxyPass, proxyHost, isUseIESetting, isConnected, isNewestVersionForMSSQL)
+    End Sub
+    ''' <summary>
     ''' Copies the known fields of a server or dialog response into the UserInfomation section.
     ''' A missing key reads as Nothing, which CStr turns into an empty string, and empty values
     ''' are skipped. A blank field therefore never erases a value already in the INI.
@@ -869,7 +893,7 @@ Public Class userControlSupport
     ''' call fails, or an exception occurs. supportLimit and isRegisteredUserInfo are reset
     ''' first, so a failed call leaves no stale values.
     ''' </summary>
-    Public Function MakeInformationFile(ByRef isRegisteredUserInfo As Boolean, ByRef supportLimit As String, ByRef isSubscription As Boolean) As String
+    Public Function MakeInformationFile(Optional ByRef isRegisteredUserInfo As Boolean = False, Optional ByRef supportLimit As String = "", Optional ByRef isSubscription As Boolean = False) As String
         Try
             Dim InfoDate As String = ""
             Dim InfoAuthor As String = ""

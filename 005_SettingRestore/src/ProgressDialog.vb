@@ -215,6 +215,7 @@ Public Class ProgressDialog
         AddHandler form.btnCancel.Click, New EventHandler(AddressOf Button1_Click)
         AddHandler form.Closing, New System.ComponentModel.CancelEventHandler(AddressOf form_Closing)
         AddHandler form.Activated, New EventHandler(AddressOf form_Activated)
+        AddHandler form.Load, New EventHandler(AddressOf form_Load)
 
         form.ProgressBar1.Minimum = _minimum
         form.ProgressBar1.Maximum = _maximum

@@ -41,7 +41,7 @@ Public Class clsCopySupportFiles
     ''' <param name="iniFile"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function CopySupportFiles(ByVal dstDir As String, ByVal iniFile As String) As Boolean Implements AirBackSupport.InterfaceSupportFileCollector.CopySupportFiles
+    Private Function CopySupportFiles(ByVal dstDir As String, ByVal iniFile As String, ByVal dtFrom As DateTime, ByVal dtTo As DateTime) As Boolean Implements AirBackSupport.InterfaceSupportFileCollector.CopySupportFiles
 
         ' Any exception is rethrown as a plain Exception whose message starts with this method's
         ' name.

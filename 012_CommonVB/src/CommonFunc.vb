@@ -10,6 +10,8 @@ Public Module CommonFunc
 #Region "定数・共通変数"
     ''' <summary>デスクトップ上の既定のリストア先フォルダ名</summary>
     Public RESTORE_RI As String = "Restore"
+    ''' <summary>エラーメッセージのタイトル (製品ごとに書き換える)</summary>
+    Public TITLE_ERROR As String = "エラー"
 #End Region
 
 #Region "列挙体"
@@ -59,6 +61,12 @@ Public Module CommonFunc
     Public Enum enmBackupKindFolder
         NOT_DEFINE = 0
         BACKUP_TO_SCHEDULE = 1
+    End Enum
+
+    ''' <summary>ライセンスキーの種類 (評価版のキーでは製品版にできない)</summary>
+    Public Enum enmProVersion
+        UNKNOWN = 0
+        TRIAL = 1
     End Enum
 #End Region
 
@@ -252,6 +260,15 @@ Public Module CommonFunc
         If code Is Nothing OrElse code.Length <= 8 Then Return False
         Dim seed As String = code.Substring(0, 8)
         Return code = seed & CalcMD5(seed & pass)
+    End Function
+
+    ''' <summary>
+    ''' ライセンスキーが評価版のものかを判別する。
+    ''' 評価版と製品版のキー体系はライセンス発行元のもので、ここには無いため評価版とは判定しない
+    ''' (認証の可否はライセンスサーバーとアクティベーションキーの照合で決まる)
+    ''' </summary>
+    Public Function IdentifyProVersion(ByVal k1 As String, ByVal k2 As String, ByVal k3 As String, ByVal k4 As String) As enmProVersion
+        Return enmProVersion.UNKNOWN
     End Function
 #End Region
 

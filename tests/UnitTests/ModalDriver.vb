@@ -1,0 +1,38 @@
+''' <summary>
+''' テスト中に開くモーダル画面を操作する。MessageBox は本文を記録して閉じ、それ以外の画面は handler に渡す
+''' </summary>
+Public Class ModalDriver
+    Implements IDisposable
+
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly _handler As Action(Of Form)
+    Private WithEvents _timer As New Timer With {.Interval = 100}
+
+    Public Sub New(Optional ByVal handler As Action(Of Form) = Nothing)
+        _handler = handler
+        _timer.Start()
+    End Sub
+
+    Private Sub _timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not f.Visible Then Continue For
+            If f.GetType.Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = DialogResult.OK
+            ElseIf _handler IsNot Nothing Then
+                ' 画面を開く操作は Tick の外で行う（Tick の中で開いたモーダルの間はタイマーが止まる）
+                Dim target As Form = f
+                f.BeginInvoke(New MethodInvoker(Sub() _handler(target)))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>名前でコントロールを探す（デザイナーのコントロールは Friend）</summary>
+    Public Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return DirectCast(parent.Controls.Find(name, True)(0), T)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _timer.Dispose()
+    End Sub
+End Class
