@@ -65,6 +65,28 @@ Public Class AirBackSupportTests
     End Sub
 
     <Fact>
+    Public Sub TrayStartFindsNoLicenceAndTheTrialEndedWithoutAnInstallDate()
+        Using dir As New TestFolder
+            Dim ini As String = Path.Combine(dir.Path, "AirBackFS.ini")
+            File.WriteAllText(ini, "[Download]" & vbCrLf)
+            ' 008 frmStartup と同じ：隠したコントロールで Init し、試用期限も問い合わせる
+            Dim uc As New userControlSupport
+            uc.actMode = userControlSupport.enmMode.ServiceApplication
+            uc.ModeAirBack = clsActivation.enmAirBack.FileBackup
+            uc.kindVersion = userControlSupport.enmVersion.Server
+            Dim iStatus As userControlSupport.enmRegistedLicence = userControlSupport.enmRegistedLicence.YES
+            Dim iLimit As userControlSupport.enmTimeLimit = userControlSupport.enmTimeLimit.BEFORE
+            Dim iQty As userControlSupport.enmQtyLicence, iInfo As userControlSupport.enmRegistedUserInfo
+            Dim isModProxy As Boolean = True
+            uc.Init(ini, True, False, True, True, iStatus, iLimit, iQty, iInfo, "", "", "", False, isModProxy, False)
+            Assert.Equal(userControlSupport.enmRegistedLicence.nothing, iStatus)
+            Assert.Equal(userControlSupport.enmTimeLimit.OutOfLimit, iLimit)
+            Assert.False(isModProxy)
+            Assert.False(uc.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ProxyDialogShowsTheSettingsAndKeepsThemWhenTheCheckFails()
         Using dir As New TestFolder, host As New Form
             Dim uc As userControlSupport = MakeSupport(dir, host)

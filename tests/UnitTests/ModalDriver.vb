@@ -7,6 +7,10 @@ Public Class ModalDriver
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly _handler As Action(Of Form)
     Private WithEvents _timer As New Timer With {.Interval = 100}
+    ''' <summary>
+    ''' 開いた画面は最後に破棄する (Mono では破棄されずに残った画面のファイナライザーが、破棄済みの親を再レイアウトして落ちる)
+    ''' </summary>
+    Private ReadOnly _seen As New List(Of Form)
 
     Public Sub New(Optional ByVal handler As Action(Of Form) = Nothing)
         _handler = handler
@@ -16,6 +20,7 @@ Public Class ModalDriver
     Private Sub _timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             If Not f.Visible Then Continue For
+            If Not _seen.Contains(f) Then _seen.Add(f)
             If f.GetType.Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = DialogResult.OK
@@ -34,5 +39,9 @@ Public Class ModalDriver
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Dispose()
+        For Each f As Form In _seen
+            f.Dispose()
+        Next
     End Sub
 End Class
+
