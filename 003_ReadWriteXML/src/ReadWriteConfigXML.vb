@@ -21,6 +21,8 @@ Partial Public Class ReadWriteConfigXML
         PlusServer = 8
         FB4Pro = 9
         UNKNOWN = 9999
+        ' 読むだけの場合 (どの版の設定も読めるよう、標準フォルダーを用意してから読む)
+        READ_ONLY = 10000
     End Enum
 
     '*****************************************************************************************

@@ -24,10 +24,6 @@ Partial Public Class SettingBackup
     ''' test before a phrase is entered.
     ''' </summary>
     Private _passPhrase As String = ""
-    ''' <summary>
-    ''' No initializer is given, so this holds the type's default value until it is assigned.
-    ''' </summary>
-    Private _tExecMethod As ReadWriteSettingFiles.ReadWriteSettingFiles.typExecProcess
 #End Region
 
     ''' <summary>

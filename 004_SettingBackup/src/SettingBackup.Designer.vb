@@ -91,7 +91,7 @@ Partial Class SettingBackup
         '
         'ImageListForTreeView
         '
-        Me.ImageListForTreeView.ImageStream = CType(resources.GetObject("ImageListForTreeView.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageListForTreeView.Images.AddRange(New System.Drawing.Image() {My.Resources.box.ToBitmap, My.Resources.RealTimeP.ToBitmap, My.Resources.RealTimeS.ToBitmap, My.Resources.RealTimeC.ToBitmap, My.Resources.ScheduleP.ToBitmap, My.Resources.ScheduleS.ToBitmap, My.Resources.ScheduleC.ToBitmap})
         Me.ImageListForTreeView.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageListForTreeView.Images.SetKeyName(0, "box.ico")
         Me.ImageListForTreeView.Images.SetKeyName(1, "RealTimeP.ico")

@@ -108,6 +108,17 @@ Partial Public Class SettingBackup
     Private Const ICON_ScheduleD As Integer = 5
     Private Const ICON_ScheduleC As Integer = 6
 
+    ''' <summary>ImageListForTreeView の番号 (P:自身の設定 D:設定の変更 C:上位の設定に含まれる)</summary>
+    Private Enum enmImages
+        iconUncheckEmptyFolder = ICON_Unset
+        iconKeyEnebledNormalFolder = ICON_RealTimeP
+        iconKeyModifiedNormalFolder = ICON_RealTimeD
+        iconCheckEmptyNormalFolder = ICON_RealTimeC
+        iconKeyEnebledRootFolder = ICON_ScheduleP
+        iconKeyModifiedRootFolder = ICON_ScheduleD
+        iconCheckEmptyRootFolder = ICON_ScheduleC
+    End Enum
+
     ''' <summary>
     ''' Dictionary keys are unique, so adding an existing key with Add throws. Both lists stay
     ''' Nothing until assigned.

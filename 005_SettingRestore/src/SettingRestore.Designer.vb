@@ -166,7 +166,7 @@ Partial Class SettingRestore
         '
         'ImageListForTreeView
         '
-        Me.ImageListForTreeView.ImageStream = CType(resources.GetObject("ImageListForTreeView.ImageStream"),System.Windows.Forms.ImageListStreamer)
+        Me.ImageListForTreeView.Images.AddRange(New System.Drawing.Image() {CType(resources.GetObject("Network_Drive"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("Hard_Drive"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("CloseFolder"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("OpenFolder"), System.Drawing.Icon).ToBitmap})
         Me.ImageListForTreeView.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageListForTreeView.Images.SetKeyName(0,"Network_Drive.ico")
         Me.ImageListForTreeView.Images.SetKeyName(1,"Hard_Drive.ico")
@@ -620,7 +620,7 @@ Partial Class SettingRestore
         '
         'ImageListExt
         '
-        Me.ImageListExt.ImageStream = CType(resources.GetObject("ImageListExt.ImageStream"),System.Windows.Forms.ImageListStreamer)
+        Me.ImageListExt.Images.AddRange(New System.Drawing.Image() {CType(resources.GetObject("CloseFolder"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("OpenFolder"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("不明なドキュメント"), System.Drawing.Icon).ToBitmap})
         Me.ImageListExt.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageListExt.Images.SetKeyName(0,"CloseFolder.ico")
         Me.ImageListExt.Images.SetKeyName(1,"OpenFolder.ico")

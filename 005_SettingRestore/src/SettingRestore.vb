@@ -19,6 +19,9 @@ Public Class SettingRestore
     Public Enum enmModeRestore
         AirBack = 0
         AirBackRestore = 1
+        ' 008・013 の呼び名
+        Restore = AirBack
+        ModeRestore = AirBackRestore
     End Enum
 
     ''' <summary>
@@ -1155,12 +1158,14 @@ Public Class SettingRestore
                         MessageBox.Show("_RestoreOrDelete is Nothing!!!")
                         Exit Sub
                     End If
+                    WaitAgentForRestore()
                     With _RestoreOrDelete
                         'Mainスレッドを動作させる
                         .DoAction(_LogPath, _isDomain, False, RestoreOrDelete.enmActModeUI.RESTORE, list.list,
                                   Me.ParentForm, Me.cmbSelBackupSet.Text, _SeparateSettingsPC(indexBackupSet).tSetting(indexSet),
                                   cntDG, cntDL, rdbRestoreSelect1.Checked, False, False, False, False)
                     End With
+                    RaiseEvent SendRSE()
                     If _RestoreOrDelete IsNot Nothing Then
                         _RestoreOrDelete.Dispose()
                     End If

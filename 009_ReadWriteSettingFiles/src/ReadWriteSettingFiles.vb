@@ -31,6 +31,17 @@ Public Class ReadWriteSettingFiles
         OP = 1
         SUBPAR = 2
         DEL = 4
+        ' 004 SettingBackup・008 の呼び名
+        [Nothing] = NOP
+        add = OP
+        BACKUP = OP
+        Include = OP
+        Mirror = OP
+        modify = SUBPAR
+        Exclude = SUBPAR
+        backuponly = DEL
+        NO_BACKUP = DEL
+        Delete = DEL
     End Enum
 
     ''' <summary>

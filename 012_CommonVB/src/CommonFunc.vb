@@ -12,6 +12,33 @@ Public Module CommonFunc
     Public RESTORE_RI As String = "Restore"
     ''' <summary>エラーメッセージのタイトル (製品ごとに書き換える)</summary>
     Public TITLE_ERROR As String = "エラー"
+    Public TITLE_ATTENTION As String = "注意"
+    Public TITLE_CONFIRM As String = "確認"
+    Public TITLE_INFO As String = "情報"
+    Public TITLE_WARNINIG As String = "警告"
+    ''' <summary>バックアップ先 (RI\$AFS の下) のバックアップ元の種類ごとのフォルダ (enmRX77SourceType の順)</summary>
+    Public ReadOnly FIX_DIR As String() = {"LD", "NP", "SP", "SF"}
+    ''' <summary>シークレットフォルダーの一覧 (共有名・ニックネーム)</summary>
+    Public _listSecretFolder As New List(Of typSecretFolderInfo)
+#End Region
+
+#Region "構造体"
+    ''' <summary>シークレットフォルダーの情報</summary>
+    Public Structure typSecretFolderInfo
+        Public ShareName As String
+        Public NickName As String
+        Public Enabled As Boolean
+    End Structure
+
+    ''' <summary>シェルのファイル情報 (SHGetFileInfoW)</summary>
+    <Runtime.InteropServices.StructLayout(Runtime.InteropServices.LayoutKind.Sequential, CharSet:=Runtime.InteropServices.CharSet.Unicode)>
+    Public Structure SHFILEINFO
+        Public hIcon As IntPtr
+        Public iIcon As Integer
+        Public dwAttributes As Integer
+        <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=260)> Public szDisplayName As String
+        <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=80)> Public szTypeName As String
+    End Structure
 #End Region
 
 #Region "列挙体"
@@ -57,10 +84,63 @@ Public Module CommonFunc
         CompressSave = 3
     End Enum
 
-    ''' <summary>フォルダ単位のバックアップ種別 (009 は数値で保存する)</summary>
+    ''' <summary>フォルダ単位のバックアップ種別 (009 は数値で保存する。004 はコンボの番号に使う)</summary>
     Public Enum enmBackupKindFolder
+        [Nothing] = -1
         NOT_DEFINE = 0
         BACKUP_TO_SCHEDULE = 1
+        ' 0:リアルタイム
+        File = 0
+        BackupFolder = 0
+        Differencial = 0
+        ' 1:スケジュール
+        Folder = 1
+        FolderSCHEDULE = 1
+        BackupRootFolder = 1
+        ' 2:バックアップしない
+        NotBackup = 2
+        FolderNONE = 2
+        RejectFolder = 2
+    End Enum
+
+    ''' <summary>バックアップ元の種類 (LD:ローカル NP:ネットワーク SP:他のPC SF:シークレットフォルダー)</summary>
+    Public Enum enmRX77SourceType
+        Nan = -1
+        LD = 0
+        NP = 1
+        SP = 2
+        SF = 3
+        lcl = LD
+        Network = NP
+        SubPC = SP
+        SFS = SF
+    End Enum
+
+    ''' <summary>リストア・削除の一覧の項目の種類 (一覧には数値で入る)</summary>
+    Public Enum enmKindFileLOG
+        FOLDER = 0
+        FILE = 1
+    End Enum
+
+    ''' <summary>リストア・削除の一覧から読んだ項目の種類</summary>
+    Public Enum enmRestoreType
+        Folder = 0
+        File = 1
+        [Error] = 2
+    End Enum
+
+    ''' <summary>暗号鍵の作り方</summary>
+    Public Enum enmRX77KeyType
+        ''' <summary>パスフレーズから作る</summary>
+        FixedKey = 0
+    End Enum
+
+    ''' <summary>サイズの表示単位</summary>
+    Public Enum enmCalUnitType
+        ''' <summary>KB 単位 (端数は切り上げ)</summary>
+        KB = 0
+        ''' <summary>バイト単位</summary>
+        Size = 1
     End Enum
 
     ''' <summary>ライセンスキーの種類 (評価版のキーでは製品版にできない)</summary>
@@ -73,6 +153,16 @@ Public Module CommonFunc
 #Region "API"
     ''' <summary>簡易暗号化 (同じ呼び出しで元に戻る)。output には input.Length バイトを書き込む</summary>
     Public Declare Sub EzCrypt Lib "AirBackCommons.dll" (ByVal input As String, ByRef output As Byte)
+    ''' <summary>パスフレーズから暗号鍵を作る。key には 16 バイトを書き込む</summary>
+    Public Declare Sub GetCryptKey Lib "AirBackCommons.dll" (ByVal eType As enmRX77KeyType, ByVal pass As String, ByRef key As Byte)
+    Public Declare Unicode Function SHGetFileInfoW Lib "shell32.dll" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO,
+                                                        ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
+
+    Private Declare Function LogonUser Lib "advapi32.dll" Alias "LogonUserA" (ByVal lpszUsername As String, ByVal lpszDomain As String, ByVal lpszPassword As String,
+                                                        ByVal dwLogonType As Integer, ByVal dwLogonProvider As Integer, ByRef phToken As IntPtr) As Boolean
+    Private Declare Function CloseHandle Lib "kernel32.dll" (ByVal hObject As IntPtr) As Boolean
+    Private Const LOGON32_LOGON_NETWORK As Integer = 3
+    Private Const LOGON32_PROVIDER_DEFAULT As Integer = 0
 
     Private Declare Function GetPrivateProfileString Lib "kernel32.dll" Alias "GetPrivateProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String,
                                                         ByVal lpReturnedString As StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
@@ -159,8 +249,167 @@ Public Module CommonFunc
         End If
     End Sub
 
+    ''' <summary>
+    ''' このコンピュータの共有フォルダ (共有名→フォルダ)。
+    ''' この環境では Samba の設定ファイルの共有 (path のある節) を返す
+    ''' </summary>
+    ''' <param name="isAll">False のときは「$」で終わる管理用の共有を除く</param>
+    Public Function GetSharedResources(ByVal isAll As Boolean) As Dictionary(Of String, String)
+        Dim dic As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        Dim conf As String = "/etc/samba/smb.conf"
+        If Not File.Exists(conf) Then Return dic
+        Dim section As String = ""
+        For Each line As String In File.ReadAllLines(conf)
+            Dim s As String = line.Trim
+            If s.StartsWith("[") AndAlso s.EndsWith("]") Then
+                section = s.Substring(1, s.Length - 2).Trim
+            ElseIf section <> "" AndAlso section.ToLower <> "global" AndAlso s.ToLower.StartsWith("path") AndAlso s.IndexOf("=") > 0 Then
+                If isAll OrElse Not section.EndsWith("$") Then dic(section) = s.Substring(s.IndexOf("=") + 1).Trim
+            End If
+        Next
+        Return dic
+    End Function
+
+    ''' <summary>
+    ''' 共有のパス (\\コンピュータ\共有名\…) の共有名のフォルダを返す。共有でなければ ""
+    ''' </summary>
+    Public Function CallAPI_NetShareGetInfo(ByVal path As String) As String
+        Dim parts() As String = path.TrimStart("\"c).Split("\"c)
+        If Not path.StartsWith("\\") OrElse parts.Length < 2 Then Return ""
+        Dim local As String = ""
+        If GetSharedResources(True).TryGetValue(parts(1), local) Then Return local
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' アカウントでログオンできるか試す (スクリプトを別アカウントで実行する前のログインテスト)
+    ''' </summary>
+    Public Function CheckAnothoerAccount(ByVal domain As String, ByVal account As String, ByVal pass As String) As Boolean
+        Dim token As IntPtr = IntPtr.Zero
+        Try
+            If domain = "" Then domain = "."
+            Return LogonUser(account, domain, pass, LOGON32_LOGON_NETWORK, LOGON32_PROVIDER_DEFAULT, token)
+        Catch ex As Exception
+            Return False
+        Finally
+            If token <> IntPtr.Zero Then CloseHandle(token)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' 末尾の「\」を取る (「D:\」はそのまま)
+    ''' </summary>
+    Public Function ChangeWithoutEndOfYen(ByVal path As String) As String
+        If path.EndsWith("\") AndAlso Not path.EndsWith(":\") Then Return path.Substring(0, path.Length - 1)
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' ネットワークドライブ上のパスを UNC にする。ネットワークドライブでなければそのまま
+    ''' </summary>
+    Public Function GetUNCFromFullPath(ByVal path As String) As String
+        Dim drv As String = ""
+        Dim unc As String = GetDriveNameFromUNC(path, drv)
+        If unc = "" Then Return path
+        Return unc & path.Substring(drv.Length)
+    End Function
+
+    ''' <summary>
+    ''' ネットワークドライブ上のパスの UNC を unc に返す
+    ''' </summary>
+    ''' <returns>UNC にできた場合 True</returns>
+    Public Function GetUNCPath(ByVal path As String, ByRef unc As String) As Boolean
+        unc = GetUNCFromFullPath(path)
+        Return unc.StartsWith("\\")
+    End Function
+
+    ''' <summary>
+    ''' バックアップ元のパスをバックアップ先での相対パスにする
+    ''' (「C:\a」→「C\a」、「\\pc\share\a」→「pc\share\a」、「/a/b」→「a\b」)。できなければ ""
+    ''' </summary>
+    Public Function ChangeShareToBackupPath(ByVal path As String) As String
+        If path.StartsWith("\\") Then Return path.Substring(2)
+        If path.Length >= 2 AndAlso path(1) = ":"c Then Return path.Substring(0, 1) & path.Substring(2)
+        If path.StartsWith("/") AndAlso path.Length > 1 Then Return path.Substring(1).Replace("/", "\")
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' 自分の共有のパス (\\コンピュータ\共有名\…) の表示名「共有&lt;共有名&gt;\…」
+    ''' </summary>
+    Public Function GetNameShareWithPath(ByVal unc As String) As String
+        Dim parts() As String = unc.TrimStart("\"c).Split(New Char() {"\"c}, 3)
+        If parts.Length < 2 Then Return unc
+        Return "共有<" & parts(1) & ">" & If(parts.Length > 2, "\" & parts(2), "")
+    End Function
+
+    ''' <summary>
+    ''' シークレットフォルダーの共有名からニックネームを返す。一覧になければ共有名
+    ''' </summary>
+    Public Function GetNickNameFromShareName(ByVal share As String) As String
+        For Each info As typSecretFolderInfo In _listSecretFolder
+            If String.Compare(info.ShareName, share, True) = 0 Then Return info.NickName
+        Next
+        Return share
+    End Function
+
+    ''' <summary>
+    ''' バックアップ先のフォルダ名 (LD/NP/SP/SF) からバックアップ元の種類を返す。どれでもなければ Nan
+    ''' </summary>
+    Public Function ChgRx77SourceType(ByVal dirName As String) As enmRX77SourceType
+        Return CType(Array.IndexOf(FIX_DIR, dirName.ToUpper), enmRX77SourceType)
+    End Function
+
     Public Function Is64bitOS() As Boolean
         Return Environment.Is64BitOperatingSystem
+    End Function
+#End Region
+
+#Region "画面"
+    ''' <summary>
+    ''' 画面の拡大率 (DPI) に合わせて分割位置を直す (分割位置は自動では拡大されない)
+    ''' </summary>
+    Public Sub ReadjustSplitContainerForDpi(ByVal sc As SplitContainer)
+        Using g As Drawing.Graphics = sc.CreateGraphics
+            If g.DpiX <> 96 Then sc.SplitterDistance = CInt(sc.SplitterDistance * g.DpiX / 96)
+        End Using
+    End Sub
+#End Region
+
+#Region "一覧表示"
+    ''' <summary>
+    ''' ファイルを一覧の行 (名前・サイズ・種類・更新日時とアイコン) にして items の空いている先頭に入れる。
+    ''' items が Nothing のときはフォルダのファイル数の大きさに取る (使わなかった分は呼び出し側で詰める)
+    ''' </summary>
+    ''' <returns>ファイルがない場合 False</returns>
+    Public Function AddItemToListView(ByVal isChecked As Boolean, ByVal fullPath As String, ByVal lastWrite As Date,
+                                      ByRef items() As ListViewItem, ByRef il As ImageList, ByRef listHandle As List(Of IntPtr)) As Boolean
+        If items Is Nothing Then ReDim items(Directory.GetFiles(Path.GetDirectoryName(fullPath)).Length - 1)
+        Dim idx As Integer = Array.IndexOf(items, Nothing)
+        If Not File.Exists(fullPath) OrElse idx < 0 Then Return False
+        Dim ext As String = Path.GetExtension(fullPath).ToLower
+        If Not il.Images.ContainsKey(ext) Then
+            Dim ico As Drawing.Icon = Drawing.Icon.ExtractAssociatedIcon(fullPath)
+            il.Images.Add(ext, ico)
+            listHandle.Add(ico.Handle)
+        End If
+        items(idx) = New ListViewItem(Path.GetFileName(fullPath), il.Images.IndexOfKey(ext))
+        items(idx).Name = "1"
+        items(idx).Checked = isChecked
+        items(idx).SubItems.Add(CnvUnit(enmCalUnitType.KB, CULng(New FileInfo(fullPath).Length), 0)(0))
+        items(idx).SubItems.Add(If(ext = "", "ファイル", ext.Substring(1).ToUpper & " ファイル"))
+        items(idx).SubItems.Add(lastWrite.ToShortDateString & " " & lastWrite.ToShortTimeString)
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' バイト数を表示用の文字列にする。(0) が value、(1) が value2
+    ''' </summary>
+    Public Function CnvUnit(ByVal eType As enmCalUnitType, ByVal value As ULong, ByVal value2 As ULong) As String()
+        If eType = enmCalUnitType.KB Then
+            Return New String() {Format(Math.Ceiling(value / 1024), "#,0") & " KB", Format(Math.Ceiling(value2 / 1024), "#,0") & " KB"}
+        End If
+        Return New String() {Format(value, "#,0"), Format(value2, "#,0")}
     End Function
 #End Region
 
@@ -234,6 +483,15 @@ Public Module CommonFunc
         Catch ex As Exception
             Throw New ApplicationException(ex.Message & vbCrLf & Reflection.MethodBase.GetCurrentMethod.Name)
         End Try
+    End Function
+
+    ''' <summary>
+    ''' 保存用に暗号化したパスフレーズから暗号鍵 (16 バイト) を作る
+    ''' </summary>
+    Public Function DoDecryptPassphrase2(ByVal pass As String) As Byte()
+        Dim key(15) As Byte
+        GetCryptKey(enmRX77KeyType.FixedKey, DoDecryptPassphrase(pass), key(0))
+        Return key
     End Function
 
     ''' <summary>

@@ -10,6 +10,17 @@ Public Class ListViewItemComparer
         [Numeric] = 3
         [DateTime] = 4
         Other = 5
+        ' 004 の呼び名
+        NotSet = Other
+        FolderFileLastUpdate = Name1
+        FileSize = Size
+        ' 005 の呼び名
+        STR = Name1
+        Name = Name1
+        VALUE = Size
+        tmpLenght = Size
+        PATH = Other
+        Nan = Other
     End Enum
     '
     Private _column As Integer

@@ -5,7 +5,8 @@
  * stores, but not text scrambled by the original library.
  * The registry readers read only what the program itself stored (clsActivation, through Mono's
  * registry files under /etc/mono/registry) and answer "not found" otherwise. The fingerprint is
- * computed from this machine (/etc/machine-id and the host name). The licence ID and the
+ * computed from this machine (/etc/machine-id and the host name), the crypt key from the
+ * passphrase by its own derivation. The licence ID and the
  * one-day password come from the maker's key scheme, which is not here: no ID, no password.
  * Mapped in by stubs/native/dllmap.config.
  */
@@ -87,6 +88,15 @@ int GetFingerPrint(char *buf)
     strncat(id, host, sizeof(id) - strlen(id) - 1);
     sprintf(buf, "%016llx%016llx", fnv1a(id, 14695981039346656037ULL), fnv1a(id, 1469598103934665603ULL));
     return 1;
+}
+
+/* 16-byte key from the passphrase (this stand-in's own derivation; type FixedKey only) */
+void GetCryptKey(int type, const char *pass, unsigned char *key)
+{
+    unsigned long long h1 = fnv1a(pass, 14695981039346656037ULL), h2 = fnv1a(pass, 1469598103934665603ULL);
+    (void)type;
+    memcpy(key, &h1, 8);
+    memcpy(key + 8, &h2, 8);
 }
 
 unsigned int GetIDFromLicenseKey(unsigned char *lk1, unsigned char *lk2, unsigned char *lk3, unsigned char *lk4)

@@ -1,6 +1,6 @@
 /*
  * Stand-in for kernel32.dll (Windows) under Mono on Linux.
- * Only the entry points the program declares: GetLastError, FormatMessageA and the INI
+ * Only the entry points the program declares: GetLastError, CloseHandle, FormatMessageA and the INI
  * file functions GetPrivateProfileString / WritePrivateProfileString (plain, A and W names,
  * all taking UTF-8 strings as Mono marshals Ansi and Auto on Linux).
  * Mapped in by stubs/native/dllmap.config.
@@ -13,6 +13,8 @@
 #include <ctype.h>
 
 unsigned int GetLastError(void) { return (unsigned int)errno; }
+
+int CloseHandle(void *handle) { (void)handle; return 1; }
 
 /* FORMAT_MESSAGE_FROM_SYSTEM: the system's text for the code */
 unsigned int FormatMessageA(unsigned int flags, void *source, unsigned int id, unsigned int lang,

@@ -38,4 +38,17 @@ Public Class CommonVBTests
         Assert.Equal(drives.Cast(Of String).Reverse(), reverse.Cast(Of String))
     End Sub
 
+    <Fact>
+    Public Sub BackupTreePathsFollowTheSourceKind()
+        ' バックアップ先の RI\$AFS\<LD|NP|SP|SF>\<世代>\ の下に置くパス
+        Assert.Equal("C\data\a", CommonFunc.ChangeShareToBackupPath("C:\data\a"))
+        Assert.Equal("pc\share\a", CommonFunc.ChangeShareToBackupPath("\\pc\share\a"))
+        Assert.Equal("home\user", CommonFunc.ChangeShareToBackupPath("/home/user"))
+        Assert.Equal("", CommonFunc.ChangeShareToBackupPath("data"))
+        Assert.Equal(CommonFunc.enmRX77SourceType.SP, CommonFunc.ChgRx77SourceType("sp"))
+        Assert.Equal(CommonFunc.enmRX77SourceType.Nan, CommonFunc.ChgRx77SourceType("XX"))
+        Assert.Equal("D:\", CommonFunc.ChangeWithoutEndOfYen("D:\"))
+        Assert.Equal("D:\bk", CommonFunc.ChangeWithoutEndOfYen("D:\bk\"))
+    End Sub
+
 End Class
