@@ -124,7 +124,7 @@ Public Class dlgCheckReadWriteForBat
 
             End If
         Catch ex As Exception
-            System.Windows.Forms.MessageBox.Show(Me, New System.Reflection.StackFrame(0, True).GetMethod().ReflectedType.Name & ":" & New System.Reflection.StackFrame(0, True).GetMethod().Name & ControlChars.CrLf & ex.Message, CommonFunc.TITLE_ERROR, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            System.Windows.Forms.MessageBox.Show(Me, New System.Diagnostics.StackFrame(0, True).GetMethod().ReflectedType.Name & ":" & New System.Diagnostics.StackFrame(0, True).GetMethod().Name & ControlChars.CrLf & ex.Message, CommonFunc.TITLE_ERROR, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         Finally
             Me.Cursor = Cursors.Default
         End Try

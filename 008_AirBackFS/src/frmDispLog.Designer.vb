@@ -102,7 +102,7 @@ Partial Class frmDispLog
         '
         'ImageListForLog
         '
-        Me.ImageListForLog.ImageStream = CType(resources.GetObject("ImageListForLog.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageListForLog.Images.AddRange(New System.Drawing.Image() {CType(resources.GetObject("Information"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("Alert"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("Warning"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("Error"), System.Drawing.Icon).ToBitmap})
         Me.ImageListForLog.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageListForLog.Images.SetKeyName(0, "Information.ico")
         Me.ImageListForLog.Images.SetKeyName(1, "Alert.ico")

@@ -8,23 +8,6 @@ Imports System.IO
 Partial Public Class frmFirstTime
     Inherits System.Windows.Forms.Form
 
-#Region "定数変数 宣言"
-
-    Private Enum enmPage
-        ManagePanel_01
-        ManagePanel_02
-        ManagePanel_03
-        ManagePanel_04
-        ManagePanel_05
-        ManagePanel_06
-        ManagePanel_07
-        ManagePanel_08
-        ManagePanel_09
-        ManagePanel_10
-        ManagePanel_11
-    End Enum
-
-#End Region
 
 #Region "共通関数"
 

@@ -602,7 +602,7 @@ Partial Class frmFirstTime
         '
         'ImageListForTreeView
         '
-        Me.ImageListForTreeView.ImageStream = CType(resources.GetObject("ImageListForTreeView.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageListForTreeView.Images.AddRange(New System.Drawing.Image() {CType(resources.GetObject("netshare"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("CloseFolder"), System.Drawing.Icon).ToBitmap})
         Me.ImageListForTreeView.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageListForTreeView.Images.SetKeyName(0, "netshare.ico")
         Me.ImageListForTreeView.Images.SetKeyName(1, "CloseFolder.ico")

@@ -57,6 +57,8 @@ Partial Public Class frmFirstTime
     Private _isNouseMail As Boolean = False
     ''' <summary>選択されたドライブ名</summary>
     Private _SelDrive As String = ""
+    ''' <summary>txtFolder へ写した最後の Me.Tag</summary>
+    Private _pathOld As String = ""
     ''' <summary>List_Of_Selected_Drives, include account</summary>
     Private _lstDrive() As String
     ''' <summary>Account_Drive</summary>

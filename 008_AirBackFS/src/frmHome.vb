@@ -167,10 +167,9 @@ Partial Public Class frmHome
 
 #Region "変更状態保持フラグ"
     ''' <summary>
-    ''' This array is Nothing until it is allocated. Once it is sized with ReDim, every element
-    ''' starts as False.
+    ''' 設定画面 0～3 ごとの変更あり。every element starts as False.
     ''' </summary>
-    Private _isOptionChanged() As Boolean
+    Private _isOptionChanged(3) As Boolean
 #End Region
 
 #Region "アカウント設定状態保持用"
@@ -179,9 +178,9 @@ Partial Public Class frmHome
 
 #Region "メール設定状態保持用"
     ''' <summary>
-    ''' Same rule as _isOptionChanged: the array is Nothing until sized, and new elements are False.
+    ''' 送信テスト 1～3 の成功。Same rule as _isOptionChanged: every element starts as False.
     ''' </summary>
-    Private _isSettedMail() As Boolean
+    Private _isSettedMail(2) As Boolean
 #End Region
 
 #Region "バックアップ状態保持用"

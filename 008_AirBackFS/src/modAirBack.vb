@@ -22,7 +22,22 @@ Module modAirBack
     ''' </summary>
     Public WithEvents _frmHome As frmHome
     Public _lstChgDrives() As String
-    Public _LicenceKey() As String
+    Public _LicenceKey() As String = {"", "", "", ""}
     Public _fingerPrint As String
     Public _debugMode As Boolean
+    ''' <summary>
+    ''' 製品の表示の種類と、LBFileBackup のときのリソース (ResourceFileBackupServer.resources)。
+    ''' 008 では設定されず AirBack のまま
+    ''' </summary>
+    Public _rm As System.Resources.ResourceManager = Nothing
+    Enum enmModeProg
+        AirBack
+        LBFileBackup
+    End Enum
+    Public _eModeProg As enmModeProg = enmModeProg.AirBack
+    ''' <summary>削除一覧の項目の種類 (RestoreOrDelete は 0/1 で読む)</summary>
+    Enum SyncObjectKind
+        Folder = 0
+        File = 1
+    End Enum
 End Module

@@ -42,6 +42,14 @@ Public Class ReadWriteSettingFiles
         backuponly = DEL
         NO_BACKUP = DEL
         Delete = DEL
+        ' 008 の呼び名 (None・eMonitoringMode: 動作なし、Actt・Active・Auto: バックアップ、Restore: 変更あり、System: 削除したタブの設定)
+        None = NOP
+        eMonitoringMode = NOP
+        Actt = OP
+        Active = OP
+        Auto = OP
+        Restore = SUBPAR
+        System = DEL
     End Enum
 
     ''' <summary>
@@ -311,6 +319,19 @@ Public Class ReadWriteSettingFiles
     ''' One backed-up object of a separate file, written as one SF line followed by its DF, RD,
     ''' RF and DS lines.
     ''' </summary>
+    ''' <summary>typSetting.DayOfWeek (7 つの時刻一覧) の番号</summary>
+    Public Class clsDayOfWeek
+        Public Enum enmDayStatus
+            Backup = 0
+            Differ
+            Non
+            Off
+            Sat
+            Sun
+            Week
+        End Enum
+    End Class
+
     Public Structure typSetting
         Public DoAct As enmActMode
         Public DoDelete As Boolean

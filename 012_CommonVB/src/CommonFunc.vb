@@ -53,6 +53,10 @@ Public Module CommonFunc
         WebDrive = 6
         ''' <summary>設定ファイルの既定値</summary>
         MediaType1 = Local
+        ' 008 初回設定ウィザードの呼び名 (ドライブの種類から)
+        HDD = Local
+        USBMemory = 7
+        Unknown = 8
     End Enum
 
     ''' <summary>バックアップ元の種類</summary>
@@ -101,6 +105,12 @@ Public Module CommonFunc
         NotBackup = 2
         FolderNONE = 2
         RejectFolder = 2
+        ' 008 の呼び名 (Normal: ウィザードが作る既定のリアルタイム、Increase・U2_VaultBackup: スケジュール)
+        Normal = 0
+        Increase = 1
+        U2_VaultBackup = 1
+        ''' <summary>クラウド (この設定ファイルには現れない)</summary>
+        Cloud = 3
     End Enum
 
     ''' <summary>バックアップ元の種類 (LD:ローカル NP:ネットワーク SP:他のPC SF:シークレットフォルダー)</summary>
@@ -114,6 +124,10 @@ Public Module CommonFunc
         Network = NP
         SubPC = SP
         SFS = SF
+        ' 008 の呼び名 (「&lt;共有名&gt;」は仮想ドライブ)
+        eLocalPath = LD
+        eVirtualDrive = NP
+        ResourceTypeFolder = LD
     End Enum
 
     ''' <summary>リストア・削除の一覧の項目の種類 (一覧には数値で入る)</summary>
@@ -127,12 +141,29 @@ Public Module CommonFunc
         Folder = 0
         File = 1
         [Error] = 2
+        Other = [Error]
+    End Enum
+
+    ''' <summary>ログ表示の種類: バックアップ (bk_) とリアルタイム・リストア (rt_)</summary>
+    Public Enum enmLogMode
+        Bk = 0
+        Rt = 1
+        ' 008 の画面ごとの呼び名
+        eBackupMode = Bk
+        eRealTimeMode = Rt
+        logBackupKind = Bk
+        logRestoreKind = Rt
+        Backup = Bk
+        Restore = Rt
+        modeBackup = Bk
+        modeRestore = Rt
     End Enum
 
     ''' <summary>暗号鍵の作り方</summary>
     Public Enum enmRX77KeyType
         ''' <summary>パスフレーズから作る</summary>
         FixedKey = 0
+        RX77KeyTypeJustPW = FixedKey
     End Enum
 
     ''' <summary>サイズの表示単位</summary>
@@ -155,6 +186,11 @@ Public Module CommonFunc
     Public Declare Sub EzCrypt Lib "AirBackCommons.dll" (ByVal input As String, ByRef output As Byte)
     ''' <summary>パスフレーズから暗号鍵を作る。key には 16 バイトを書き込む</summary>
     Public Declare Sub GetCryptKey Lib "AirBackCommons.dll" (ByVal eType As enmRX77KeyType, ByVal pass As String, ByRef key As Byte)
+    ''' <summary>バックアップ元の種類ごとのバックアップ先での基準フォルダを target に返す</summary>
+    Public Declare Unicode Function RX77GetTargetBase Lib "AirBackCommons.dll" (ByVal eType As enmRX77SourceType, ByVal folder As String, ByVal target As StringBuilder) As Boolean
+    ''' <summary>バックアップしたファイル一つを戻す (rx77Flags: bit0 暗号化、bit1 圧縮)</summary>
+    Public Declare Unicode Function RX77Restore Lib "AirBackCommons.dll" (ByVal src As String, ByVal dst As String, ByVal progress As Integer, ByVal lpData As Integer,
+                                                        ByVal pbCancel As Integer, ByVal copyFlags As Integer, ByVal rx77Flags As Integer, ByVal key() As Byte) As Boolean
     Public Declare Unicode Function SHGetFileInfoW Lib "shell32.dll" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO,
                                                         ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
 
@@ -359,6 +395,66 @@ Public Module CommonFunc
     Public Function ChgRx77SourceType(ByVal dirName As String) As enmRX77SourceType
         Return CType(Array.IndexOf(FIX_DIR, dirName.ToUpper), enmRX77SourceType)
     End Function
+
+    ''' <summary>
+    ''' バックアップ先に使えるフォルダか (CD/DVD と準備のできていないドライブは使えない)。使えなければ注意を出して False
+    ''' </summary>
+    Public Function CheckDriveCanNotUse(ByVal path As String) As Boolean
+        Try
+            Dim drv As New DriveInfo(IO.Path.GetPathRoot(path))
+            If drv.DriveType <> DriveType.CDRom AndAlso drv.DriveType <> DriveType.NoRootDirectory AndAlso drv.IsReady Then Return True
+        Catch ex As Exception
+        End Try
+        MessageBox.Show("このドライブはバックアップ先に指定できません。[" & path & "]", TITLE_ATTENTION, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' サービスをシステムアカウントで動かす設定か。プログラムの INI の [Service] を読み、
+    ''' アカウント指定 (UseAccount=1) ならそのドメイン・アカウント・パスワード (EzCrypt を戻したもの) を返して False
+    ''' </summary>
+    Public Function IsSystemAccount(ByRef user As String, ByRef domain As String, ByRef pass As String) As Boolean
+        Dim strName As String = IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath)
+        Dim strIni As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI\" & strName & "\" & strName & ".ini")
+        If ReadIntegerFromIni(strIni, "Service", "UseAccount", 0) <> 1 Then Return True
+        domain = ReadStringFromIni(strIni, "Service", "Domain", "")
+        user = ReadStringFromIni(strIni, "Service", "Account", "")
+        pass = ReadStringFromIni(strIni, "Service", "Passwd", "")
+        If pass <> "" Then
+            Dim buf(pass.Length - 1) As Byte
+            EzCrypt(pass, buf(0))
+            pass = Encoding.ASCII.GetString(buf).TrimEnd(Chr(0))
+        End If
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' UAC の仮想化で作られたプログラムの設定フォルダ (VirtualStore 内の写し) を消す
+    ''' </summary>
+    Public Sub DeleteVirtualStoreFiles()
+        Try
+            Dim strCommon As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
+            Dim strDir As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "VirtualStore\" & strCommon.Substring(IO.Path.GetPathRoot(strCommon).Length) & "\RI\" & IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
+            If Directory.Exists(strDir) Then Directory.Delete(strDir, True)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' プログラム (UI) の版「主.副.ビルド」と、withAgent のときはエージェント (同じフォルダの AirBackAgent.exe) の版。見つからなければ ""
+    ''' </summary>
+    Public Sub GetMeVersionWithAgent(ByRef uiVersion As String, ByRef agentVersion As String, ByVal withAgent As Boolean)
+        Dim ver As Version = Reflection.Assembly.GetEntryAssembly.GetName.Version
+        uiVersion = ver.Major & "." & ver.Minor & "." & ver.Build
+        agentVersion = ""
+        If withAgent Then
+            Dim strAgent As String = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "AirBackAgent.exe")
+            If File.Exists(strAgent) Then
+                ver = Reflection.AssemblyName.GetAssemblyName(strAgent).Version
+                agentVersion = ver.Major & "." & ver.Minor & "." & ver.Build
+            End If
+        End If
+    End Sub
 
     Public Function Is64bitOS() As Boolean
         Return Environment.Is64BitOperatingSystem

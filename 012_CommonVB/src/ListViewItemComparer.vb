@@ -21,6 +21,11 @@ Public Class ListViewItemComparer
         tmpLenght = Size
         PATH = Other
         Nan = Other
+        ' 008 の呼び名
+        dtString = [DateTime]
+        sString = Other
+        r_string = Other
+        r_DateTimeString = [DateTime]
     End Enum
     '
     Private _column As Integer

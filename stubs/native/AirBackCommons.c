@@ -58,6 +58,12 @@ int GetInstallDateFromRegistry(int *year, int *month, int *day)
     return read_license_value("InstallDate", s, sizeof(s)) && sscanf(s, "%d/%d/%d", year, month, day) == 3;
 }
 
+int GetExpirationDateFromRegistry(int *year, int *month, int *day)
+{
+    char s[32];
+    return read_license_value("ExpirationDate", s, sizeof(s)) && sscanf(s, "%d/%d/%d", year, month, day) == 3;
+}
+
 int GetActivationKeyFromRegistry(unsigned char *buf, long long length)
 {
     char s[64];
