@@ -645,7 +645,6 @@ Public Class frmStartup
                                     outMsg = "空容量:" & (CDbl(strs(mcou)) / 1000000).ToString("0.0") & " GB"
                             End Select
                         End If
-                        _IsErrorOccur = False
                     Case Is = 1
                         If IsNumeric(strs(mcou)) Then
                             ' Only a positive code is turned into an OS message. Zero adds
@@ -861,7 +860,7 @@ Public Class frmStartup
                 IO.Directory.CreateDirectory(AddFolderSlash(strDir))
             End If
 
-            FileSystemWatcherKick.Path = strDir
+            FileSystemWatcherKick.Path = IO.Path.GetFullPath(strDir)
             FileSystemWatcherKick.Filter = FILE_CMD
 
             Dim p As Process = Process.GetCurrentProcess

@@ -1,3 +1,6 @@
+' 画面を開くテストが同時に走らないよう、テストは一つずつ実行する (WinForms の画面とメッセージ処理は一つ)
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' テスト中に開くモーダル画面を操作する。MessageBox は本文を記録して閉じ、それ以外の画面は handler に渡す
 ''' </summary>
