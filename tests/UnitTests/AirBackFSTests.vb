@@ -2,6 +2,7 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports ReadWriteSettingFiles.ReadWriteSettingFiles
 Imports AirBackFS
+Imports CommunicateAgent
 
 ''' <summary>
 ''' 008 AirBackFS のトレイ常駐 (frmStartup) を、本物の CommunicateAgent とエージェントの代替品
@@ -19,15 +20,17 @@ Public Class AirBackFSTests
         Public ReadOnly AgentLines As New Concurrent.ConcurrentQueue(Of String)
         Public ReadOnly Driver As ModalDriver
         Public frm As frmStartup
+        ''' <summary>INI の PortUiToAgent, PortAgentToUi, PortAgentToAR</summary>
+        Public ReadOnly Ports() As Integer = {FreePort(), FreePort(), FreePort()}
         Private ReadOnly _strSettings As String
 
-        Public Sub New(ByVal isWithSettings As Boolean)
+        Public Sub New(ByVal isWithSettings As Boolean, Optional ByVal isStartProgram As Boolean = True)
             Dim strName As String = Path.GetFileNameWithoutExtension(Application.ExecutablePath)
             _strSettings = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI", strName)
             Directory.CreateDirectory(_strSettings)
             Dim strIni As String = Path.Combine(_strSettings, strName & ".ini")
             File.WriteAllText(strIni, "[Folder]" & vbCrLf & "Set=" & Dir.Path & vbCrLf & "[TCP/IP]" & vbCrLf & "HostName=localhost" & vbCrLf &
-                              "PortUiToAgent=" & FreePort() & vbCrLf & "PortAgentToUi=" & FreePort() & vbCrLf & "PortAgentToAR=" & FreePort() & vbCrLf)
+                              "PortUiToAgent=" & Ports(0) & vbCrLf & "PortAgentToUi=" & Ports(1) & vbCrLf & "PortAgentToAR=" & Ports(2) & vbCrLf)
             If isWithSettings Then WriteSettings()
 
             Agent = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Path.GetDirectoryName(GetType(frmStartup).Assembly.Location), "AirBackAgent.exe") & """ """ & strIni & """") With {
@@ -38,6 +41,7 @@ Public Class AirBackFSTests
 
             ' 期限切れの案内など、起動中に開くモーダル画面は閉じる
             Driver = New ModalDriver(Sub(f) If f.Modal Then f.Close())
+            If Not isStartProgram Then Exit Sub
             frm = Global.AirBackFS.My.MyProject.Forms.frmStartup
             frm.Show()
         End Sub
@@ -73,7 +77,10 @@ Public Class AirBackFSTests
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            If frm IsNot Nothing Then frm.BackgroundWorkerForMedia.CancelAsync()
+            If frm IsNot Nothing Then
+                frm.BackgroundWorkerForMedia.CancelAsync()
+                frm.NotifyIconAirBack.Dispose()
+            End If
             Driver.Dispose()
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                 f.Dispose()
@@ -124,6 +131,24 @@ Public Class AirBackFSTests
             WaitFor(Function() t.frm.NotifyIconAirBack.BalloonTipText.Contains("媒体を確認してください"))
             Assert.Contains("バックアップメディアが装着されていません。", t.frm.NotifyIconAirBack.BalloonTipText)
             Assert.Equal(ToolTipIcon.Error, t.frm.NotifyIconAirBack.BalloonTipIcon)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RestoreRequestIsGrantedAndTheReadyNoticeGoesToTheSendersPort()
+        Using t As New Tray(False, False)
+            Dim toAgent As New ToAgent, fromAgent As New FromAgent
+            Dim strAns As String = Nothing, isReady As Boolean = False
+            AddHandler toAgent.AnsStartRST, Sub(r) strAns = r
+            AddHandler fromAgent.KickReadyRestre, Sub() isReady = True
+            ' リストアツール (フラグ True) の要求には、その待ち受け (PortAgentToAR) へ準備完了が来る
+            fromAgent.StartServer("localhost", t.Ports(2))
+            Assert.True(toAgent.SendMsgToAgent(ToAgent.enmSendMsg.StartRST, "localhost", t.Ports(0), "", True))
+            Assert.Equal("1", strAns)
+            WaitFor(Function() isReady)
+            Assert.Contains(t.AgentLines, Function(l) l.StartsWith("受信: RST") AndAlso l.EndsWith("フラグ=1"))
+            ' 相手が待ち受けていなければ送れない
+            Assert.False(toAgent.SendMsgToAgent(ToAgent.enmSendMsg.RSE, "localhost", t.Ports(1), "", False))
         End Using
     End Sub
 
