@@ -167,7 +167,7 @@ Partial Public Class frmHome
 
 #Region "変更状態保持フラグ"
     ''' <summary>
-    ''' 設定画面 0～3 ごとの変更あり。every element starts as False.
+    ''' One flag per option screen, 0 to 3. Every element starts as False.
     ''' </summary>
     Private _isOptionChanged(3) As Boolean
 #End Region
@@ -178,7 +178,7 @@ Partial Public Class frmHome
 
 #Region "メール設定状態保持用"
     ''' <summary>
-    ''' 送信テスト 1～3 の成功。Same rule as _isOptionChanged: every element starts as False.
+    ''' One flag per mail send test, 1 to 3. Same rule as _isOptionChanged: every element starts as False.
     ''' </summary>
     Private _isSettedMail(2) As Boolean
 #End Region
