@@ -860,8 +860,10 @@ Public Class frmStartup
                 IO.Directory.CreateDirectory(AddFolderSlash(strDir))
             End If
 
-            FileSystemWatcherKick.Path = IO.Path.GetFullPath(strDir)
+            ' The filter is set first: on Mono a running watcher keeps the filter it had when its
+            ' path was set, and would then report every file created in the folder.
             FileSystemWatcherKick.Filter = FILE_CMD
+            FileSystemWatcherKick.Path = IO.Path.GetFullPath(strDir)
 
             Dim p As Process = Process.GetCurrentProcess
             Dim procName As String = Process.GetCurrentProcess.ProcessName

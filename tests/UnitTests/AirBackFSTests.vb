@@ -22,13 +22,13 @@ Public Class AirBackFSTests
         Public frm As frmStartup
         ''' <summary>INI の PortUiToAgent, PortAgentToUi, PortAgentToAR</summary>
         Public ReadOnly Ports() As Integer = {FreePort(), FreePort(), FreePort()}
-        Private ReadOnly _strSettings As String
+        Public ReadOnly Settings As String
 
         Public Sub New(ByVal isWithSettings As Boolean, Optional ByVal isStartProgram As Boolean = True)
             Dim strName As String = Path.GetFileNameWithoutExtension(Application.ExecutablePath)
-            _strSettings = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI", strName)
-            Directory.CreateDirectory(_strSettings)
-            Dim strIni As String = Path.Combine(_strSettings, strName & ".ini")
+            Settings = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI", strName)
+            Directory.CreateDirectory(Settings)
+            Dim strIni As String = Path.Combine(Settings, strName & ".ini")
             File.WriteAllText(strIni, "[Folder]" & vbCrLf & "Set=" & Dir.Path & vbCrLf & "[TCP/IP]" & vbCrLf & "HostName=localhost" & vbCrLf &
                               "PortUiToAgent=" & Ports(0) & vbCrLf & "PortAgentToUi=" & Ports(1) & vbCrLf & "PortAgentToAR=" & Ports(2) & vbCrLf)
             If isWithSettings Then WriteSettings()
@@ -89,7 +89,7 @@ Public Class AirBackFSTests
             _frmHome = Nothing
             If Not Agent.HasExited Then Agent.Kill()
             Dir.Dispose()
-            Directory.Delete(_strSettings, True)
+            Directory.Delete(Settings, True)
         End Sub
     End Class
 
@@ -149,6 +149,21 @@ Public Class AirBackFSTests
             Assert.Contains(t.AgentLines, Function(l) l.StartsWith("受信: RST") AndAlso l.EndsWith("フラグ=1"))
             ' 相手が待ち受けていなければ送れない
             Assert.False(toAgent.SendMsgToAgent(ToAgent.enmSendMsg.RSE, "localhost", t.Ports(1), "", False))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ActiveWindowFileWakesTheRunningProgramAndOtherFilesAreLeftAlone()
+        Using t As New Tray(True)
+            For Each f As frmHome In Application.OpenForms.OfType(Of frmHome).ToList
+                f.Close()
+            Next
+            Assert.False(IsOpen(Of frmHome)())
+            ' 二つ目の起動と同じ: 設定フォルダに ActiveWindow.txt を作る
+            File.WriteAllText(Path.Combine(t.Settings, "other.txt"), "")
+            File.WriteAllText(Path.Combine(t.Settings, "ActiveWindow.txt"), "")
+            WaitFor(Function() IsOpen(Of frmHome)() AndAlso Not File.Exists(Path.Combine(t.Settings, "ActiveWindow.txt")))
+            Assert.True(File.Exists(Path.Combine(t.Settings, "other.txt")))
         End Using
     End Sub
 
