@@ -1,6 +1,6 @@
 #!/bin/bash
 # AirBackFS (008) をバックアップ エージェントの代替品 (stubs/AirBackAgent) とともに Mono で起動する。
-# 画面 ($DISPLAY) が必要 (なければ xvfb-run -a ./start-airbackfs.sh)。システムトレイがなければ trayer を起動する。
+# 画面 ($DISPLAY) が必要 (なければ xvfb-run -a ./start-airbackfs.sh)。システムトレイとして trayer を起動する (すでにトレイがあれば trayer は終わる)。
 # 引数はそのまま AirBackFS へ渡す (/debug)。
 cd "$(dirname "$0")"
 . ./env.sh
