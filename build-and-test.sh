@@ -4,8 +4,9 @@ set -o pipefail
 cd "$(dirname "$0")"
 . ./env.sh
 dotnet build Backup.slnx -nologo -v q || exit 1
-RUNNER=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
-xvfb-run -a mono "$RUNNER" bin/UnitTests.dll -noshadow -noappdomain -nologo 2>&1 | tee bin/test.log
+# テストの実行ファイル (Application.ExecutablePath) がプログラムと同じ bin/ にあるよう、xunit の実行ファイルを bin/ へ写す
+cp -u ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.* bin/ || exit 1
+xvfb-run -a mono bin/xunit.console.exe bin/UnitTests.dll -noshadow -noappdomain -nologo 2>&1 | tee bin/test.log
 rc=$?
 line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" bin/test.log | tail -1)
 total=$(sed -E 's/.*Total: ([0-9]+).*/\1/' <<<"$line")

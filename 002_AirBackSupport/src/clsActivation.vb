@@ -260,11 +260,28 @@ Public Class clsActivation
     End Function
 
     ''' <summary>
-    ''' バックアップサービスの再起動。このPCに Windows サービスは無い
+    ''' バックアップサービス (エージェント) の再起動。設定ファイルを読み直させる。
+    ''' このPCに Windows サービスは無いので、動いている AirBackAgent を止め、プログラムと同じフォルダの
+    ''' AirBackAgent.exe をプログラムの INI を渡して起動し直す (起動スクリプトが作る同じ名前の mono があればそれで)
     ''' </summary>
     Public Function ReStartService() As Boolean
-        WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod.Name & ": サービス制御なし")
-        Return False
+        Try
+            For Each ps As Process In Process.GetProcessesByName("AirBackAgent")
+                ps.Kill()
+                ps.WaitForExit(5000)
+            Next
+            Dim strDir As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
+            Dim strName As String = IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath)
+            Dim strIni As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI", strName, strName & ".ini")
+            Dim strLauncher As String = IO.Path.Combine(strDir, "AirBackAgent")
+            Process.Start(New ProcessStartInfo(If(IO.File.Exists(strLauncher), strLauncher, "mono"),
+                                               """" & IO.Path.Combine(strDir, "AirBackAgent.exe") & """ """ & strIni & """") With {.UseShellExecute = False})
+            WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod.Name & ": エージェント再起動")
+            Return True
+        Catch ex As Exception
+            WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod.Name & ":" & ex.Message)
+            Return False
+        End Try
     End Function
 #End Region
 

@@ -228,10 +228,10 @@ Partial Public Class dlgCheckReadWrite
         End Try
     End Function
     ''' <summary>
-    ''' Resolves "&lt;ShareName&gt;rest" through the local WMI Win32_Share list. For example,
+    ''' Resolves "&lt;ShareName&gt;rest" through this computer's share list (GetSharedResources). For example,
     ''' "&lt;Data&gt;\sub" gives posServer=1 and posFolder=6, so Substring(1, 4) is "Data". If that
     ''' share's path is "D:\S\Data", the result is "D:\S\Data\sub". Input without both markers is
-    ''' returned unchanged. An unknown share, a WMI failure, or a "&gt;" placed before "&lt;"
+    ''' returned unchanged. An unknown share, a failure, or a "&gt;" placed before "&lt;"
     ''' returns "".
     ''' </summary>
     Private Function ChangePath(ByVal pathConv As String) As String
@@ -249,14 +249,7 @@ Partial Public Class dlgCheckReadWrite
             Dim shareName = pathConv.Substring(posServer, posFolder - posServer - 1)
             Dim folder = pathConv.Replace("<" & shareName & ">", "")
             Dim realPath = ""
-            With New System.Management.ManagementClass("Win32_Share")
-                For Each share As System.Management.ManagementObject In .GetInstances
-                    If CType(share("Name"), String) = shareName Then
-                        realPath = CType(share("path"), String)
-                        Exit For
-                    End If
-                Next
-            End With
+            CommonVB.CommonFunc.GetSharedResources(True).TryGetValue(shareName, realPath)
             If realPath = "" Then
                 Return ""
             End If

@@ -34,7 +34,7 @@ Partial Public Class frmFirstTime
 
             'iniファイルのパス
             Dim InitializeXmlFilePath As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), _
-                                                                    "QV\" & IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
+                                                                    "RI\" & IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
             Dim InitializeXmlFileName As String = IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".ini"
 
             '運用モード・バージョン情報を取得
@@ -205,7 +205,7 @@ Partial Public Class frmFirstTime
 
             ' Drive changes are only tracked while the drive page is shown and a changed-drive
             ' list exists.
-            If _ePage <> enmPage.ManagePanel_03 Then Exit Try
+            If _ePage <> enmPage.ManagePanel_04 Then Exit Try
             If _lstChgDrives Is Nothing Then Exit Try
 
             ' When no drive snapshot exists yet, the comparison is skipped and the drives are
@@ -347,7 +347,7 @@ Partial Public Class frmFirstTime
                             Me.Refresh()
                             '既存データを削除
 
-                            Dim AirBackDataBasePath As String = System.IO.Path.Combine(txtFolder.Text, "QV")
+                            Dim AirBackDataBasePath As String = System.IO.Path.Combine(txtFolder.Text, "LB")
                             AirBackDataBasePath = IO.Path.Combine(AirBackDataBasePath, "$AFS")
 
                             'リストアディレクトリフルパス
@@ -373,7 +373,7 @@ Partial Public Class frmFirstTime
                             End If
 
                             ' The restore copy goes under LB\$AFS of the first entry's
-                            ' BackupToFolder, not under the QV path cleared above.
+                            ' BackupToFolder, the path cleared above.
                             Call modCommon.CopyAirBackRestore(System.IO.Path.Combine(_SettingMain.tSeparateFile(0).BackupToFolder, "LB\$AFS"))
 
 

@@ -630,7 +630,7 @@ Partial Public Class frmFirstTime
                     If rdbUseAccount2.Checked = True Then
                         If _isSettedAccount = False Then
                             MessageBox.Show(Me, "ログインテストが成功していません。", "FileBackup 注意", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                            txtAddrSend.Focus()
+                            txtAccountName.Focus()
                             Return False
                         End If
                     End If

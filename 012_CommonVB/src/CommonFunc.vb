@@ -287,12 +287,12 @@ Public Module CommonFunc
 
     ''' <summary>
     ''' このコンピュータの共有フォルダ (共有名→フォルダ)。
-    ''' この環境では Samba の設定ファイルの共有 (path のある節) を返す
+    ''' この環境では Samba の設定ファイル (環境変数 SMB_CONF_PATH、なければ /etc/samba/smb.conf) の共有 (path のある節) を返す
     ''' </summary>
     ''' <param name="isAll">False のときは「$」で終わる管理用の共有を除く</param>
     Public Function GetSharedResources(ByVal isAll As Boolean) As Dictionary(Of String, String)
         Dim dic As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        Dim conf As String = "/etc/samba/smb.conf"
+        Dim conf As String = If(Environment.GetEnvironmentVariable("SMB_CONF_PATH"), "/etc/samba/smb.conf")
         If Not File.Exists(conf) Then Return dic
         Dim section As String = ""
         For Each line As String In File.ReadAllLines(conf)

@@ -28,4 +28,17 @@ Module AirBackRestore
     Public _AccessLog As AccessLog.AccessLog
     Public _frmAirBackRestore As frmAirBackRestore
 
+    ''' <summary>
+    ''' リストアに必要なフォルダ (バックアップ先の設定フォルダ) を用意する
+    ''' </summary>
+    ''' <returns>用意できた場合 True</returns>
+    Public Function d_NewBackRestore() As Boolean
+        Try
+            System.IO.Directory.CreateDirectory(_SetPath)
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
 End Module

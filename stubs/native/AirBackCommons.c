@@ -8,11 +8,17 @@
  * computed from this machine (/etc/machine-id and the host name), the crypt key from the
  * passphrase by its own derivation. The licence ID and the
  * one-day password come from the maker's key scheme, which is not here: no ID, no password.
+ * RX77CheckPermissions checks the folders for real: as this process for the local system account
+ * (SYSTEM or none), else by the folder's owner, group and mode bits for that local account.
  * Mapped in by stubs/native/dllmap.config.
  */
 #include <stdio.h>
 #include <string.h>
 #include <unistd.h>
+#include <pwd.h>
+#include <grp.h>
+#include <strings.h>
+#include <sys/stat.h>
 
 #define LICENSE_VALUES "/etc/mono/registry/LocalMachine/software/ri/rx77c-111/values.xml"
 
@@ -116,4 +122,86 @@ int GetTodaysPassword(unsigned int id, unsigned char *password)
     (void)id;
     password[0] = 0;
     return 0;
+}
+
+/* one folder to check: dir (UTF-16), perm asked (1 read, 3 read and write), result granted (bit 1 read, bit 2 write) */
+#pragma pack(push, 1)
+typedef struct {
+    const unsigned short *dir;
+    unsigned int perm;
+    unsigned int result;
+} RX77Permission;
+#pragma pack(pop)
+
+static void utf16_to_utf8(const unsigned short *w, char *out, size_t size)
+{
+    size_t n = 0;
+    for (; w && *w && n + 4 < size; w++) {
+        unsigned int c = *w;
+        if (c >= 0xD800 && c < 0xDC00 && w[1] >= 0xDC00 && w[1] < 0xE000)
+            c = 0x10000 + ((c - 0xD800) << 10) + (*++w - 0xDC00);
+        if (c < 0x80) {
+            out[n++] = (char)(c == '\\' ? '/' : c);
+        } else if (c < 0x800) {
+            out[n++] = (char)(0xC0 | c >> 6);
+            out[n++] = (char)(0x80 | (c & 0x3F));
+        } else if (c < 0x10000) {
+            out[n++] = (char)(0xE0 | c >> 12);
+            out[n++] = (char)(0x80 | (c >> 6 & 0x3F));
+            out[n++] = (char)(0x80 | (c & 0x3F));
+        } else {
+            out[n++] = (char)(0xF0 | c >> 18);
+            out[n++] = (char)(0x80 | (c >> 12 & 0x3F));
+            out[n++] = (char)(0x80 | (c >> 6 & 0x3F));
+            out[n++] = (char)(0x80 | (c & 0x3F));
+        }
+    }
+    out[n] = 0;
+}
+
+/* may the account (NULL: this process) open the folder for reading (R_OK) or writing (W_OK) */
+static int may(const struct passwd *pw, const char *dir, int mode)
+{
+    struct stat st;
+    gid_t groups[256];
+    int n = 256, i, shift = 0, want = (mode == R_OK ? 4 : 2) | 1;
+    if (!pw)
+        return access(dir, mode | X_OK) == 0;
+    if (stat(dir, &st) != 0)
+        return 0;
+    if (pw->pw_uid == 0)
+        return 1;
+    if (st.st_uid == pw->pw_uid) {
+        shift = 6;
+    } else if (getgrouplist(pw->pw_name, pw->pw_gid, groups, &n) >= 0) {
+        for (i = 0; i < n; i++)
+            if (groups[i] == st.st_gid)
+                shift = 3;
+    }
+    return ((st.st_mode >> shift) & want) == want;
+}
+
+int RX77CheckPermissions(const unsigned short *username, const unsigned short *password,
+                         const unsigned short *domain, RX77Permission *perms, int len)
+{
+    char name[256], dir[4096];
+    struct passwd *pw = NULL;
+    int i, ok = 1, known = 1;
+    (void)password; (void)domain;
+    utf16_to_utf8(username, name, sizeof(name));
+    if (name[0] && strcasecmp(name, "SYSTEM") != 0 && !(pw = getpwnam(name)))
+        known = 0;
+    for (i = 0; i < len; i++) {
+        perms[i].result = 0;
+        utf16_to_utf8(perms[i].dir, dir, sizeof(dir));
+        if (known) {
+            if (dir[0] && may(pw, dir, R_OK))
+                perms[i].result |= 1;
+            if (dir[0] && may(pw, dir, W_OK))
+                perms[i].result |= 2;
+        }
+        if ((perms[i].result & perms[i].perm) != perms[i].perm)
+            ok = 0;
+    }
+    return ok;
 }

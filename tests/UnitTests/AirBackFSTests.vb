@@ -3,6 +3,7 @@ Imports System.Net.Sockets
 Imports ReadWriteSettingFiles.ReadWriteSettingFiles
 Imports AirBackFS
 Imports CommunicateAgent
+Imports CommonVB
 
 ''' <summary>
 ''' 008 AirBackFS のトレイ常駐 (frmStartup) を、本物の CommunicateAgent とエージェントの代替品
@@ -23,12 +24,14 @@ Public Class AirBackFSTests
         ''' <summary>INI の PortUiToAgent, PortAgentToUi, PortAgentToAR</summary>
         Public ReadOnly Ports() As Integer = {FreePort(), FreePort(), FreePort()}
         Public ReadOnly Settings As String
+        Public ReadOnly Ini As String
 
-        Public Sub New(ByVal isWithSettings As Boolean, Optional ByVal isStartProgram As Boolean = True)
+        Public Sub New(ByVal isWithSettings As Boolean, Optional ByVal isStartProgram As Boolean = True, Optional ByVal handler As Action(Of Form) = Nothing)
             Dim strName As String = Path.GetFileNameWithoutExtension(Application.ExecutablePath)
             Settings = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI", strName)
             Directory.CreateDirectory(Settings)
             Dim strIni As String = Path.Combine(Settings, strName & ".ini")
+            Ini = strIni
             File.WriteAllText(strIni, "[Folder]" & vbCrLf & "Set=" & Dir.Path & vbCrLf & "[TCP/IP]" & vbCrLf & "HostName=localhost" & vbCrLf &
                               "PortUiToAgent=" & Ports(0) & vbCrLf & "PortAgentToUi=" & Ports(1) & vbCrLf & "PortAgentToAR=" & Ports(2) & vbCrLf)
             If isWithSettings Then WriteSettings()
@@ -40,7 +43,7 @@ Public Class AirBackFSTests
             WaitFor(Function() AgentLines.Count > 0)
 
             ' 期限切れの案内など、起動中に開くモーダル画面は閉じる
-            Driver = New ModalDriver(Sub(f) If f.Modal Then f.Close())
+            Driver = New ModalDriver(If(handler, Sub(f) If f.Modal Then f.Close()))
             If Not isStartProgram Then Exit Sub
             frm = Global.AirBackFS.My.MyProject.Forms.frmStartup
             frm.Show()
@@ -88,6 +91,13 @@ Public Class AirBackFSTests
             Global.AirBackFS.My.MyProject.Forms.frmStartup = Nothing
             _frmHome = Nothing
             If Not Agent.HasExited Then Agent.Kill()
+            ' ウィザードの完了 (ReStartService) が起動し直したエージェントも止める (同じ INI を渡されている)
+            For Each strProc As String In Directory.GetDirectories("/proc")
+                Try
+                    If File.ReadAllText(Path.Combine(strProc, "cmdline")).Contains(Ini) Then Process.GetProcessById(CInt(Path.GetFileName(strProc))).Kill()
+                Catch ex As Exception
+                End Try
+            Next
             Dir.Dispose()
             Directory.Delete(Settings, True)
         End Sub
@@ -164,6 +174,130 @@ Public Class AirBackFSTests
             File.WriteAllText(Path.Combine(t.Settings, "ActiveWindow.txt"), "")
             WaitFor(Function() IsOpen(Of frmHome)() AndAlso Not File.Exists(Path.Combine(t.Settings, "ActiveWindow.txt")))
             Assert.True(File.Exists(Path.Combine(t.Settings, "other.txt")))
+        End Using
+    End Sub
+
+    ''' <summary>ウィザードの「次へ」を押す</summary>
+    Private Shared Sub ClickNext(ByVal wiz As frmFirstTime, Optional ByVal times As Integer = 1)
+        For i As Integer = 1 To times
+            wiz.btnNext.PerformClick()
+            Application.DoEvents()
+        Next
+    End Sub
+
+    ''' <summary>バックアップ先のページで先を選ぶ (ドライブの行・変更ボタンと同じく画面の Tag に入れ、監視タイマーが写すのを待つ)</summary>
+    Private Shared Sub ChooseDestination(ByVal wiz As frmFirstTime, ByVal strPath As String)
+        Dim dtTick As Date = Now.AddMilliseconds(700)
+        WaitFor(Function() Now > dtTick)
+        wiz.Tag = strPath
+        WaitFor(Function() wiz.txtFolder.Text = strPath)
+    End Sub
+
+    ''' <summary>権限チェック画面ではチェックを実行して次へ進む。ほかのモーダル画面は閉じる</summary>
+    Private Shared Sub PassCheck(ByVal f As Form)
+        If TypeOf f Is dlgCheckReadWrite Then
+            Dim dlg As dlgCheckReadWrite = CType(f, dlgCheckReadWrite)
+            dlg.btnCheck.PerformClick()
+            dlg.btnNext.PerformClick()
+        ElseIf f.Modal Then
+            f.Close()
+        End If
+    End Sub
+
+    ''' <summary>完了後の設定フォルダの設定 (009 で読む)</summary>
+    Private Shared Function ReadSettings(ByVal t As Tray, ByRef sepa() As typSeparateSettings) As typSettingMain
+        Dim main As New typSettingMain
+        Assert.True(New ReadWriteSettingFiles.ReadWriteSettingFiles(t.Dir.Path, t.Dir.Path).Read(t.Dir.Path, True, main, sepa))
+        Return main
+    End Function
+
+    <Fact>
+    Public Sub SimpleModeToFinishWritesTheIniTheSettingsOnBothSidesAndTheRestoreKit()
+        Using share As New TestFolder, dst As New TestFolder
+            File.WriteAllText(Path.Combine(share.Path, "smb.conf"), "[global]" & vbLf & "[data]" & vbLf & "path = " & share.Path & vbLf)
+            Environment.SetEnvironmentVariable("SMB_CONF_PATH", Path.Combine(share.Path, "smb.conf"))
+            Try
+                Using t As New Tray(False, True, AddressOf PassCheck)
+                    Dim wiz As frmFirstTime = Application.OpenForms.OfType(Of frmFirstTime).First
+                    ClickNext(wiz, 3)
+                    ChooseDestination(wiz, dst.Path)
+                    ' かんたん設定: 共有 (すべて選択済み) から要約のページへ
+                    ClickNext(wiz)
+                    Assert.Equal("共有<data>", wiz.TreeViewSelect.Nodes(0).Text)
+                    ClickNext(wiz, 2)
+                    WaitFor(Function() Not IsOpen(Of frmFirstTime)())
+                    Assert.Contains("設定を登録しますか？", t.Driver.Messages)
+                    Assert.True(t.frm.ContextMenuStripAirBack.Enabled)
+
+                    Assert.Equal("2", CommonFunc.ReadStringFromIni(t.Ini, "Logging", "Level"))
+                    Assert.Equal("0", CommonFunc.ReadStringFromIni(t.Ini, "Service", "UseAccount"))
+                    Assert.Equal("0", CommonFunc.ReadStringFromIni(t.Ini, "Mail", "Level"))
+                    Assert.Equal(CommonFunc.CalcMD5(""), Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\RI\RX77C-111").GetValue("PW"))
+                    Dim sepa() As typSeparateSettings = Nothing
+                    Dim main As typSettingMain = ReadSettings(t, sepa)
+                    Assert.Equal(dst.Path, main.tSeparateFile(0).BackupToFolder)
+                    Assert.Equal("<data>", sepa(0).tSetting(0).BackupObject)
+                    Assert.Equal(enmActMode.OP, sepa(0).tSetting(0).DoAct)
+                    Dim media As String = Path.Combine(dst.Path, "LB", "$AFS")
+                    Assert.True(File.Exists(Path.Combine(media, "common.cfg")))
+                    Assert.True(File.Exists(Path.Combine(media, sepa(0).FileName)))
+                    Assert.True(File.Exists(Path.Combine(media, "FileBackupRestore", "FileBackupRestore.exe")))
+                    Assert.True(File.Exists(Path.Combine(media, "FileBackupRestore", "SettingRestore.dll")))
+                End Using
+            Finally
+                Environment.SetEnvironmentVariable("SMB_CONF_PATH", Nothing)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DetailedModeRefusesBadPagesThenWritesTheEncryptedPassphraseAndTheGenerations()
+        Using src As New TestFolder, dst As New TestFolder
+            Using t As New Tray(False, True, AddressOf PassCheck)
+                Dim wiz As frmFirstTime = Application.OpenForms.OfType(Of frmFirstTime).First
+                ClickNext(wiz, 2)
+                wiz.rdbMode1.Checked = True
+                ClickNext(wiz)
+                ChooseDestination(wiz, Path.Combine(dst.Path, "none"))
+                ClickNext(wiz)
+                Assert.Contains("バックアップ先が存在しません。", t.Driver.Messages)
+                ChooseDestination(wiz, dst.Path)
+                ClickNext(wiz)
+                ' 参照で選んだフォルダを足すのと同じ
+                wiz.txtFolderPath.Text = src.Path
+                GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(wiz.btnAddFolder, {EventArgs.Empty})
+                Assert.Equal("ローカルディスク<" & src.Path & ">", wiz.TreeViewSelect.Nodes(0).Text)
+                ClickNext(wiz)
+                wiz.rdbCompression2.Checked = True
+                wiz.rdbEncryption2.Checked = True
+                ClickNext(wiz)
+                Assert.Contains("パスワード入力がありません。", t.Driver.Messages)
+                wiz.txtPassphrase.Text = "secret"
+                wiz.txtReEnter.Text = "secreT"
+                ClickNext(wiz)
+                Assert.Contains("パスワード確認用の入力が一致しません。", t.Driver.Messages)
+                wiz.txtReEnter.Text = "secret"
+                ClickNext(wiz)
+                wiz.numUpDwGeneration.Value = 5
+                ClickNext(wiz, 2)
+                ' レポートなし: SMTP のページを飛ばして要約へ
+                wiz.rdbReport3.Checked = True
+                ClickNext(wiz)
+                Assert.Equal("保存する (5世代)", wiz.lblDispL5.Text)
+                ClickNext(wiz)
+                WaitFor(Function() Not IsOpen(Of frmFirstTime)())
+
+                Dim sepa() As typSeparateSettings = Nothing
+                ReadSettings(t, sepa)
+                Dim s As typSetting = sepa(0).tSetting(0)
+                Assert.Equal(src.Path, s.BackupObject)
+                Assert.Equal(5, CInt(s.SaveGeneration))
+                Assert.True(s.IsCompress)
+                Assert.True(s.IsEncryption)
+                Assert.NotEqual("secret", s.PassPhrase)
+                Assert.Equal("secret", CommonFunc.DoDecryptPassphrase(s.PassPhrase))
+                Assert.Equal("0", CommonFunc.ReadStringFromIni(t.Ini, "Mail", "Level"))
+            End Using
         End Using
     End Sub
 
