@@ -200,7 +200,7 @@ Public Class ProgressDialog
         thread.SetApartmentState(System.Threading.ApartmentState.STA)
         thread.Start()
 
-        ' Blocks until the first Activated event, so form exists before any setter calls Invoke.
+        ' Blocks until the first Activated (or Shown) event, so form exists before any setter calls Invoke.
         startEvent.WaitOne()
     End Sub
 
@@ -215,6 +215,7 @@ Public Class ProgressDialog
         AddHandler form.btnCancel.Click, New EventHandler(AddressOf Button1_Click)
         AddHandler form.Closing, New System.ComponentModel.CancelEventHandler(AddressOf form_Closing)
         AddHandler form.Activated, New EventHandler(AddressOf form_Activated)
+        AddHandler form.Shown, New EventHandler(AddressOf form_Activated)
         AddHandler form.Load, New EventHandler(AddressOf form_Load)
 
         form.ProgressBar1.Minimum = _minimum

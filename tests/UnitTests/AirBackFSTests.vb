@@ -212,10 +212,13 @@ Public Class AirBackFSTests
     End Function
 
     <Fact>
-    Public Sub SimpleModeToFinishWritesTheIniTheSettingsOnBothSidesAndTheRestoreKit()
+    Public Sub SimpleModeToFinishReplacesTheOldBackupAndWritesTheIniTheSettingsOnBothSidesAndTheRestoreKit()
         Using share As New TestFolder, dst As New TestFolder
             File.WriteAllText(Path.Combine(share.Path, "smb.conf"), "[global]" & vbLf & "[data]" & vbLf & "path = " & share.Path & vbLf)
             Environment.SetEnvironmentVariable("SMB_CONF_PATH", Path.Combine(share.Path, "smb.conf"))
+            ' 先には以前のバックアップがある: 完了で消える
+            Directory.CreateDirectory(Path.Combine(dst.Path, "LB", "$AFS", "LD"))
+            File.WriteAllText(Path.Combine(dst.Path, "LB", "$AFS", "LD", "old.txt"), "")
             Try
                 Using t As New Tray(False, True, AddressOf PassCheck)
                     Dim wiz As frmFirstTime = Application.OpenForms.OfType(Of frmFirstTime).First
@@ -239,6 +242,7 @@ Public Class AirBackFSTests
                     Assert.Equal("<data>", sepa(0).tSetting(0).BackupObject)
                     Assert.Equal(enmActMode.OP, sepa(0).tSetting(0).DoAct)
                     Dim media As String = Path.Combine(dst.Path, "LB", "$AFS")
+                    Assert.False(Directory.Exists(Path.Combine(media, "LD")))
                     Assert.True(File.Exists(Path.Combine(media, "common.cfg")))
                     Assert.True(File.Exists(Path.Combine(media, sepa(0).FileName)))
                     Assert.True(File.Exists(Path.Combine(media, "FileBackupRestore", "FileBackupRestore.exe")))
