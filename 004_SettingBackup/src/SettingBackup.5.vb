@@ -354,9 +354,9 @@ nextSetting:
 
                 With trvTmp
                     .Nodes.Add("ローカルディスク<" & drive_Path & ">")
-                    ' The node path gets a trailing backslash, for example "C:\", but the setting
-                    ' is looked up by the bare key, for example "C:".
-                    .Nodes(.Nodes.Count - 1).Tag = ReplaceNodeTag(.Nodes(.Nodes.Count - 1), drive_Path & "\", GetSettingIndex(drive_Path, ""), "")
+                    ' The node path gets a trailing backslash, for example "C:\" (a root that has
+                    ' one already, such as "/", keeps it), but the setting is looked up by the bare key, for example "C:".
+                    .Nodes(.Nodes.Count - 1).Tag = ReplaceNodeTag(.Nodes(.Nodes.Count - 1), CommonVB.CommonFunc.AddFolderSlash(drive_Path), GetSettingIndex(drive_Path, ""), "")
                     DispNodeUnderTwoHierarchy(.Nodes(.Nodes.Count - 1), "")
                 End With
             Next

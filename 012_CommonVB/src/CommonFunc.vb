@@ -186,8 +186,11 @@ Public Module CommonFunc
     Public Declare Sub EzCrypt Lib "AirBackCommons.dll" (ByVal input As String, ByRef output As Byte)
     ''' <summary>パスフレーズから暗号鍵を作る。key には 16 バイトを書き込む</summary>
     Public Declare Sub GetCryptKey Lib "AirBackCommons.dll" (ByVal eType As enmRX77KeyType, ByVal pass As String, ByRef key As Byte)
-    ''' <summary>バックアップ元の種類ごとのバックアップ先での基準フォルダを target に返す</summary>
-    Public Declare Unicode Function RX77GetTargetBase Lib "AirBackCommons.dll" (ByVal eType As enmRX77SourceType, ByVal folder As String, ByVal target As StringBuilder) As Boolean
+    ''' <summary>バックアップ元の種類ごとのバックアップ先での基準フォルダを target に返す (Declare の String は Mono では ANSI で渡るため DllImport)</summary>
+    <Runtime.InteropServices.DllImport("AirBackCommons.dll", CharSet:=Runtime.InteropServices.CharSet.Unicode)>
+    Public Function RX77GetTargetBase(ByVal eType As enmRX77SourceType, ByVal folder As String, ByVal target As StringBuilder) As Boolean
+    End Function
+
     ''' <summary>バックアップしたファイル一つを戻す (rx77Flags: bit0 暗号化、bit1 圧縮)</summary>
     Public Declare Unicode Function RX77Restore Lib "AirBackCommons.dll" (ByVal src As String, ByVal dst As String, ByVal progress As Integer, ByVal lpData As Integer,
                                                         ByVal pbCancel As Integer, ByVal copyFlags As Integer, ByVal rx77Flags As Integer, ByVal key() As Byte) As Boolean
@@ -307,11 +310,14 @@ Public Module CommonFunc
     End Function
 
     ''' <summary>
-    ''' 共有のパス (\\コンピュータ\共有名\…) の共有名のフォルダを返す。共有でなければ ""
+    ''' 共有のパス (\\コンピュータ\共有名\…) の共有名のフォルダを返す。共有のパスでなければそのパス (このコンピュータのフォルダ)、
+    ''' 共有が見つからなければ ""
     ''' </summary>
     Public Function CallAPI_NetShareGetInfo(ByVal path As String) As String
         Dim parts() As String = path.TrimStart("\"c).Split("\"c)
-        If Not path.StartsWith("\\") OrElse parts.Length < 2 Then Return ""
+        If Not path.StartsWith("\\") Then Return path
+        If parts.Length < 2 Then Return ""
+
         Dim local As String = ""
         If GetSharedResources(True).TryGetValue(parts(1), local) Then Return local
         Return ""

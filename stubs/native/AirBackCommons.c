@@ -10,6 +10,7 @@
  * one-day password come from the maker's key scheme, which is not here: no ID, no password.
  * RX77CheckPermissions checks the folders for real: as this process for the local system account
  * (SYSTEM or none), else by the folder's owner, group and mode bits for that local account.
+ * RX77GetTargetBase names the folder of a destination that holds one source kind's backups.
  * Mapped in by stubs/native/dllmap.config.
  */
 #include <stdio.h>
@@ -204,4 +205,30 @@ int RX77CheckPermissions(const unsigned short *username, const unsigned short *p
             ok = 0;
     }
     return ok;
+}
+
+/* where the backups of one source kind (0 LD local, 1 NP network, 2 SP other PC, 3 SF secret folder)
+   lie on a destination: <folder>\LB\$AFS\<kind>, the folder under the destination's LB that the
+   settings go to (target: the caller's buffer of 512 characters) */
+int RX77GetTargetBase(int type, const unsigned short *folder, unsigned short *target)
+{
+    static const char *kinds[] = {"LD", "NP", "SP", "SF"};
+    const char *tail;
+    size_t n = 0;
+    if (type < 0 || type > 3 || folder == NULL)
+        return 0;
+    while (folder[n] && n < 496) {
+        target[n] = folder[n];
+        n++;
+    }
+    if (folder[n])
+        return 0;
+    if (n > 0 && target[n - 1] != '\\' && target[n - 1] != '/')
+        target[n++] = '\\';
+    for (tail = "LB\\$AFS\\"; *tail; tail++)
+        target[n++] = (unsigned short)*tail;
+    target[n++] = kinds[type][0];
+    target[n++] = kinds[type][1];
+    target[n] = 0;
+    return 1;
 }

@@ -305,4 +305,161 @@ Public Class AirBackFSTests
         End Using
     End Sub
 
+    ''' <summary>ホーム画面 (起動で開いたもの) のバックアップ設定を開き、選ばれたタブの SettingBackup を返す</summary>
+    Private Shared Function OpenBackupPanel(ByRef home As frmHome) As SettingBackup.SettingBackup
+        home = Application.OpenForms.OfType(Of frmHome).First
+        home.btnBackup.PerformClick()
+        Return BackupTab(home)
+    End Function
+
+    ''' <summary>選ばれたタブの SettingBackup (ツリーを開き終えて、先頭のノードが選ばれたところ)</summary>
+    Private Shared Function BackupTab(ByVal home As frmHome) As SettingBackup.SettingBackup
+        Dim sb As SettingBackup.SettingBackup = home.TabBackup.SelectedTab.Controls.OfType(Of SettingBackup.SettingBackup).First
+        WaitFor(Function() sb.TreeViewBackup.SelectedNode IsNot Nothing)
+        Return sb
+    End Function
+
+    ''' <summary>バックアップ元のツリーで、ローカルディスクの根からフォルダのノードを開いて選ぶ</summary>
+    Private Shared Sub SelectFolder(ByVal sb As SettingBackup.SettingBackup, ByVal strPath As String)
+        Dim node As TreeNode = sb.TreeViewBackup.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "ローカルディスク</>")
+        For Each strName As String In strPath.Split("/"c).Where(Function(s) s <> "")
+            node.Expand()
+            node = node.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = strName)
+        Next
+        sb.TreeViewBackup.SelectedNode = node
+
+    End Sub
+
+    <Fact>
+    Public Sub BackupPanelAddsASourceAndConfirmWritesItOnBothSidesAndSendsWrf()
+        Using src As New TestFolder
+            Using t As New Tray(True, True, AddressOf PassCheck)
+                Dim home As frmHome = Nothing
+                Dim sb As SettingBackup.SettingBackup = OpenBackupPanel(home)
+                SelectFolder(sb, src.Path)
+                sb.cmbBackupMethod.SelectedIndex = 0
+                home.btnCommit.PerformClick()
+                Assert.Contains("この設定でバックアップします。よろしいですか？", t.Driver.Messages)
+                WaitFor(Function() t.AgentLines.Any(Function(l) l.StartsWith("受信: WRF")))
+
+                Dim sepa() As typSeparateSettings = Nothing
+                ReadSettings(t, sepa)
+                Assert.Contains(sepa(0).tSetting, Function(s) s.BackupObject = src.Path AndAlso s.DoAct = enmActMode.OP)
+                Assert.Contains(sepa(0).tSetting, Function(s) s.BackupObject = t.Dir.Path)
+                ' バックアップ先の管理フォルダの設定にも入る
+                Dim media As String = Path.Combine(t.Dir.Path, "dst", "LB", "$AFS")
+                Dim main As New typSettingMain
+                Assert.True(New ReadWriteSettingFiles.ReadWriteSettingFiles(media, media).Read(media, True, main, sepa))
+                Assert.Contains(sepa(0).tSetting, Function(s) s.BackupObject = src.Path)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BackupPanelDeletesADestinationAndConfirmMarksItsSettingsForDeletion()
+        Using t As New Tray(True, True, AddressOf PassCheck)
+            Dim home As frmHome = Nothing
+            OpenBackupPanel(home)
+            home.btnDelSet.PerformClick()
+            Assert.Equal(0, home.TabBackup.TabCount)
+            home.btnCommit.PerformClick()
+            WaitFor(Function() t.AgentLines.Any(Function(l) l.StartsWith("受信: WRF")))
+
+            ' 削除したタブの設定は、すべての行を削除 (エージェントが片付ける) として書く
+            Dim sepa() As typSeparateSettings = Nothing
+            ReadSettings(t, sepa)
+            Assert.Equal("1234abcd_20260101000000.cfg", sepa.Single.FileName)
+            Assert.All(sepa(0).tSetting, Sub(s) Assert.Equal(enmActMode.DEL, s.DoAct))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BackupPanelSavesTheEncryptionPassphraseAndShowsItOnlyForTheRightSecurityPassword()
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\RI\RX77C-111").SetValue("PW", CommonFunc.CalcMD5("sec"))
+        Dim strShown As String = Nothing
+        Dim handler As Action(Of Form) =
+            Sub(f)
+                If TypeOf f Is SettingBackup.dlgInputPassPhrase Then
+                    Dim dlg As SettingBackup.dlgInputPassPhrase = CType(f, SettingBackup.dlgInputPassPhrase)
+                    dlg.txtPassphrese1.Text = "pp"
+                    dlg.txtPassphrese2.Text = "pp"
+                    dlg.OK_Button.PerformClick()
+                ElseIf TypeOf f Is SettingBackup.dlgCheckPassphrase Then
+                    Dim dlg As SettingBackup.dlgCheckPassphrase = CType(f, SettingBackup.dlgCheckPassphrase)
+                    dlg.txtSystem.Text = "wrong"
+                    dlg.btnCheck.PerformClick()
+                    strShown = dlg.txtPassphrase.Text
+                    dlg.txtSystem.Text = "sec"
+                    dlg.btnCheck.PerformClick()
+                    strShown &= "|" & dlg.txtPassphrase.Text
+                    dlg.btnOk.PerformClick()
+                Else
+                    PassCheck(f)
+                End If
+            End Sub
+        Using t As New Tray(True, True, handler)
+            ' 暗号化しないで取ったバックアップ
+            Dim strOld As String = Path.Combine(t.Dir.Path, "dst", "LB", "$AFS", "LD", "00", "a.txt")
+            Directory.CreateDirectory(Path.GetDirectoryName(strOld))
+            File.WriteAllText(strOld, "")
+            Dim home As frmHome = Nothing
+            Dim sb As SettingBackup.SettingBackup = OpenBackupPanel(home)
+            SelectFolder(sb, t.Dir.Path)
+            sb.rdbEncryption2.Checked = True
+
+            sb.btnPassword.PerformClick()
+            Assert.Equal("設定有", sb.lblPasswd.Text)
+
+            home.btnCommit.PerformClick()
+            Assert.Contains("圧縮/暗号化の設定変更があります。" & vbNewLine & "今までのバックアップデータが削除されます。", t.Driver.Messages)
+            WaitFor(Function() t.AgentLines.Any(Function(l) l.StartsWith("受信: WRF")))
+            Assert.False(Directory.Exists(Path.Combine(t.Dir.Path, "dst", "LB", "$AFS", "LD")))
+
+            Dim sepa() As typSeparateSettings = Nothing
+            ReadSettings(t, sepa)
+            Assert.True(sepa(0).tSetting(0).IsEncryption)
+            Assert.Equal("pp", CommonFunc.DoDecryptPassphrase(sepa(0).tSetting(0).PassPhrase))
+
+            ' 保存済みのパスフレーズは、セキュリティパスワードが合うときだけ見せる
+            sb = BackupTab(home)
+
+            SelectFolder(sb, t.Dir.Path)
+            sb.btnPassword.PerformClick()
+            Assert.Contains("セキュリティパスワードが一致しません。", t.Driver.Messages)
+            Assert.Equal("|pp", strShown)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BackupPanelRefusesAScheduleBackupWithoutTimesThenSavesTheScheduleSetInFrmSchedule()
+        Dim handler As Action(Of Form) =
+            Sub(f)
+                If TypeOf f Is SettingBackup.frmSchedule Then
+                    Dim frm As SettingBackup.frmSchedule = CType(f, SettingBackup.frmSchedule)
+                    ' 月曜 (列 2) の 7 時 15 分
+                    frm.DataGridViewWeek.Item(2, 7).Value = "15"
+                    frm.btnCommit.PerformClick()
+                Else
+                    PassCheck(f)
+                End If
+            End Sub
+        Using t As New Tray(True, True, handler)
+            Dim home As frmHome = Nothing
+            Dim sb As SettingBackup.SettingBackup = OpenBackupPanel(home)
+            SelectFolder(sb, t.Dir.Path)
+            sb.cmbBackupMethod.SelectedIndex = 1
+            home.btnCommit.PerformClick()
+            Assert.Contains("スケジュール設定を行ってください。", t.Driver.Messages)
+            sb.btnSchedule.PerformClick()
+            Assert.Equal("設定有", sb.lblSchdule.Text)
+            home.btnCommit.PerformClick()
+            WaitFor(Function() t.AgentLines.Any(Function(l) l.StartsWith("受信: WRF")))
+            Dim sepa() As typSeparateSettings = Nothing
+            ReadSettings(t, sepa)
+            Assert.Equal({"07:15"}, sepa(0).tSetting(0).DayOfWeek(1))
+        End Using
+    End Sub
+
+
+
 End Class

@@ -14,6 +14,8 @@ Public Class ModalDriver
     ''' 開いた画面は最後に破棄する (Mono では破棄されずに残った画面のファイナライザーが、破棄済みの親を再レイアウトして落ちる)
     ''' </summary>
     Private ReadOnly _seen As New List(Of Form)
+    Private ReadOnly _busy As New List(Of Form)
+
 
     Public Sub New(Optional ByVal handler As Action(Of Form) = Nothing)
         _handler = handler
@@ -27,10 +29,18 @@ Public Class ModalDriver
             If f.GetType.Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = DialogResult.OK
-            ElseIf _handler IsNot Nothing Then
-                ' 画面を開く操作は Tick の外で行う（Tick の中で開いたモーダルの間はタイマーが止まる）
+            ElseIf _handler IsNot Nothing AndAlso Not _busy.Contains(f) Then
+                ' 画面を開く操作は Tick の外で行う（Tick の中で開いたモーダルの間はタイマーが止まる）。
+                ' handler がメッセージを出している間は、同じ画面の handler をもう一度呼ばない
                 Dim target As Form = f
-                f.BeginInvoke(New MethodInvoker(Sub() _handler(target)))
+                _busy.Add(f)
+                f.BeginInvoke(New MethodInvoker(Sub()
+                                                    Try
+                                                        _handler(target)
+                                                    Finally
+                                                        _busy.Remove(target)
+                                                    End Try
+                                                End Sub))
             End If
         Next
     End Sub
