@@ -4,3 +4,5 @@ export windir="${windir:-$HOME/.winroot/Windows}"
 export SystemRoot="${SystemRoot:-$windir}"
 export SystemDrive="${SystemDrive:-/}"
 export ProgramData="${ProgramData:-/usr/share}"
+# bin/ の代替品のプログラム (cmd.exe) をプログラムが名前で起動できるよう、PATH に入れる
+export PATH="$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)/bin:$PATH"

@@ -90,7 +90,7 @@ Partial Public Class frmHome
             txtNewPasswordR.Text = ""
 
             Dim sPass As String = ""
-            Dim regKey As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("Software\ExampleVendor\RX77C-111", False)
+            Dim regKey As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("Software\RI\RX77C-111", False)
             If regKey IsNot Nothing Then
                 sPass = CType(regKey.GetValue("PW", ""), String)
                 regKey.Close()
@@ -98,7 +98,7 @@ Partial Public Class frmHome
 
             ' The INI file sits under the common application data folder, in a subfolder named
             ' after the executable, and has the executable's name with ".ini".
-            Dim sDirTmp As String = System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData), "ExampleVendor\" & System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
+            Dim sDirTmp As String = System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData), "RI\" & System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
             Dim sIniFileNamepath As String = System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".ini"
             sIniFileNamepath = System.IO.Path.Combine(sDirTmp, sIniFileNamepath)
 
@@ -142,7 +142,7 @@ Partial Public Class frmHome
 
         Try
 
-            Dim sDirTmp As String = System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData), "ExampleVendor\" & System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
+            Dim sDirTmp As String = System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData), "RI\" & System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
             Dim sIniFileNamepath As String = System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".ini"
             sIniFileNamepath = System.IO.Path.Combine(sDirTmp, sIniFileNamepath)
 

@@ -194,8 +194,11 @@ Public Module CommonFunc
     ''' <summary>バックアップしたファイル一つを戻す (rx77Flags: bit0 暗号化、bit1 圧縮)</summary>
     Public Declare Unicode Function RX77Restore Lib "AirBackCommons.dll" (ByVal src As String, ByVal dst As String, ByVal progress As Integer, ByVal lpData As Integer,
                                                         ByVal pbCancel As Integer, ByVal copyFlags As Integer, ByVal rx77Flags As Integer, ByVal key() As Byte) As Boolean
-    Public Declare Unicode Function SHGetFileInfoW Lib "shell32.dll" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO,
+    <Runtime.InteropServices.DllImport("shell32.dll", CharSet:=Runtime.InteropServices.CharSet.Unicode)>
+    Public Function SHGetFileInfoW(ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO,
                                                         ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
+    End Function
+
 
     Private Declare Function LogonUser Lib "advapi32.dll" Alias "LogonUserA" (ByVal lpszUsername As String, ByVal lpszDomain As String, ByVal lpszPassword As String,
                                                         ByVal dwLogonType As Integer, ByVal dwLogonProvider As Integer, ByRef phToken As IntPtr) As Boolean
