@@ -185,12 +185,12 @@ Public Class AirBackFSTests
         Next
     End Sub
 
-    ''' <summary>バックアップ先のページで先を選ぶ (ドライブの行・変更ボタンと同じく画面の Tag に入れ、監視タイマーが写すのを待つ)</summary>
-    Private Shared Sub ChooseDestination(ByVal wiz As frmFirstTime, ByVal strPath As String)
+    ''' <summary>バックアップ先を選ぶ画面で先を選ぶ (ドライブの行・変更ボタンと同じく画面の Tag に入れ、監視タイマーがフォルダ欄へ写すのを待つ)</summary>
+    Private Shared Sub ChooseDestination(ByVal frm As Form, ByVal txtFolder As TextBox, ByVal strPath As String)
         Dim dtTick As Date = Now.AddMilliseconds(700)
         WaitFor(Function() Now > dtTick)
-        wiz.Tag = strPath
-        WaitFor(Function() wiz.txtFolder.Text = strPath)
+        frm.Tag = strPath
+        WaitFor(Function() txtFolder.Text = strPath)
     End Sub
 
     ''' <summary>権限チェック画面ではチェックを実行して次へ進む。ほかのモーダル画面は閉じる</summary>
@@ -223,7 +223,7 @@ Public Class AirBackFSTests
                 Using t As New Tray(False, True, AddressOf PassCheck)
                     Dim wiz As frmFirstTime = Application.OpenForms.OfType(Of frmFirstTime).First
                     ClickNext(wiz, 3)
-                    ChooseDestination(wiz, dst.Path)
+                    ChooseDestination(wiz, wiz.txtFolder, dst.Path)
                     ' かんたん設定: 共有 (すべて選択済み) から要約のページへ
                     ClickNext(wiz)
                     Assert.Equal("共有<data>", wiz.TreeViewSelect.Nodes(0).Text)
@@ -262,10 +262,10 @@ Public Class AirBackFSTests
                 ClickNext(wiz, 2)
                 wiz.rdbMode1.Checked = True
                 ClickNext(wiz)
-                ChooseDestination(wiz, Path.Combine(dst.Path, "none"))
+                ChooseDestination(wiz, wiz.txtFolder, Path.Combine(dst.Path, "none"))
                 ClickNext(wiz)
                 Assert.Contains("バックアップ先が存在しません。", t.Driver.Messages)
-                ChooseDestination(wiz, dst.Path)
+                ChooseDestination(wiz, wiz.txtFolder, dst.Path)
                 ClickNext(wiz)
                 ' 参照で選んだフォルダを足すのと同じ
                 wiz.txtFolderPath.Text = src.Path
@@ -356,7 +356,43 @@ Public Class AirBackFSTests
     End Sub
 
     <Fact>
+    Public Sub BackupPanelAddsADestinationChosenInDlgSelectNewDriveWithItsOwnSettingsFile()
+        Using dst2 As New TestFolder, src As New TestFolder
+            Dim handler As Action(Of Form) =
+                Sub(f)
+                    If TypeOf f Is dlgSelectNewDrive Then
+                        ChooseDestination(f, CType(f, dlgSelectNewDrive).txtFolder, dst2.Path)
+                        CType(f, dlgSelectNewDrive).btnOK.PerformClick()
+
+                    Else
+                        PassCheck(f)
+                    End If
+                End Sub
+            Using t As New Tray(True, True, handler)
+                Dim home As frmHome = Nothing
+                OpenBackupPanel(home)
+                home.btnAddSet.PerformClick()
+                Assert.Equal(2, home.TabBackup.TabCount)
+                Assert.Equal(dst2.Path, home.TabBackup.SelectedTab.Text)
+                Dim sb As SettingBackup.SettingBackup = BackupTab(home)
+                SelectFolder(sb, src.Path)
+                sb.cmbBackupMethod.SelectedIndex = 0
+                home.btnCommit.PerformClick()
+                WaitFor(Function() t.AgentLines.Any(Function(l) l.StartsWith("受信: WRF")))
+
+                Dim sepa() As typSeparateSettings = Nothing
+                Dim main As typSettingMain = ReadSettings(t, sepa)
+                Assert.Equal({Path.Combine(t.Dir.Path, "dst"), dst2.Path}, main.tSeparateFile.Select(Function(f) f.BackupToFolder))
+                Assert.Matches("^[0-9A-F]{8}_[0-9]{14}\.cfg$", main.tSeparateFile(1).FileName)
+                Assert.Equal(src.Path, sepa(1).tSetting.Single.BackupObject)
+                Assert.True(File.Exists(Path.Combine(dst2.Path, "LB", "$AFS", main.tSeparateFile(1).FileName)))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BackupPanelDeletesADestinationAndConfirmMarksItsSettingsForDeletion()
+
         Using t As New Tray(True, True, AddressOf PassCheck)
             Dim home As frmHome = Nothing
             OpenBackupPanel(home)
