@@ -363,7 +363,6 @@ Public Class AirBackFSTests
                     If TypeOf f Is dlgSelectNewDrive Then
                         ChooseDestination(f, CType(f, dlgSelectNewDrive).txtFolder, dst2.Path)
                         CType(f, dlgSelectNewDrive).btnOK.PerformClick()
-
                     Else
                         PassCheck(f)
                     End If
