@@ -190,7 +190,6 @@ Public Module CommonFunc
     <Runtime.InteropServices.DllImport("AirBackCommons.dll", CharSet:=Runtime.InteropServices.CharSet.Unicode)>
     Public Function RX77GetTargetBase(ByVal eType As enmRX77SourceType, ByVal folder As String, ByVal target As StringBuilder) As Boolean
     End Function
-
     ''' <summary>バックアップしたファイル一つを戻す (rx77Flags: bit0 暗号化、bit1 圧縮)</summary>
     Public Declare Unicode Function RX77Restore Lib "AirBackCommons.dll" (ByVal src As String, ByVal dst As String, ByVal progress As Integer, ByVal lpData As Integer,
                                                         ByVal pbCancel As Integer, ByVal copyFlags As Integer, ByVal rx77Flags As Integer, ByVal key() As Byte) As Boolean
@@ -198,7 +197,6 @@ Public Module CommonFunc
     Public Function SHGetFileInfoW(ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO,
                                                         ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
     End Function
-
 
     Private Declare Function LogonUser Lib "advapi32.dll" Alias "LogonUserA" (ByVal lpszUsername As String, ByVal lpszDomain As String, ByVal lpszPassword As String,
                                                         ByVal dwLogonType As Integer, ByVal dwLogonProvider As Integer, ByRef phToken As IntPtr) As Boolean
@@ -320,7 +318,6 @@ Public Module CommonFunc
         Dim parts() As String = path.TrimStart("\"c).Split("\"c)
         If Not path.StartsWith("\\") Then Return path
         If parts.Length < 2 Then Return ""
-
         Dim local As String = ""
         If GetSharedResources(True).TryGetValue(parts(1), local) Then Return local
         Return ""

@@ -6,8 +6,9 @@ Imports System.IO
 Public Module Cmd
     Function Main(ByVal args() As String) As Integer
         Dim lstArgs As New List(Of String)(args)
-        If lstArgs.Count < 2 OrElse lstArgs(0).ToUpper <> "/C" OrElse lstArgs(1).ToLower <> "assoc" Then
-            Console.Error.WriteLine("usage: cmd /C assoc [> file]")
+        Dim idx As Integer = lstArgs.IndexOf(">")
+        If lstArgs.Count < 4 OrElse lstArgs(0).ToUpper <> "/C" OrElse lstArgs(1).ToLower <> "assoc" OrElse idx <> 2 Then
+            Console.Error.WriteLine("usage: cmd /C assoc > file")
             Return 1
         End If
         Dim lstLines As New List(Of String)
@@ -21,14 +22,7 @@ Public Module Cmd
                 Next
             Next
         End If
-        Dim idx As Integer = lstArgs.IndexOf(">")
-        If idx >= 0 AndAlso idx + 1 < lstArgs.Count Then
-            File.WriteAllLines(lstArgs(idx + 1), lstLines)
-        Else
-            For Each strLine As String In lstLines
-                Console.WriteLine(strLine)
-            Next
-        End If
+        File.WriteAllLines(lstArgs(3), lstLines)
         Return 0
     End Function
 End Module
