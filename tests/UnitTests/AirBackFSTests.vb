@@ -495,6 +495,158 @@ Public Class AirBackFSTests
         End Using
     End Sub
 
+    Private Shared Function OpenHome() As frmHome
+        Return Application.OpenForms.OfType(Of frmHome).First(Function(f) f.Visible)
+    End Function
 
+    <Fact>
+    Public Sub OptionPanelsWriteTheIniAndTheNextHomeWindowReadsTheMailSettingsBack()
+        Using t As New Tray(True)
+            Dim home As frmHome = OpenHome()
+            home.btnOption.PerformClick()
+            home.TrackBarLv.Value = 3
+            home.btnPanel5OK.PerformClick()
+            Assert.Equal("3", CommonFunc.ReadStringFromIni(t.Ini, "Logging", "Level"))
+            WaitFor(Function() t.AgentLines.Any(Function(l) l.StartsWith("受信: WRF")))
+
+            home.btnSetCommon3.PerformClick()
+            home.txtServerName.Text = "mail.example"
+            home.txtServerPort.Text = "587"
+            home.txtAddrSend.Text = "from@example.com"
+            home.txtAddrRecv1.Text = "to@example.com"
+            home.rdbReport2.Checked = True
+            home.cmbSendHH.Text = "07"
+            home.cmbSendMM.Text = "30"
+            home.btnPanel7OK.PerformClick()
+            home.btnClose.PerformClick()
+            Assert.False(IsOpen(Of frmHome)())
+
+            ' トレイの「開く」で開き直した画面は、INI から読む
+            t.frm.ToolStripMenuItemOpen.PerformClick()
+            home = OpenHome()
+            home.btnOption.PerformClick()
+            Assert.Equal(3, home.TrackBarLv.Value)
+            home.btnSetCommon3.PerformClick()
+            Assert.Equal({"mail.example", "587", "from@example.com", "to@example.com", "07", "30"},
+                         {home.txtServerName.Text, home.txtServerPort.Text, home.txtAddrSend.Text, home.txtAddrRecv1.Text, home.cmbSendHH.Text, home.cmbSendMM.Text})
+            Assert.True(home.rdbReport2.Checked)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SecurityPasswordIsSetThenRefusedWhenTheCurrentOneIsWrongAndANamedAgentAccountNeedsTheLoginTest()
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\RI\RX77C-111").DeleteValue("PW", False)
+        Dim strPW As Func(Of Object) = Function() Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\RI\RX77C-111").GetValue("PW")
+        Using t As New Tray(True)
+            Dim home As frmHome = OpenHome()
+            home.btnOption.PerformClick()
+            home.btnSetCommon2.PerformClick()
+            ' 未設定なら今のパスワードは空
+            home.txtNewPassword.Text = "abc"
+            home.txtNewPasswordR.Text = "abd"
+            home.btnPanel61OK.PerformClick()
+            Assert.Contains("新しいパスワードと確認用パスワードが一致しません。", t.Driver.Messages)
+            home.txtNewPasswordR.Text = "abc"
+            home.btnPanel61OK.PerformClick()
+            Assert.Equal(CommonFunc.CalcMD5("abc"), strPW())
+
+            home.txtOldPassword.Text = "abd"
+            home.txtNewPassword.Text = "x"
+            home.txtNewPasswordR.Text = "x"
+            home.btnPanel61OK.PerformClick()
+            Assert.Contains("セキュリティパスワードが一致しません。", t.Driver.Messages)
+            Assert.Equal(CommonFunc.CalcMD5("abc"), strPW())
+
+            home.rdbUseAccount2.Checked = True
+            home.txtAccountName.Text = "nobody"
+            home.btnPanel62OK.PerformClick()
+            Assert.Contains("ログインテストを行ってください。", t.Driver.Messages)
+            Assert.Equal("", CommonFunc.ReadStringFromIni(t.Ini, "Service", "UseAccount"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TrayLogItemOpensTheStatusWhoseViewerListsThatDaysRestoreLogNewestFirst()
+        Using t As New Tray(True)
+            Dim sepa() As typSeparateSettings = Nothing
+            ReadSettings(t, sepa)
+            Dim strKey As String = sepa(0).tSetting(0).keyLog
+            Dim strDst As String = Path.Combine(t.Dir.Path, "dst")
+            ' リストアが書くもの: 010 のリストアログと、その日のステータス (先の節に「成功,失敗」)
+            Dim strLog As String = Path.Combine(t.Dir.Path, "log")
+            Dim al As New AccessLog.AccessLog(strLog)
+            For Each strName As String In {"a", "b", "c"}
+                al.WriteLog(AccessLog.AccessLog.enmLogKind.RESTORE, Now, If(strName = "b", AccessLog.AccessLog.enmMessageLevel.ERR, AccessLog.AccessLog.enmMessageLevel.INFORMATION),
+                            "RestoreOrDelete", "GoRestore", If(strName = "b", 5, 0), 0, 0, strDst, "/src/" & strName, "/rst/" & strName, "1", strKey)
+            Next
+            CommonFunc.WriteToIni(Path.Combine(strLog, "rt_" & Now.ToString("yyyyMMdd") & ".status"), strDst, strKey, "2,1")
+
+            t.frm.ToolStripMenuItemLog.PerformClick()
+            Assert.Contains("ログ画面へ切り替えます。", t.Driver.Messages)
+            Dim home As frmHome = OpenHome()
+            home.btnLogKind2.PerformClick()
+            Dim dgv As DataGridView = home.TabControlLogRt.TabPages(0).Controls.OfType(Of UserStatusMonitor).Single.dgvStatusBackup
+            Assert.Equal({"2", "1"}, {dgv.Item(2, 0).Value, dgv.Item(3, 0).Value})
+            ' 行の「見る」
+            GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, {New DataGridViewCellEventArgs(4, 0)})
+            Dim frm As frmDispLog = Application.OpenForms.OfType(Of frmDispLog).Single
+            ' 概要は成功した行だけ
+            WaitFor(Function() frm.ListViewLog.Items.Count = 2)
+            Assert.Equal({"/src/c", "/src/a"}, frm.ListViewLog.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
+            frm.chkBoxDetail.Checked = True
+            WaitFor(Function() frm.ListViewLog.Items.Count = 3)
+            Assert.Equal("/src/b", frm.ListViewLog.Items(1).SubItems(2).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MailTestSendRefusesAnAddressTheCodeRefusesAndSendsToAGoodOneThroughTheMailer()
+        ' この機械の SMTP サーバ: 受けた行を記録して、どの命令にも成功と答える
+        Dim smtp As New TcpListener(IPAddress.Loopback, 0)
+        smtp.Start()
+        Dim lines As New Concurrent.ConcurrentQueue(Of String)
+        Dim th As New Threading.Thread(
+            Sub()
+                Using c As TcpClient = smtp.AcceptTcpClient()
+                    Dim r As New StreamReader(c.GetStream())
+                    Dim w As New StreamWriter(c.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+                    Dim isData As Boolean = False
+                    w.WriteLine("220 test")
+                    Do
+                        Dim strLine As String = r.ReadLine()
+                        If strLine Is Nothing Then Exit Do
+                        lines.Enqueue(strLine)
+                        If isData Then
+                            isData = strLine <> "."
+                            If Not isData Then w.WriteLine("250 ok")
+                        Else
+                            isData = strLine = "DATA"
+                            w.WriteLine(If(isData, "354 go", If(strLine = "QUIT", "221 bye", "250 ok")))
+                        End If
+                    Loop
+                End Using
+            End Sub)
+        th.IsBackground = True
+        th.Start()
+        Using t As New Tray(True)
+            Dim home As frmHome = OpenHome()
+            home.btnOption.PerformClick()
+            home.btnSetCommon3.PerformClick()
+            home.txtServerName.Text = "localhost"
+            home.txtServerPort.Text = CType(smtp.LocalEndpoint, IPEndPoint).Port.ToString
+            home.txtAddrSend.Text = "from@example.com"
+            home.txtAddrRecv1.Text = "to@example"
+            home.btnSendTest1.PerformClick()
+            Assert.Contains("宛先メールアドレスを正しく入力ください。", t.Driver.Messages)
+            Assert.Empty(lines)
+
+            home.txtAddrRecv1.Text = "to@example.com"
+            home.btnSendTest1.PerformClick()
+            Assert.Contains("RCPT TO:<to@example.com>", lines)
+            ' 送れたテストのボタンは緑になる
+            WaitFor(Function() home.btnSendTest1.BackColor = Drawing.Color.LightGreen)
+        End Using
+        smtp.Stop()
+    End Sub
 
 End Class
