@@ -307,7 +307,7 @@ Public Class AirBackFSTests
 
     ''' <summary>ホーム画面 (起動で開いたもの) のバックアップ設定を開き、選ばれたタブの SettingBackup を返す</summary>
     Private Shared Function OpenBackupPanel(ByRef home As frmHome) As SettingBackup.SettingBackup
-        home = Application.OpenForms.OfType(Of frmHome).First
+        home = OpenHome()
         home.btnBackup.PerformClick()
         Return BackupTab(home)
     End Function
