@@ -544,7 +544,8 @@ Public Class RestoreOrDelete
                         If _tSeparateSettings.tSetting(i).kindSfs > 0 Then
                             logKey = "SF"
                         Else
-                            Dim di As New IO.DriveInfo(_tSeparateSettings.tSetting(i).BackupObject)
+                            ' ドライブはルートで引く (Mono の DriveInfo はドライブ文字付きのフォルダのパスを受け付けない)
+                            Dim di As New IO.DriveInfo(IO.Directory.GetDirectoryRoot(_tSeparateSettings.tSetting(i).BackupObject))
                             If di.DriveType = IO.DriveType.Network Then
                                 logKey = "NP"
                             End If

@@ -18,6 +18,9 @@ Partial Public Class SettingRestore
     Private _RstReady As Boolean = False
     ''' <summary>エージェントを待つ時間(秒)</summary>
     Private Const RST_WAIT As Integer = 60
+    ''' <summary>旧来の初期化で渡されたこの PC の設定 (新しい初期化では Nothing)</summary>
+    Private _SettingMainOld As clsSettingMain = Nothing
+    Private _SeparateSettingsOld As clsSeparateSettings = Nothing
 
     ''' <summary>
     '''     初期起動時 (009 の設定。バックアップ先ひとつ分)
@@ -32,7 +35,16 @@ Partial Public Class SettingRestore
                     ByVal AccessLog As AccessLog.AccessLog,
                     ByVal LicenceKey() As String,
                     ByVal onedayPassword As String)
-        Dim main As New clsSettingMain
+        ToSettingXML(tSettingMain, backupToFolder, tSeparateSettings, _SettingMainOld, _SeparateSettingsOld)
+        Init(mode, pathSet, pathLog, _SettingMainOld, {_SeparateSettingsOld}, AccessLog, LicenceKey, onedayPassword, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' 009 の設定 (バックアップ先ひとつ分) を 003 の形にする
+    ''' </summary>
+    Private Sub ToSettingXML(ByVal tSettingMain As typSettingMain, ByVal backupToFolder As String, ByVal tSeparateSettings As typSeparateSettings,
+                             ByRef main As clsSettingMain, ByRef sep As clsSeparateSettings)
+        main = New clsSettingMain
         main.Initialize()
         main.ExceptHideFile = tSettingMain.IsRejectHideFile
         main.ExceptFolder = New List(Of String)(tSettingMain.RejectFolderName)
@@ -42,7 +54,7 @@ Partial Public Class SettingRestore
         dst.Dst = backupToFolder
         main.AddSeparateFile(dst)
 
-        Dim sep As New clsSeparateSettings With {.FileVersion = tSeparateSettings.FileVersion, .MediaType = tSeparateSettings.MediaType, .tSetting = New List(Of clsSetting)}
+        sep = New clsSeparateSettings With {.FileVersion = tSeparateSettings.FileVersion, .MediaType = tSeparateSettings.MediaType, .tSetting = New List(Of clsSetting)}
         For Each t As typSetting In tSeparateSettings.tSetting
             Dim s As New clsSetting
             s.Initialize(CommonVB.CommonFunc.enmBackupKind.Folder)
@@ -51,6 +63,9 @@ Partial Public Class SettingRestore
             If t.BackupObject.StartsWith("<") AndAlso t.BackupObject.IndexOf(">") > 0 Then
                 s.BackupObject = "\\" & Environment.MachineName & "\" & t.BackupObject.Substring(1).Replace(">", "")
                 s.myShare = True
+            ElseIf t.BackupObject.StartsWith("/") Then
+                ' Linux のパス「/x」は、ドライブ文字を落として読む Mono (MONO_IOMAP) のもとで同じ場所を指す「C:\x」とする
+                s.BackupObject = "C:" & t.BackupObject.Replace("/", "\")
             Else
                 s.BackupObject = t.BackupObject
             End If
@@ -62,8 +77,28 @@ Partial Public Class SettingRestore
             s.PassPhrase = t.PassPhrase
             sep.AddSetting(s)
         Next
-        Init(mode, pathSet, pathLog, main, {sep}, AccessLog, LicenceKey, onedayPassword, Nothing)
     End Sub
+
+    ''' <summary>
+    ''' 旧来の初期化のとき、この PC の設定は渡されたもの、メディアの設定はバックアップ先の LB\$AFS (009 の形) から読む
+    ''' </summary>
+    ''' <returns>旧来の初期化の場合 True</returns>
+    Private Function ReadConfigOld() As Boolean
+        If _SettingMainOld Is Nothing Then Return False
+        _SettingMainPC = _SettingMainOld.CloneCopy
+        _SeparateSettingsPC = {_SeparateSettingsOld.CloneCopy}
+        Dim pathMedia As String = IO.Path.Combine(cmbSelBackupSet.Text, "LB\$AFS")
+        Dim tMain As New typSettingMain
+        Dim tSepa() As typSeparateSettings = Nothing
+        If Not New ReadWriteSettingFiles.ReadWriteSettingFiles(pathMedia, _LogPath).Read(pathMedia, True, tMain, tSepa) OrElse tSepa.Length = 0 Then
+            MessageBox.Show(Me, "設定ファイルの読込みに失敗しました。" & vbCrLf & pathMedia, CommonVB.CommonFunc.TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return True
+        End If
+        Dim sep As clsSeparateSettings = Nothing
+        ToSettingXML(tMain, cmbSelBackupSet.Text, tSepa(0), _SettingMain, sep)
+        _SeparateSettings = {sep}
+        Return True
+    End Function
 
     Public Sub SetRstResult(ByVal iRet As Integer)
         _RstResult = iRet

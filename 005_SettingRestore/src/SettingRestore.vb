@@ -1855,6 +1855,10 @@ FORMATTING_LIST:
 
             Dim diOrg As New DirectoryInfo(AddFolderSlash(StartPath))
             If Not diOrg.Exists Then Return enmRetMakeList.NG
+            ' Mono (MONO_IOMAP) が返すパス (FullName、GetDirectoryName) は区切りが「/」のため、比べる前に「\」へそろえる
+            StartPath = StartPath.Replace("/", "\")
+            StartPathDE = StartPathDE.Replace("/", "\")
+            TargetBaseGen = TargetBaseGen.Replace("/", "\")
 
             ' StartPathDE is the part cut off the source path. In temporary mode it is the parent
             ' of the picked folder, so that folder keeps its own name: "...\LD\02\C\Users\docs"
@@ -2160,7 +2164,8 @@ FORMATTING_LIST:
             '' 参考程度とし、本処理追加
             _SettingMain = Nothing
             _SeparateSettings = Nothing
-            If _isStandAlone Then
+            If ReadConfigOld() Then
+            ElseIf _isStandAlone Then
                 Call ReadConfig(cmbSelBackupSet.Text, _SettingMainPC, _SeparateSettingsPC)
             Else
                 Call ReadConfig(_SetPath, _SettingMainPC, _SeparateSettingsPC)

@@ -568,10 +568,10 @@ Public Module CommonFunc
     End Function
 
     ''' <summary>
-    ''' DoEncryptPassphrase の逆。空なら ""
+    ''' DoEncryptPassphrase の逆。空なら ""、暗号化したパスフレーズの長さ (16 バイト単位) でない値 (メディアに書く照合用の値) も ""
     ''' </summary>
     Public Function DoDecryptPassphrase(ByVal pass As String) As String
-        If pass Is Nothing OrElse pass = "" Then Return ""
+        If pass Is Nothing OrElse pass = "" OrElse pass.Length Mod 32 <> 0 Then Return ""
         Try
             Dim data(pass.Length \ 2 - 1) As Byte
             For i As Integer = 0 To data.Length - 1

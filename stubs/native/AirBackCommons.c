@@ -11,8 +11,13 @@
  * RX77CheckPermissions checks the folders for real: as this process for the local system account
  * (SYSTEM or none), else by the folder's owner, group and mode bits for that local account.
  * RX77GetTargetBase names the folder of a destination that holds one source kind's backups.
+ * RX77Restore copies one stored file back as it is (the agent stand-in stores files unchanged, so
+ * the encryption and compression flags and the key have nothing to undo); RX77CopyDACL gives the
+ * restored item the stored one's owner, group and mode bits, the access list of a Linux file.
+ * Paths are read as Mono reads them with MONO_IOMAP: "\" is "/" and a drive letter is dropped.
  * Mapped in by stubs/native/dllmap.config.
  */
+#include <errno.h>
 #include <stdio.h>
 #include <string.h>
 #include <unistd.h>
@@ -20,6 +25,7 @@
 #include <grp.h>
 #include <strings.h>
 #include <sys/stat.h>
+#include <sys/time.h>
 
 #define LICENSE_VALUES "/etc/mono/registry/LocalMachine/software/ri/rx77c-111/values.xml"
 
@@ -160,6 +166,14 @@ static void utf16_to_utf8(const unsigned short *w, char *out, size_t size)
     out[n] = 0;
 }
 
+/* a Windows path (UTF-16) as MONO_IOMAP reads it: "C:\x\y" is "/x/y" */
+static void unix_path(const unsigned short *w, char *out, size_t size)
+{
+    utf16_to_utf8(w, out, size);
+    if (out[0] && out[1] == ':')
+        memmove(out, out + 2, strlen(out + 2) + 1);
+}
+
 /* may the account (NULL: this process) open the folder for reading (R_OK) or writing (W_OK) */
 static int may(const struct passwd *pw, const char *dir, int mode)
 {
@@ -231,4 +245,56 @@ int RX77GetTargetBase(int type, const unsigned short *folder, unsigned short *ta
     target[n++] = kinds[type][1];
     target[n] = 0;
     return 1;
+}
+
+/* the progress routine of CopyFileEx: a non-zero answer (PROGRESS_CANCEL) stops the copy */
+typedef int (*progress_routine)(long long total, long long transferred, long long stream_size,
+                                long long stream_transferred, int stream, int reason,
+                                void *src, void *dst, int data);
+
+/* one stored file (src) back to dst, overwritten; 0 with errno set on failure or cancel */
+int RX77Restore(const unsigned short *src, const unsigned short *dst, progress_routine progress, int data,
+                int cancel, int copy_flags, int rx77_flags, const unsigned char *key)
+{
+    char from[4096], to[4096], buf[65536];
+    struct stat st;
+    struct timeval times[2];
+    size_t n;
+    int ok = 1;
+    FILE *in, *out;
+    (void)cancel; (void)copy_flags; (void)rx77_flags; (void)key;
+    unix_path(src, from, sizeof(from));
+    unix_path(dst, to, sizeof(to));
+    if (stat(from, &st) != 0 || !(in = fopen(from, "rb")))
+        return 0;
+    if (!(out = fopen(to, "wb"))) {
+        fclose(in);
+        return 0;
+    }
+    while ((n = fread(buf, 1, sizeof(buf), in)) > 0)
+        if (fwrite(buf, 1, n, out) != n)
+            ok = 0;
+    if (ferror(in))
+        ok = 0;
+    fclose(in);
+    if (fclose(out) != 0)
+        ok = 0;
+    if (ok && progress && progress(st.st_size, st.st_size, st.st_size, st.st_size, 1, 0, NULL, NULL, data) != 0) {
+        remove(to);
+        errno = ECANCELED;
+        return 0;
+    }
+    times[0].tv_sec = times[1].tv_sec = st.st_mtime;
+    times[0].tv_usec = times[1].tv_usec = 0;
+    return ok && utimes(to, times) == 0;
+}
+
+/* the stored item's owner, group and mode bits onto the restored one */
+int RX77CopyDACL(const unsigned short *source, const unsigned short *destination)
+{
+    char from[4096], to[4096];
+    struct stat st;
+    unix_path(source, from, sizeof(from));
+    unix_path(destination, to, sizeof(to));
+    return stat(from, &st) == 0 && chown(to, st.st_uid, st.st_gid) == 0 && chmod(to, st.st_mode & 07777) == 0;
 }
