@@ -838,7 +838,8 @@ Public Class frmSearch
             Dim viewGeneration As String = ""
             Dim eRX77Source As enmRX77SourceType = enmRX77SourceType.Nan
             Dim fInfo As System.IO.FileInfo = Nothing
-            Dim realPath As String = System.IO.Path.Combine(AddFolderSlash(_SetBackupPath), "RI\$AFS")
+            ' 見つけたパス (FullName) と同じ書き方にする (Mono (MONO_IOMAP) の FullName は区切りが「/」)
+            Dim realPath As String = New System.IO.DirectoryInfo(System.IO.Path.Combine(AddFolderSlash(_SetBackupPath), "RI\$AFS")).FullName
             Dim isTarget As Boolean = False
             Dim searchKey As String = ""
             Dim Searching As Boolean = False
