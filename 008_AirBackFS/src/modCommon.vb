@@ -9,8 +9,11 @@ Module modCommon
     ''' <summary>
     ''' Files copied into the restore kit by CopyAirBackRestore. Each must sit beside the running
     ''' executable, or the copy stops and returns False; files already copied stay behind.
+    ''' FileBackupRestore.exe の後ろは、このビルドのリストアツールが読むライブラリと、Mono でのネイティブの代替品 (dllmap の .config と .so)
     ''' </summary>
-    Private CopyModule() As String = New String() {"AirBackCommons.dll", "AirBackMailerDll.dll", "AccessLog.dll", "CommonVB.dll", "CommunicateAgent.dll", "ReadWriteSettingFiles.dll", "SettingRestore.dll", "msvcr90.dll", "zlib1.dll", "FileBackupRestore.exe"}
+    Private CopyModule() As String = New String() {"AirBackCommons.dll", "AirBackMailerDll.dll", "AccessLog.dll", "CommonVB.dll", "CommunicateAgent.dll", "ReadWriteSettingFiles.dll", "SettingRestore.dll", "msvcr90.dll", "zlib1.dll", "FileBackupRestore.exe",
+        "ReadWriteXML.dll", "AirBackSupport.dll", "WebAPI.dll", "System.Resources.Extensions.dll", "System.Memory.dll", "System.Buffers.dll", "System.Numerics.Vectors.dll", "System.Runtime.CompilerServices.Unsafe.dll",
+        "CommonVB.dll.config", "SettingRestore.dll.config", "libkernel32.so", "libshell32.so", "libAirBackCommons.so"}
     Public Enum enmRetMakeList
         OK
         NG
