@@ -649,4 +649,131 @@ Public Class AirBackFSTests
         smtp.Stop()
     End Sub
 
+    ''' <summary>
+    ''' バックアップ先に、手で作ったバックアップ (RI\$AFS\LD\&lt;世代&gt;\C&lt;元のパス&gt;) と、その先の設定 (LB\$AFS、009 がメディアへ書くもの) を置き、
+    ''' 起動してホーム画面のリストアと削除を開く。strPass はバックアップ元の暗号化のパスフレーズ、strMediaSource はメディアの設定のバックアップ元
+    ''' </summary>
+    Private Shared Function OpenRestorePanel(ByVal t As Tray, Optional ByVal strPass As String = "", Optional ByVal strMediaSource As String = Nothing) As SettingRestore.SettingRestore
+        Dim sepa() As typSeparateSettings = Nothing
+        Dim main As typSettingMain = ReadSettings(t, sepa)
+        Dim s As typSetting = sepa(0).tSetting(0)
+        If strPass <> "" Then
+            s.IsEncryption = True
+            s.PassPhrase = CommonFunc.DoEncryptPassphrase(strPass)
+            sepa(0).tSetting(0) = s
+            Assert.True(New ReadWriteSettingFiles.ReadWriteSettingFiles(t.Dir.Path, t.Dir.Path).Write(t.Dir.Path, True, main, sepa))
+        End If
+        If strMediaSource IsNot Nothing Then
+            s.SetBackupObject(strMediaSource)
+            sepa(0).tSetting(0) = s
+        End If
+        Assert.True(New ReadWriteSettingFiles.ReadWriteSettingFiles(t.Dir.Path, t.Dir.Path).WriteMediaSettings(0, main, sepa, "LB\$AFS"))
+        Dim strGen As String = Path.Combine(t.Dir.Path, "dst", "RI", "$AFS", "LD")
+        Directory.CreateDirectory(Path.Combine(strGen, "00", "C" & t.Dir.Path, "docs", "sub"))
+        File.WriteAllText(Path.Combine(strGen, "00", "C" & t.Dir.Path, "docs", "a.txt"), "a")
+        File.WriteAllText(Path.Combine(strGen, "00", "C" & t.Dir.Path, "docs", "sub", "b.txt"), "b")
+        Directory.CreateDirectory(Path.Combine(strGen, "01", "C" & t.Dir.Path, "old"))
+        File.WriteAllText(Path.Combine(strGen, "01", "C" & t.Dir.Path, "old", "invoice2020.txt"), "i")
+
+        t.frm = Global.AirBackFS.My.MyProject.Forms.frmStartup
+        t.frm.Show()
+        WaitFor(Function() IsOpen(Of frmHome)())
+        Dim home As frmHome = OpenHome()
+        home.btnRestore.PerformClick()
+        Dim sr As SettingRestore.SettingRestore = home.TabRestore.TabPages(0).Controls.OfType(Of SettingRestore.SettingRestore).Single
+        WaitFor(Function() ListOf(sr).Items.Count = 1)
+        ModalDriver.Find(Of TextBox)(sr, "txtRestoreFolderPath").Text = Path.Combine(t.Dir.Path, "rst")
+        Return sr
+    End Function
+
+    Private Shared Function ListOf(ByVal sr As SettingRestore.SettingRestore) As ListView
+        Return ModalDriver.Find(Of ListView)(sr, "ListViewRestore")
+    End Function
+
+    ''' <summary>一覧の項目にチェックを入れて、ボタン (btnDoRestore、btnDoDelete) を押す</summary>
+    Private Shared Sub DoAction(ByVal sr As SettingRestore.SettingRestore, ByVal strItem As String, ByVal strButton As String)
+        ListOf(sr).Items.Cast(Of ListViewItem).Single(Function(i) i.Text = strItem).Checked = True
+        ModalDriver.Find(Of Button)(sr, strButton).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub RestorePanelRestoresAChosenFolderToAnotherFolderBetweenTheAgentsStartAndEnd()
+        Using t As New Tray(True, False)
+            Dim sr As SettingRestore.SettingRestore = OpenRestorePanel(t)
+            DoAction(sr, "docs", "btnDoRestore")
+            Assert.Contains("リストアを実行しますか？", t.Driver.Messages)
+            Assert.Equal("a", File.ReadAllText(Path.Combine(t.Dir.Path, "rst", "docs", "a.txt")))
+            Assert.Equal("b", File.ReadAllText(Path.Combine(t.Dir.Path, "rst", "docs", "sub", "b.txt")))
+            ' エージェントへリストアの開始 (応答と準備完了の知らせを待つ) と終了を知らせた
+            WaitFor(Function() t.AgentLines.Any(Function(l) l.StartsWith("受信: RSE")))
+            Assert.Contains(t.AgentLines, Function(l) l.StartsWith("受信: RST"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RestorePanelDeletesAChosenFolderFromTheBackup()
+        Using t As New Tray(True, False, Sub(f)
+                                             If f.GetType.Name = "dlgDeleteReadonly" Then
+                                                 f.DialogResult = DialogResult.Yes
+                                             ElseIf f.Modal Then
+                                                 f.Close()
+                                             End If
+                                         End Sub)
+            Dim sr As SettingRestore.SettingRestore = OpenRestorePanel(t)
+            DoAction(sr, "docs", "btnDoDelete")
+            Assert.False(Directory.Exists(Path.Combine(t.Dir.Path, "dst", "RI", "$AFS", "LD", "00", "C" & t.Dir.Path, "docs")))
+            Assert.True(File.Exists(Path.Combine(t.Dir.Path, "dst", "RI", "$AFS", "LD", "01", "C" & t.Dir.Path, "old", "invoice2020.txt")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RestoreSearchFindsAFileByKeywordInAnOlderGeneration()
+        Dim found As New List(Of String)
+        Using t As New Tray(True, False, Sub(f)
+                                             If f.GetType.Name = "frmSearch" Then
+                                                 ModalDriver.Find(Of TextBox)(f, "txtFreeWord").Text = "invoice"
+                                                 ModalDriver.Find(Of Button)(f, "btnDoSearch").PerformClick()
+                                                 For Each i As ListViewItem In ModalDriver.Find(Of ListView)(f, "ListViewResult").Items
+                                                     found.Add(i.Text & " " & i.SubItems(4).Text)
+                                                 Next
+                                                 f.Close()
+                                             ElseIf f.Modal Then
+                                                 f.Close()
+                                             End If
+                                         End Sub)
+            Dim sr As SettingRestore.SettingRestore = OpenRestorePanel(t)
+            ModalDriver.Find(Of Button)(sr, "btnSearch").PerformClick()
+            Assert.Equal({"invoice2020.txt 01"}, found)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RestoreOfAnEncryptedBackupRefusesAWrongPassphraseAndGoesOnWithTheRightOne()
+        Dim entries As New Queue(Of String)({"wrong", "pw"})
+        Using t As New Tray(True, False, Sub(f)
+                                             If f.GetType.Name = "dlgInputPassPhrase" Then
+                                                 ModalDriver.Find(Of TextBox)(f, "txtPassphrese").Text = entries.Dequeue()
+                                                 ModalDriver.Find(Of Button)(f, "OK_Button").PerformClick()
+                                             ElseIf f.Modal Then
+                                                 f.Close()
+                                             End If
+                                         End Sub)
+            Dim sr As SettingRestore.SettingRestore = OpenRestorePanel(t, "pw")
+            DoAction(sr, "docs", "btnDoRestore")
+            Assert.Contains(t.Driver.Messages, Function(m) m.StartsWith("パスワードが一致しません。"))
+            Assert.Empty(entries)
+            Assert.Equal("a", File.ReadAllText(Path.Combine(t.Dir.Path, "rst", "docs", "a.txt")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RestoreMediaCheckRefusesABackupWhoseSourcesAreNotThisPcs()
+        Using t As New Tray(True, False)
+            Dim sr As SettingRestore.SettingRestore = OpenRestorePanel(t, "", "/elsewhere")
+            DoAction(sr, "docs", "btnDoRestore")
+            Assert.Contains(t.Driver.Messages, Function(m) m.StartsWith("このバックアップ先メディアは、他のPCで作成された可能性があります。"))
+            Assert.False(Directory.Exists(Path.Combine(t.Dir.Path, "rst")))
+        End Using
+    End Sub
+
 End Class
