@@ -318,9 +318,10 @@ Partial Public Class frmFirstTime
 
             Dim proFileBackupRestore As System.Diagnostics.Process
             Dim psi As New System.Diagnostics.ProcessStartInfo
-            psi.FileName = System.IO.Path.Combine(txtFolder.Text, "LB\$AFS\FileBackupRestore\FileBackupRestore.exe")
+            ' パスは FullName で書き直して渡す (Mono は起動の行の「\$」を「$」に読むため、区切りを「/」にする)
+            psi.FileName = New System.IO.FileInfo(System.IO.Path.Combine(txtFolder.Text, "LB\$AFS\FileBackupRestore\FileBackupRestore.exe")).FullName
             '1は、通常使用されている事を表します。　その後の文字列がパスです。
-            psi.Arguments = "1" & " " & """" & System.IO.Path.Combine(txtFolder.Text, "LB\$AFS") & """"
+            psi.Arguments = "1" & " " & """" & New System.IO.DirectoryInfo(System.IO.Path.Combine(txtFolder.Text, "LB\$AFS")).FullName & """"
 
             proFileBackupRestore = System.Diagnostics.Process.Start(psi)
             ' WaitForExit blocks this thread until the restore program closes, so the hidden

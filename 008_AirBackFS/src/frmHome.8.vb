@@ -167,10 +167,11 @@ Partial Public Class frmHome
 
             Me.Hide()
             Dim psi As ProcessStartInfo = New ProcessStartInfo()
-            psi.FileName = Path.Combine(setToPath, "LB\$AFS\FileBackupRestore\FileBackupRestore.exe")
+            ' パスは FullName で書き直して渡す (Mono は起動の行の「\$」を「$」に読むため、区切りを「/」にする)
+            psi.FileName = New FileInfo(Path.Combine(setToPath, "LB\$AFS\FileBackupRestore\FileBackupRestore.exe")).FullName
             ' The LB\$AFS path is quoted so that a destination containing spaces arrives as one
             ' argument.
-            psi.Arguments = "1 " + """" + Path.Combine(setToPath, "LB\$AFS") + """"
+            psi.Arguments = "1 " + """" + New DirectoryInfo(Path.Combine(setToPath, "LB\$AFS")).FullName + """"
             Dim proc As Process = Process.Start(psi)
             ' This blocks the UI thread until the restore program ends.
             proc.WaitForExit()
