@@ -90,7 +90,7 @@ Partial Public Class SettingRestore
         Dim pathMedia As String = IO.Path.Combine(cmbSelBackupSet.Text, "LB\$AFS")
         Dim tMain As New typSettingMain
         Dim tSepa() As typSeparateSettings = Nothing
-        If Not New ReadWriteSettingFiles.ReadWriteSettingFiles(pathMedia, _LogPath).Read(pathMedia, True, tMain, tSepa) OrElse tSepa.Length = 0 Then
+        If Not New ReadWriteSettingFiles.ReadWriteSettingFiles(pathMedia, _LogPath).Read(pathMedia, True, tMain, tSepa) Then
             MessageBox.Show(Me, "設定ファイルの読込みに失敗しました。" & vbCrLf & pathMedia, CommonVB.CommonFunc.TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return True
         End If
