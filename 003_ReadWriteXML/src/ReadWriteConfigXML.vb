@@ -21,8 +21,10 @@ Partial Public Class ReadWriteConfigXML
         PlusServer = 8
         FB4Pro = 9
         UNKNOWN = 9999
-        ' 読むだけの場合 (どの版の設定も読めるよう、標準フォルダーを用意してから読む)
+        ' 読むだけの場合 (どの版の設定も読めるよう、ファイルの版に合わせて標準フォルダーを用意する)
         READ_ONLY = 10000
+        ' 006 の呼び名 (PC・サーバーどちらの版の設定も読み、メディアへ書く)
+        BothConfig2xml = READ_ONLY
     End Enum
 
     '*****************************************************************************************
@@ -886,7 +888,8 @@ Partial Public Class ReadWriteConfigXML
                 tRtnSettingsSeparate(tRtnSettingsSeparate.Length - 1) = New clsSeparateSettings
                 ' Seeds the standard folder entries for non-server editions; the DT to MV tasks
                 ' below overwrite them.
-                tRtnSettingsSeparate(tRtnSettingsSeparate.Length - 1).Initialize(_eMode)
+                ' 読むだけの場合はファイルの版に合わせる (サーバー版のファイルには標準フォルダーを用意しない)
+                tRtnSettingsSeparate(tRtnSettingsSeparate.Length - 1).Initialize(If(_eMode = enmMode.READ_ONLY AndAlso _isTypeFS, enmMode.ForFS, _eMode))
                 tRtnSeparateFile = New clsSeparateFile
                 tRtnSeparateFile.Initialize()
 

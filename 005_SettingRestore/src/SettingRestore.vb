@@ -22,6 +22,9 @@ Public Class SettingRestore
         ' 008・013 の呼び名
         Restore = AirBack
         ModeRestore = AirBackRestore
+        ' 006 の呼び名 (インストールした PC で / メディアから単独で)
+        HardDisk = AirBack
+        StandAlone = AirBackRestore
     End Enum
 
     ''' <summary>

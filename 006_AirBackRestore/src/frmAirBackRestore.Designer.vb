@@ -40,7 +40,7 @@ Partial Class frmAirBackRestore
         '
         'ImageListForTreeView
         '
-        Me.ImageListForTreeView.ImageStream = CType(resources.GetObject("ImageListForTreeView.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageListForTreeView.Images.AddRange(New System.Drawing.Image() {CType(resources.GetObject("LockFolder"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("Desktop"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("My Documents"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("Music"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("Pictures"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("Mail"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("Internet"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("CloseFolder"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("OpenFolder"), System.Drawing.Icon).ToBitmap})
         Me.ImageListForTreeView.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageListForTreeView.Images.SetKeyName(0, "LockFolder.ico")
         Me.ImageListForTreeView.Images.SetKeyName(1, "Desktop.ico")
@@ -54,7 +54,7 @@ Partial Class frmAirBackRestore
         '
         'ImageListForSelect
         '
-        Me.ImageListForSelect.ImageStream = CType(resources.GetObject("ImageListForSelect.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageListForSelect.Images.AddRange(New System.Drawing.Image() {CType(resources.GetObject("HardDisk"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("USB"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("Network"), System.Drawing.Icon).ToBitmap})
         Me.ImageListForSelect.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageListForSelect.Images.SetKeyName(0, "HardDisk.ico")
         Me.ImageListForSelect.Images.SetKeyName(1, "USB.ico")

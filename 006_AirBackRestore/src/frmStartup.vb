@@ -64,7 +64,7 @@ Public Class frmStartup
             ' Element 0 is the exe path, so a length of 5 means four user arguments.
             Dim cmds As String() = System.Environment.GetCommandLineArgs()
             Select Case cmds.Length
-                Case 2
+                Case 3
                     If cmds(1) = "1" Then
                         _SetPath = cmds(2)
                     End If

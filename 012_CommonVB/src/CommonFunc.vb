@@ -396,6 +396,66 @@ Public Module CommonFunc
     End Function
 
     ''' <summary>
+    ''' シークレットフォルダー FS の設定データベース (CommonApplicationData\RI\SecretFolderFS\config\sffs.cfg) があるか
+    ''' </summary>
+    Public Function IsInstalledSfs() As Boolean
+        Return File.Exists(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI\SecretFolderFS\config\sffs.cfg"))
+    End Function
+
+    ''' <summary>
+    ''' シークレットフォルダー FS の共有フォルダーの一覧を読む。同じフォルダの GetShareFolderInfoFromSqlite.exe に
+    ''' 一時ファイルへ書かせ (終了コード 1 が成功)、SetSecretFolderInfo で読む
+    ''' </summary>
+    ''' <param name="inFile">設定データベース ("" のときはプログラムの既定のもの)</param>
+    Public Function GetSecretFolderInfo(ByRef list As List(Of typSecretFolderInfo), ByRef errTitle As String, ByVal inFile As String) As Boolean
+        Dim outFile As String = IO.Path.GetTempFileName
+        Try
+            Dim args As String = "-o """ & outFile & """"
+            If inFile <> "" Then args = "-i """ & inFile & """ " & args
+            Dim info As New ProcessStartInfo(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GetShareFolderInfoFromSqlite.exe"), args)
+            info.UseShellExecute = False
+            info.CreateNoWindow = True
+            Using p As Process = Process.Start(info)
+                p.WaitForExit()
+                If p.ExitCode <> 1 Then
+                    errTitle = "シークレットフォルダーの情報を取得できませんでした。"
+                    Return False
+                End If
+            End Using
+            Return SetSecretFolderInfo(list, outFile, errTitle)
+        Catch ex As Exception
+            errTitle = ex.Message
+            Return False
+        Finally
+            File.Delete(outFile)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' 共有フォルダーの一覧のファイル (GetShareFolderInfoFromSqlite.exe の出力、メディアのリストアツールには SFS.dat) を読む。
+    ''' 1 行目はログフォルダ、2 行目から「ニックネーム TAB フォルダ TAB 共有名 TAB 1 (有効) または 9 (無効)」
+    ''' </summary>
+    Public Function SetSecretFolderInfo(ByRef list As List(Of typSecretFolderInfo), ByVal datPath As String, ByRef errTitle As String) As Boolean
+        Try
+            Dim lines() As String = File.ReadAllLines(datPath, Encoding.UTF8)
+            list = New List(Of typSecretFolderInfo)
+            For i As Integer = 1 To lines.Length - 1
+                Dim cols() As String = lines(i).Split(ControlChars.Tab)
+                If cols.Length < 4 Then Continue For
+                Dim info As New typSecretFolderInfo
+                info.NickName = cols(0)
+                info.ShareName = cols(2)
+                info.Enabled = (cols(3) = "1")
+                list.Add(info)
+            Next
+            Return True
+        Catch ex As Exception
+            errTitle = ex.Message
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
     ''' バックアップ先のフォルダ名 (LD/NP/SP/SF) からバックアップ元の種類を返す。どれでもなければ Nan
     ''' </summary>
     Public Function ChgRx77SourceType(ByVal dirName As String) As enmRX77SourceType
