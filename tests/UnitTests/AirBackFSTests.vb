@@ -4,6 +4,7 @@ Imports ReadWriteSettingFiles.ReadWriteSettingFiles
 Imports AirBackFS
 Imports CommunicateAgent
 Imports CommonVB
+Imports UnitTests.ModalDriver
 
 ''' <summary>
 ''' 008 AirBackFS のトレイ常駐 (frmStartup) を、本物の CommunicateAgent とエージェントの代替品
@@ -102,20 +103,6 @@ Public Class AirBackFSTests
             Directory.Delete(Settings, True)
         End Sub
     End Class
-
-    ''' <summary>条件が満たされるまで画面のメッセージを処理しながら待つ (10 秒まで)</summary>
-    Private Shared Sub WaitFor(ByVal cond As Func(Of Boolean))
-        Dim limit As Date = Now.AddSeconds(10)
-        Do Until cond() OrElse Now > limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Loop
-        Assert.True(cond())
-    End Sub
-
-    Private Shared Function IsOpen(Of T As Form)() As Boolean
-        Return Application.OpenForms.OfType(Of T).Any(Function(f) f.Visible)
-    End Function
 
     <Fact>
     Public Sub StartWithoutSettingsOpensTheWizardAndLocksTheTrayMenu()

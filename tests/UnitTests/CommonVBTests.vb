@@ -51,4 +51,31 @@ Public Class CommonVBTests
         Assert.Equal("D:\bk", CommonFunc.ChangeWithoutEndOfYen("D:\bk\"))
     End Sub
 
+    <Fact>
+    Public Sub SecretFolderListIsReadFromTheConfigurationDatabaseThroughTheHelperProgram()
+        Dim db As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI", "SecretFolderFS", "config", "sffs.cfg")
+        Directory.CreateDirectory(IO.Path.GetDirectoryName(db))
+        Using conn As New Data.SQLite.SQLiteConnection("Data Source=" & db)
+            conn.Open()
+            Dim cmd As Data.SQLite.SQLiteCommand = conn.CreateCommand
+            cmd.CommandText = "CREATE TABLE config (logfolder TEXT); CREATE TABLE folders (nick_name TEXT, share_folder TEXT, share_name TEXT, enabled TEXT, disp_order INTEGER);" &
+                              "INSERT INTO config VALUES ('D:\SFS\log'); INSERT INTO folders VALUES ('経理', 'D:\keiri', 'keiri', '1', 2), ('総務', 'D:\soumu', 'soumu', '9', 1);"
+            cmd.ExecuteNonQuery()
+        End Using
+        Data.SQLite.SQLiteConnection.ClearAllPools()
+        Dim list As List(Of CommonFunc.typSecretFolderInfo) = Nothing
+        Dim errTitle As String = ""
+        Try
+            Assert.True(CommonFunc.IsInstalledSfs())
+            Assert.True(CommonFunc.GetSecretFolderInfo(list, errTitle, ""), errTitle)
+            Assert.Equal({"総務 soumu False", "経理 keiri True"}, list.Select(Function(i) i.NickName & " " & i.ShareName & " " & i.Enabled))
+        Finally
+            File.Delete(db)
+        End Try
+        ' データベースがなければ、一覧は取れない
+        Assert.False(CommonFunc.IsInstalledSfs())
+        Assert.False(CommonFunc.GetSecretFolderInfo(list, errTitle, ""))
+        Assert.Equal("シークレットフォルダーの情報を取得できませんでした。", errTitle)
+    End Sub
+
 End Class

@@ -50,6 +50,20 @@ Public Class ModalDriver
         Return DirectCast(parent.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>条件が満たされるまで画面のメッセージを処理しながら待つ (10 秒まで)</summary>
+    Public Shared Sub WaitFor(ByVal cond As Func(Of Boolean))
+        Dim limit As Date = Now.AddSeconds(10)
+        Do Until cond() OrElse Now > limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+        Assert.True(cond())
+    End Sub
+
+    Public Shared Function IsOpen(Of T As Form)() As Boolean
+        Return Application.OpenForms.OfType(Of T).Any(Function(f) f.Visible)
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Dispose()
         For Each f As Form In _seen
