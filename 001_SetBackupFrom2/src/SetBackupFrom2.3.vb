@@ -338,7 +338,7 @@ Partial Public Class SetBackupFrom2
                 .Nodes(0).ForeColor = Color.Black
                 .Nodes(0).ImageIndex = 0
                 .Nodes(0).SelectedImageIndex = 0
-                .Nodes(0).Nodes.Add(enmBackupKind.MyDocument.ToString, BackupKind(0))
+                .Nodes(0).Nodes.Add(enmBackupKind.Desktop.ToString, BackupKind(0))
                 .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).ImageIndex = 1
                 .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).SelectedImageIndex = 1
                 ' Library child n takes tSetting(n) for n = 0 to 4, so the list must hold at least
@@ -348,7 +348,7 @@ Partial Public Class SetBackupFrom2
                     .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).ForeColor = GetNodeTextForeColor(tSeparateSetting.tSetting(0))
                     If tSeparateSetting.tSetting(0).IsDoAct Then .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).Checked = True
                 End If
-                .Nodes(0).Nodes.Add(enmBackupKind.MyPicture.ToString, BackupKind(1))
+                .Nodes(0).Nodes.Add(enmBackupKind.Document.ToString, BackupKind(1))
                 .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).ImageIndex = 2
                 .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).SelectedImageIndex = 2
                 If tSeparateSetting IsNot Nothing Then
@@ -364,7 +364,7 @@ Partial Public Class SetBackupFrom2
                     .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).ForeColor = GetNodeTextForeColor(tSeparateSetting.tSetting(2))
                     If tSeparateSetting.tSetting(2).IsDoAct Then .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).Checked = True
                 End If
-                .Nodes(0).Nodes.Add(enmBackupKind.MyVideos.ToString, BackupKind(3))
+                .Nodes(0).Nodes.Add(enmBackupKind.Pictures.ToString, BackupKind(3))
                 .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).ImageIndex = 4
                 .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).SelectedImageIndex = 4
                 If tSeparateSetting IsNot Nothing Then
@@ -372,7 +372,7 @@ Partial Public Class SetBackupFrom2
                     .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).ForeColor = GetNodeTextForeColor(tSeparateSetting.tSetting(3))
                     If tSeparateSetting.tSetting(3).IsDoAct Then .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).Checked = True
                 End If
-                .Nodes(0).Nodes.Add(enmBackupKind.MyFavorites.ToString, BackupKind(4))
+                .Nodes(0).Nodes.Add(enmBackupKind.Video.ToString, BackupKind(4))
                 .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).ImageIndex = 5
                 .Nodes(0).Nodes(.Nodes(0).Nodes.Count - 1).SelectedImageIndex = 5
                 If tSeparateSetting IsNot Nothing Then

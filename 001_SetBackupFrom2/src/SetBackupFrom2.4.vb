@@ -173,8 +173,8 @@ Partial Public Class SetBackupFrom2
                 End If
                 For Each nodeScan As TreeNode In treeViewTmp.Nodes(idxNode).Nodes
                     ' Drive keys are stored without a backslash, such as "C:", so one is appended
-                    ' to compare against GetPathRoot, such as "C:\".
-                    If (nodeScan.Name & "\").ToLower = Path.GetPathRoot(pathScan).ToLower Then
+                    ' to compare against GetPathRoot, such as "C:\" (a root that has one already, such as "/", keeps it).
+                    If AddFolderSlash(nodeScan.Name).ToLower = Path.GetPathRoot(pathScan).ToLower Then
                         SearchAndExpandTree(nodeScan, pathScan, tSeparateSetting.tSetting(idxSetting))
                         Exit For
                     End If
@@ -382,10 +382,11 @@ lblSkipSecretFolder:
                 Return False
             End If
             For Each nodeScan As TreeNode In startNode.Nodes
-                ' Descends only into children whose FullPath is a prefix of the parent text plus
-                ' the target path. For example, "<ローカル>\c:\data\x" is matched against a child
-                ' FullPath such as "<ローカル>\C:\Data", compared case-insensitively.
-                If (strParent & "\" & path).ToLower.Replace("\\" & My.Computer.Name.ToLower & "\", "").StartsWith(nodeScan.FullPath.ToLower) Then
+                ' Descends only into children whose key (the folder's path) is a prefix of the
+                ' target path. For example, "c:\data\x" is matched against a child keyed
+                ' "C:\Data", compared case-insensitively ("/" is taken as "\"). The display texts are
+                ' not joined, as they do not make the path where the root already is a separator, such as "/".
+                If AddFolderSlash(path.Replace("/", "\")).ToLower.StartsWith(AddFolderSlash(nodeScan.Name.Replace("/", "\")).ToLower) Then
                     If SearchAndExpandTree(nodeScan, path, tSetTarget) Then
                         Return True
                     End If

@@ -93,7 +93,7 @@ Partial Class SetBackupFrom2
         '
         'ImageListForCategory
         '
-        Me.ImageListForCategory.ImageStream = CType(resources.GetObject("ImageListForCategory.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageListForCategory.Images.AddRange(New System.Drawing.Image() {CType(resources.GetObject("Computer"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("desktop"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("document"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("music"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("picture"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("MyVideo"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("mail"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("internet"), System.Drawing.Icon).ToBitmap})
         Me.ImageListForCategory.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageListForCategory.Images.SetKeyName(0, "Computer.ico")
         Me.ImageListForCategory.Images.SetKeyName(1, "desktop.ico")
@@ -106,7 +106,7 @@ Partial Class SetBackupFrom2
         '
         'ImageListForFolder
         '
-        Me.ImageListForFolder.ImageStream = CType(resources.GetObject("ImageListForFolder.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageListForFolder.Images.AddRange(New System.Drawing.Image() {CType(resources.GetObject("Computer"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("networks"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("hdd"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("usb"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("network_drive"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("CloseFolder"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("OpenFolder"), System.Drawing.Icon).ToBitmap, CType(resources.GetObject("fs"), System.Drawing.Icon).ToBitmap})
         Me.ImageListForFolder.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageListForFolder.Images.SetKeyName(0, "Computer.ico")
         Me.ImageListForFolder.Images.SetKeyName(1, "networks.ico")

@@ -25,6 +25,9 @@ Partial Public Class ReadWriteConfigXML
         READ_ONLY = 10000
         ' 006 の呼び名 (PC・サーバーどちらの版の設定も読み、メディアへ書く)
         BothConfig2xml = READ_ONLY
+        ' 001 の呼び名
+        PC = ForPC
+        FS = ForFS
     End Enum
 
     '*****************************************************************************************
@@ -493,6 +496,11 @@ Partial Public Class ReadWriteConfigXML
         '//VSS/*****************************
         Public IsVSS As Boolean                                     '### Is VSS
         '//*****************************VSS/
+
+        ''' <summary>kindSfs の値 (0 のほかは 1:シークレットフォルダーの共有 2:「SFS」フォルダ)</summary>
+        Public Enum Sfs As UShort
+            OFF = 0
+        End Enum
 
         Public Sub New()
         End Sub
@@ -1645,6 +1653,8 @@ Partial Public Class ReadWriteConfigXML
                 rtnMode = CommonFunc.enmBackupMode.ReflectionManagementgen
             Case 3
                 rtnMode = CommonFunc.enmBackupMode.CompressSave
+            Case 4      'バックアップしない (001 が書く)
+                rtnMode = CommonFunc.enmBackupMode.NONE
             Case Else
                 rtnMode = CommonFunc.enmBackupMode.Mirroring
         End Select

@@ -20,6 +20,8 @@ Public Module CommonFunc
     Public ReadOnly FIX_DIR As String() = {"LD", "NP", "SP", "SF"}
     ''' <summary>シークレットフォルダーの一覧 (共有名・ニックネーム)</summary>
     Public _listSecretFolder As New List(Of typSecretFolderInfo)
+    ''' <summary>ドライブ直下のシステムの回復用フォルダ (除外の一覧に出さない)</summary>
+    Public ReadOnly SystemRecoveryFolder As New List(Of String)(New String() {"Recovery", "System Volume Information", "$Recycle.Bin", "Boot"})
 #End Region
 
 #Region "構造体"
@@ -78,6 +80,35 @@ Public Module CommonFunc
         Registory = 14
         StickyNote = 15
         Folder = 16
+        ''' <summary>どれでもない (ツリーの見出しなど)</summary>
+        不明 = -1
+        ' 001 の呼び名 (値が同じなので ToString はどちらの名前になるか決まらない。名前では比べないこと)
+        デスクトップ = Desktop
+        MyDocuments = Document
+        ドキュメント = Document
+        MyMusic = Music
+        ミュージック = Music
+        MyPictures = Pictures
+        ピクチャ = Pictures
+        ピクチャーズ = Pictures
+        FOLDER_Pictures = Pictures
+        MyVideos = Video
+        ビデオ = Video
+        OutlookExpress = Outlook_Express
+        WindowsMail = ENCounter
+        WindowsLiveMail = LiveMail
+        Becky = BookMarks
+        InternetExplore = InternetExplorer
+        Firefox = Firefox3
+        MicrosoftEdge = Registory
+        シークレットフォルダー = StickyNote
+        ''' <summary>フォルダから選んだもの (シークレットフォルダーの共有・自分の共有も含む)</summary>
+        SecretFolder = Folder
+        ShareFolder = Folder
+        単一フォルダ = Folder
+        フォルダから選択のインスタンスが複数 = Folder
+        Others = 不明
+        NotSelect = 不明
     End Enum
 
     ''' <summary>バックアップ方式 (XML の cycle 0～3)</summary>
@@ -86,6 +117,28 @@ Public Module CommonFunc
         SaveInBackupgen = 1
         ReflectionManagementgen = 2
         CompressSave = 3
+        ' 001 の呼び名 (0:リアルタイム 1:スケジュール 2:インターバル 3:シャットダウン 4:バックアップしない)
+        FULL = Mirroring
+        ミラーリング = Mirroring
+        DIFFERENTIAL = SaveInBackupgen
+        通常 = SaveInBackupgen
+        ファイル = SaveInBackupgen
+        Auto = SaveInBackupgen
+        ''' <summary>シークレットフォルダーはスケジュールだけ</summary>
+        SecretMode = SaveInBackupgen
+        INCREMENTAL = ReflectionManagementgen
+        世代 = ReflectionManagementgen
+        MIRROR = CompressSave
+        追加 = CompressSave
+        NONE = 4
+        AllNotBackup = NONE
+        ''' <summary>上位のフォルダの除外 (画面の中だけ)</summary>
+        bk_reject = 5
+    End Enum
+
+    ''' <summary>スケジュールの種類 (clsSetting.SchduleMode)</summary>
+    Public Enum enmScheduleMode
+        None = 0
     End Enum
 
     ''' <summary>フォルダ単位のバックアップ種別 (009 は数値で保存する。004 はコンボの番号に使う)</summary>
@@ -339,6 +392,13 @@ Public Module CommonFunc
     End Function
 
     ''' <summary>
+    ''' アカウントでログオンできるか試す (pathTemp は呼び出し側の作業フォルダ。ログオンの確認には使わない)
+    ''' </summary>
+    Public Function CheckAnothoerAccount(ByVal pathTemp As String, ByVal domain As String, ByVal account As String, ByVal pass As String) As Boolean
+        Return CheckAnothoerAccount(domain, account, pass)
+    End Function
+
+    ''' <summary>
     ''' 末尾の「\」を取る (「D:\」はそのまま)
     ''' </summary>
     Public Function ChangeWithoutEndOfYen(ByVal path As String) As String
@@ -393,6 +453,64 @@ Public Module CommonFunc
             If String.Compare(info.ShareName, share, True) = 0 Then Return info.NickName
         Next
         Return share
+    End Function
+
+    ''' <summary>
+    ''' シークレットフォルダーのニックネームから共有名を返す。一覧になければニックネーム
+    ''' </summary>
+    Public Function GetShareNameFromNick(ByVal nick As String) As String
+        For Each info As typSecretFolderInfo In _listSecretFolder
+            If String.Compare(info.NickName, nick, True) = 0 Then Return info.ShareName
+        Next
+        Return nick
+    End Function
+
+    ''' <summary>
+    ''' このコンピュータの共有フォルダの中のフォルダなら、その共有名を返す。共有の中でなければ ""
+    ''' </summary>
+    Public Function GetShareNameFromPath(ByVal path As String) As String
+        For Each share As KeyValuePair(Of String, String) In GetSharedResources(False)
+            If AddFolderSlash(path).ToLower.StartsWith(AddFolderSlash(share.Value).ToLower) Then Return share.Key
+        Next
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' 共有がシークレットフォルダーの共有 (リダイレクトされたフォルダ) か
+    ''' </summary>
+    Public Function CheckSecretFolderPath(ByVal path As String, ByVal share As String) As Boolean
+        For Each info As typSecretFolderInfo In _listSecretFolder
+            If String.Compare(info.ShareName, share, True) = 0 Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' このコンピュータの共有のパス (\\コンピュータ名\共有名\…) か
+    ''' </summary>
+    Public Function CheckOwnSharedPath(ByVal path As String) As Boolean
+        Dim parts() As String = path.TrimStart("\"c).Split("\"c)
+        If Not path.StartsWith("\\") OrElse parts.Length < 2 Then Return False
+        If String.Compare(parts(0), Environment.MachineName, True) <> 0 AndAlso parts(0) <> "127.0.0.1" AndAlso parts(0).ToLower <> "localhost" Then Return False
+        Return GetSharedResources(True).ContainsKey(parts(1))
+    End Function
+
+    ''' <summary>
+    ''' 自分の共有のパスをフォルダのパスにする (isUNC には UNC だったかを返す)。それ以外はそのまま
+    ''' </summary>
+    Public Function ChangeUNCPathToRealPath(ByVal path As String, ByRef isUNC As Boolean) As String
+        isUNC = path.StartsWith("\\")
+        If Not CheckOwnSharedPath(path) Then Return path
+        Dim parts() As String = path.TrimStart("\"c).Split(New Char() {"\"c}, 3)
+        Dim local As String = GetSharedResources(True)(parts(1))
+        Return If(parts.Length > 2, IO.Path.Combine(local, parts(2)), local)
+    End Function
+
+    ''' <summary>
+    ''' ネットワークドライブ (「Z:」) の接続先。割り当てがなければ ""
+    ''' </summary>
+    Public Function GetRemotePath(ByVal drive As String) As String
+        Return GetDriveNameFromUNC(drive, "")
     End Function
 
     ''' <summary>
@@ -561,6 +679,44 @@ Public Module CommonFunc
         items(idx).SubItems.Add(CnvUnit(enmCalUnitType.KB, CULng(New FileInfo(fullPath).Length), 0)(0))
         items(idx).SubItems.Add(If(ext = "", "ファイル", ext.Substring(1).ToUpper & " ファイル"))
         items(idx).SubItems.Add(lastWrite.ToShortDateString & " " & lastWrite.ToShortTimeString)
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' ファイルを一覧の行にして items の末尾に足す (items は一つずつ伸ばす)。cnt には行数を返す
+    ''' </summary>
+    ''' <returns>ファイルがない場合 False</returns>
+    Public Function AddItemToListView(ByVal isChecked As Boolean, ByVal fullPath As String, ByVal lastWrite As Date,
+                                      ByRef items() As ListViewItem, ByRef il As ImageList, ByRef listHandle As List(Of IntPtr), ByRef cnt As Integer) As Boolean
+        If Not File.Exists(fullPath) Then Return False
+        ReDim Preserve items(If(items Is Nothing, 0, items.Length))
+        cnt = items.Length
+        Return AddItemToListView(isChecked, fullPath, lastWrite, items, il, listHandle)
+    End Function
+
+    ''' <summary>
+    ''' フォルダまたはファイルを一覧の行にして items(cnt) に入れ、cnt を一つ進める。
+    ''' Name はフォルダが "0"、ファイルが "1"。フォルダのアイコンは il の 0 番 (なければ足す)
+    ''' </summary>
+    ''' <returns>フォルダもファイルもない場合 False</returns>
+    Public Function AddItemToListView2(ByVal isChecked As Boolean, ByVal fullPath As String, ByVal lastWrite As Date,
+                                       ByRef items() As ListViewItem, ByRef il As ImageList, ByRef listHandle As List(Of IntPtr), Optional ByRef cnt As Integer = 0) As Boolean
+        If File.Exists(fullPath) Then
+            Dim one() As ListViewItem = {Nothing}
+            If Not AddItemToListView(isChecked, fullPath, lastWrite, one, il, listHandle) Then Return False
+            items(cnt) = one(0)
+        ElseIf Directory.Exists(fullPath) Then
+            If Not il.Images.ContainsKey("") Then il.Images.Add("", New Drawing.Bitmap(16, 16))
+            items(cnt) = New ListViewItem(Path.GetFileName(fullPath), il.Images.IndexOfKey(""))
+            items(cnt).Name = "0"
+            items(cnt).Checked = isChecked
+            items(cnt).SubItems.Add("")
+            items(cnt).SubItems.Add("ファイル フォルダー")
+            items(cnt).SubItems.Add(lastWrite.ToShortDateString & " " & lastWrite.ToShortTimeString)
+        Else
+            Return False
+        End If
+        cnt += 1
         Return True
     End Function
 

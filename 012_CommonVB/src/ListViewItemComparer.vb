@@ -26,6 +26,12 @@ Public Class ListViewItemComparer
         sString = Other
         r_string = Other
         r_DateTimeString = [DateTime]
+        ' 001 の呼び名 (サイズの列は「n KB」の文字列)
+        dtNon = Other
+        NULL = Other
+        strFileName = Name2
+        iSize = Size
+        数値 = Size
     End Enum
     '
     Private _column As Integer
