@@ -111,7 +111,7 @@ Public Module CommonFunc
         NotSelect = 不明
     End Enum
 
-    ''' <summary>バックアップ方式 (XML の cycle 0～3)</summary>
+    ''' <summary>バックアップ方式 (XML の cycle 0～4)</summary>
     Public Enum enmBackupMode
         Mirroring = 0
         SaveInBackupgen = 1
@@ -696,7 +696,7 @@ Public Module CommonFunc
 
     ''' <summary>
     ''' フォルダまたはファイルを一覧の行にして items(cnt) に入れ、cnt を一つ進める。
-    ''' Name はフォルダが "0"、ファイルが "1"。フォルダのアイコンは il の 0 番 (なければ足す)
+    ''' Name はフォルダが "0"、ファイルが "1"。フォルダのアイコンは il のキー "" の空の画像 (なければ足す)
     ''' </summary>
     ''' <returns>フォルダもファイルもない場合 False</returns>
     Public Function AddItemToListView2(ByVal isChecked As Boolean, ByVal fullPath As String, ByVal lastWrite As Date,
