@@ -1193,7 +1193,7 @@ Public Class frmStartup
             strPathIniFile = IO.Path.Combine(strPathSettings, strPathIniFile)
 
             Dim pathTmp As String
-            pathTmp = Application.ExecutablePath.ToLower.Replace("exe", "ini")
+            pathTmp = IO.Path.ChangeExtension(Application.ExecutablePath, "ini")
             If Not IO.File.Exists(strPathIniFile) Then
                 IO.File.Copy(pathTmp, strPathIniFile, True)
             End If

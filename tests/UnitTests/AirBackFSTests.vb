@@ -1,4 +1,4 @@
-Imports System.Net
+﻿Imports System.Net
 Imports System.Net.Sockets
 Imports ReadWriteSettingFiles.ReadWriteSettingFiles
 Imports AirBackFS
@@ -33,6 +33,8 @@ Public Class AirBackFSTests
             Directory.CreateDirectory(Settings)
             Dim strIni As String = Path.Combine(Settings, strName & ".ini")
             Ini = strIni
+            ' 設定のない初回起動では INI を実行ファイルの隣に置く (プログラムが設定フォルダへ写す)
+            If Not isWithSettings Then strIni = Path.ChangeExtension(Application.ExecutablePath, "ini")
             File.WriteAllText(strIni, "[Folder]" & vbCrLf & "Set=" & Dir.Path & vbCrLf & "[TCP/IP]" & vbCrLf & "HostName=localhost" & vbCrLf &
                               "PortUiToAgent=" & Ports(0) & vbCrLf & "PortAgentToUi=" & Ports(1) & vbCrLf & "PortAgentToAR=" & Ports(2) & vbCrLf)
             If isWithSettings Then WriteSettings()
@@ -101,6 +103,7 @@ Public Class AirBackFSTests
             Next
             Dir.Dispose()
             Directory.Delete(Settings, True)
+            File.Delete(Path.ChangeExtension(Application.ExecutablePath, "ini"))
         End Sub
     End Class
 
