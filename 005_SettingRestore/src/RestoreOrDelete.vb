@@ -319,6 +319,8 @@ Public Class RestoreOrDelete
                 ' folder or "1" for a file, index 4 is the backup source and index 5 the
                 ' destination. A shorter entry throws and ends the whole restore.
                 sp = lstRestore(i).Split("|"c)
+                ' Linux では元の場所「C:\x」(SettingRestore.ToDrivePath) は実際のフォルダ「/x」
+                If IO.Path.DirectorySeparatorChar = "/"c AndAlso sp(5).StartsWith("C:\") Then sp(5) = sp(5).Substring(2).Replace("\", "/")
 
                 ' The summary is logged when the group in field 2 changes. The counters are never
                 ' reset, so each summary shows running totals for the whole call.

@@ -63,9 +63,6 @@ Partial Public Class SettingRestore
             If t.BackupObject.StartsWith("<") AndAlso t.BackupObject.IndexOf(">") > 0 Then
                 s.BackupObject = "\\" & Environment.MachineName & "\" & t.BackupObject.Substring(1).Replace(">", "")
                 s.myShare = True
-            ElseIf t.BackupObject.StartsWith("/") Then
-                ' Linux のパス「/x」は、ドライブ文字を落として読む Mono (MONO_IOMAP) のもとで同じ場所を指す「C:\x」とする
-                s.BackupObject = "C:" & t.BackupObject.Replace("/", "\")
             Else
                 s.BackupObject = t.BackupObject
             End If
@@ -99,6 +96,18 @@ Partial Public Class SettingRestore
         _SeparateSettings = {sep}
         Return True
     End Function
+
+    ''' <summary>
+    ''' この PC のバックアップ元の Linux のパス「/x」を、この画面が読むドライブのパス「C:\x」(バックアップ先では「LD\&lt;世代&gt;\C\x」) とする。
+    ''' 元の場所へ戻すときは RestoreOrDelete が「/x」に戻す
+    ''' </summary>
+    Private Shared Sub ToDrivePath(ByVal sepa() As clsSeparateSettings)
+        For Each sep As clsSeparateSettings In sepa
+            For Each s As clsSetting In sep.tSetting
+                If s.BackupObject.StartsWith("/") Then s.BackupObject = "C:" & s.BackupObject.Replace("/", "\")
+            Next
+        Next
+    End Sub
 
     Public Sub SetRstResult(ByVal iRet As Integer)
         _RstResult = iRet

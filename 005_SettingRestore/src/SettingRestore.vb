@@ -2181,6 +2181,8 @@ FORMATTING_LIST:
                 End If
             End If
             If _SeparateSettings Is Nothing Then Exit Sub
+            Call ToDrivePath(_SeparateSettingsPC)
+            Call ToDrivePath(_SeparateSettings)
 
             Call DispTreeView(Me.TreeViewRestore)
             If Me.TreeViewRestore.Nodes.Count > 0 Then

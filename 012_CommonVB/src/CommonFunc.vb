@@ -427,13 +427,12 @@ Public Module CommonFunc
 
     ''' <summary>
     ''' バックアップ元のパスをバックアップ先での相対パスにする
-    ''' (「C:\a」→「C\a」、「\\pc\share\a」→「pc\share\a」、「/a/b」→「a\b」)。できなければ ""
+    ''' (「C:\a」→「C\a」、「\\pc\share\a」→「pc\share\a」、シークレットフォルダーの共有名「share」はそのまま)
     ''' </summary>
     Public Function ChangeShareToBackupPath(ByVal path As String) As String
         If path.StartsWith("\\") Then Return path.Substring(2)
         If path.Length >= 2 AndAlso path(1) = ":"c Then Return path.Substring(0, 1) & path.Substring(2)
-        If path.StartsWith("/") AndAlso path.Length > 1 Then Return path.Substring(1).Replace("/", "\")
-        Return ""
+        Return path
     End Function
 
     ''' <summary>

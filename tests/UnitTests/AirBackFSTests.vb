@@ -701,6 +701,29 @@ Public Class AirBackFSTests
     End Sub
 
     <Fact>
+    Public Sub RestoreToTheOriginalPlaceAsksBeforeOverwritingAnExistingFileAndRestoresTheOthersThere()
+        Dim asked As New List(Of String)
+        Using t As New Tray(True, False, Sub(f)
+                                             If f.GetType.Name = "dlgOverWrite" Then
+                                                 asked.Add(ModalDriver.Find(Of Label)(f, "lblMsg").Text)
+                                                 f.DialogResult = DialogResult.No
+                                             ElseIf f.Modal Then
+                                                 f.Close()
+                                             End If
+                                         End Sub)
+            ' バックアップ元 (t.Dir.Path) に a.txt がまだある
+            Directory.CreateDirectory(Path.Combine(t.Dir.Path, "docs"))
+            File.WriteAllText(Path.Combine(t.Dir.Path, "docs", "a.txt"), "now")
+            Dim sr As SettingRestore.SettingRestore = OpenRestorePanel(t)
+            ModalDriver.Find(Of RadioButton)(sr, "rdbRestoreSelect1").Checked = True
+            DoAction(sr, "docs", "btnDoRestore")
+            Assert.Equal({"「a.txt」は既に存在します。" & vbCrLf & "上書きしますか？"}, asked)
+            Assert.Equal("now", File.ReadAllText(Path.Combine(t.Dir.Path, "docs", "a.txt")))
+            Assert.Equal("b", File.ReadAllText(Path.Combine(t.Dir.Path, "docs", "sub", "b.txt")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RestorePanelDeletesAChosenFolderFromTheBackup()
         Using t As New Tray(True, False, Sub(f)
                                              If f.GetType.Name = "dlgDeleteReadonly" Then

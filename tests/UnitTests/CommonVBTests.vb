@@ -43,8 +43,8 @@ Public Class CommonVBTests
         ' バックアップ先の RI\$AFS\<LD|NP|SP|SF>\<世代>\ の下に置くパス
         Assert.Equal("C\data\a", CommonFunc.ChangeShareToBackupPath("C:\data\a"))
         Assert.Equal("pc\share\a", CommonFunc.ChangeShareToBackupPath("\\pc\share\a"))
-        Assert.Equal("home\user", CommonFunc.ChangeShareToBackupPath("/home/user"))
-        Assert.Equal("", CommonFunc.ChangeShareToBackupPath("data"))
+        ' シークレットフォルダーの共有名は SF の下の相対パスのまま
+        Assert.Equal("keiri", CommonFunc.ChangeShareToBackupPath("keiri"))
         Assert.Equal(CommonFunc.enmRX77SourceType.SP, CommonFunc.ChgRx77SourceType("sp"))
         Assert.Equal(CommonFunc.enmRX77SourceType.Nan, CommonFunc.ChgRx77SourceType("XX"))
         Assert.Equal("D:\", CommonFunc.ChangeWithoutEndOfYen("D:\"))
