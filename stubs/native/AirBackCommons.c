@@ -14,7 +14,7 @@
  * RX77Restore copies one stored file back as it is (the agent stand-in stores files unchanged, so
  * the encryption and compression flags and the key have nothing to undo); RX77CopyDACL gives the
  * restored item the stored one's owner, group and mode bits, the access list of a Linux file.
- * Paths are read as Mono reads them with MONO_IOMAP: "\" is "/" and a drive letter is dropped.
+ * A Windows path is read as this machine's: "\" is "/" and a drive letter is dropped.
  * Mapped in by stubs/native/dllmap.config.
  */
 #include <errno.h>
@@ -166,7 +166,7 @@ static void utf16_to_utf8(const unsigned short *w, char *out, size_t size)
     out[n] = 0;
 }
 
-/* a Windows path (UTF-16) as MONO_IOMAP reads it: "C:\x\y" is "/x/y" */
+/* a Windows path (UTF-16) as this machine's: "C:\x\y" is "/x/y" */
 static void unix_path(const unsigned short *w, char *out, size_t size)
 {
     utf16_to_utf8(w, out, size);
