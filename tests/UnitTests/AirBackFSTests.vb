@@ -1,4 +1,4 @@
-﻿Imports System.Net
+Imports System.Net
 Imports System.Net.Sockets
 Imports ReadWriteSettingFiles.ReadWriteSettingFiles
 Imports AirBackFS
