@@ -195,7 +195,7 @@ namespace GetShareFolderInfoFromSqlite
                 }
                 if (File.Exists(outFile)) { File.Delete(outFile); }
 
-                String dbPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) + @"\RI\SecretFolderFS\config\sffs.cfg";
+                String dbPath = inFile;
 
                 String sqlLogFolder = "SELECT logfolder FROM config";
                 String sqlFolders = "SELECT nick_name, share_folder, share_name, enabled FROM folders ORDER BY disp_order";

@@ -27,9 +27,9 @@ namespace GetShareFolderInfoTests
             Directory.Delete(dir, true);
         }
 
-        private int Run()
+        private int Run(String inOption = "")
         {
-            ProcessStartInfo info = new ProcessStartInfo("mono", "\"" + Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GetShareFolderInfoFromSqlite.exe") + "\" -o list.dat");
+            ProcessStartInfo info = new ProcessStartInfo("mono", "\"" + Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GetShareFolderInfoFromSqlite.exe") + "\" " + inOption + "-o list.dat");
             info.UseShellExecute = false;
             info.WorkingDirectory = dir;
             using (Process p = Process.Start(info))
@@ -39,20 +39,26 @@ namespace GetShareFolderInfoTests
             }
         }
 
-        [Fact]
-        public void WritesTheLogFolderAndTheFoldersInDisplayOrderWithADisabledOneAs9()
+        private static void CreateDatabase(String path, String logFolder)
         {
-            Directory.CreateDirectory(Path.GetDirectoryName(dbPath));
-            using (SQLiteConnection conn = new SQLiteConnection("Data Source=" + dbPath))
+            Directory.CreateDirectory(Path.GetDirectoryName(path));
+            using (SQLiteConnection conn = new SQLiteConnection("Data Source=" + path))
             {
                 conn.Open();
                 SQLiteCommand cmd = conn.CreateCommand();
                 cmd.CommandText = "CREATE TABLE config (logfolder TEXT); CREATE TABLE folders (nick_name TEXT, share_folder TEXT, share_name TEXT, enabled TEXT, disp_order INTEGER);" +
-                                  "INSERT INTO config VALUES ('D:\\SFS\\log');" +
+                                  "INSERT INTO config VALUES (@log);" +
                                   "INSERT INTO folders VALUES ('経理', 'D:\\keiri', 'keiri', '1', 2), ('総務', 'D:\\soumu', 'soumu', '9', 1);";
+                cmd.Parameters.AddWithValue("@log", logFolder);
                 cmd.ExecuteNonQuery();
             }
             SQLiteConnection.ClearAllPools();
+        }
+
+        [Fact]
+        public void WritesTheLogFolderAndTheFoldersInDisplayOrderWithADisabledOneAs9()
+        {
+            CreateDatabase(dbPath, "D:\\SFS\\log");
 
             // 終了コード 1 が成功
             Assert.Equal(1, Run());
@@ -65,6 +71,16 @@ namespace GetShareFolderInfoTests
             Assert.Equal(0, Run());
             Assert.False(File.Exists(Path.Combine(dir, "list.dat")));
             Assert.Contains("Not exists inFile", File.ReadAllText(Path.Combine(dir, "GetShareFolderInfo.log")));
+        }
+
+        [Fact]
+        public void TheInputOptionReadsTheDatabaseItNames()
+        {
+            CreateDatabase(dbPath, "D:\\SFS\\log");
+            CreateDatabase(Path.Combine(dir, "other.cfg"), "E:\\log");
+
+            Assert.Equal(1, Run("-i other.cfg "));
+            Assert.Equal("E:\\log", File.ReadAllLines(Path.Combine(dir, "list.dat"))[0]);
         }
     }
 }
