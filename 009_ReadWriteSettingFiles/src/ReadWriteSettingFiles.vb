@@ -257,17 +257,17 @@ Public Class ReadWriteSettingFiles
             Dim key As String
             no = 0
             key = " "
-            Dim KeyMax As String = "00000000"
+            Dim KeyDigits As String = "00000000"
             If tSet.BackupObject.IndexOf("<") >= 0 And tSet.BackupObject.IndexOf(">") >= 0 Then
                 key = "S"
             Else
                 key = "L"
             End If
             For i As Integer = 0 To Me.tSetting.Count - 1
-                KeyMax = Me.tSetting(i).keyLog.Substring(1)
+                KeyDigits = Me.tSetting(i).keyLog.Substring(1)
 
-                If CULng(KeyMax) > no Then
-                    no = CULng(KeyMax)
+                If CULng(KeyDigits) > no Then
+                    no = CULng(KeyDigits)
                     ' A number above 99999999 puts the running maximum back to 0; later keys
                     ' in the list can raise it again.
                     If no > 99999999 Then no = 0
@@ -290,20 +290,20 @@ Public Class ReadWriteSettingFiles
         ''' </summary>
         Public Sub Sort()
             Try
-                Dim Others(tSetting.Count - 1) As String
+                Dim SortedNames(tSetting.Count - 1) As String
                 For i As Integer = 0 To Me.tSetting.Count - 1
-                    Others(i) = Me.tSetting(i).BackupObject
+                    SortedNames(i) = Me.tSetting(i).BackupObject
                 Next i
-                Array.Sort(Others)
+                Array.Sort(SortedNames)
 
                 Dim Settings(Me.tSetting.Count - 1) As typSetting
                 For i As Integer = 0 To Settings.Length - 1
                     Settings(i) = Me.tSetting.Item(i).CloneCopy()
                 Next i
 
-                For i As Integer = 0 To Others.Length - 1
+                For i As Integer = 0 To SortedNames.Length - 1
                     For j As Integer = 0 To Me.tSetting.Count - 1
-                        If Others(i) = Settings(j).BackupObject Then
+                        If SortedNames(i) = Settings(j).BackupObject Then
                             Me.tSetting(i) = Settings(j).CloneCopy()
                             Exit For
                         End If
@@ -582,16 +582,16 @@ Public Class ReadWriteSettingFiles
 
             Dim isExists As Boolean = True
             tSepa = Nothing
-            Dim PreviousMode As Integer = 0
+            Dim cntDF As Integer = 0
             ' One tSepa slot per F record, in the same order, so tSepa(i) matches
             ' tSeparateFile(i). A missing file leaves an initialized slot with an empty
             ' FileName, which Write skips. With no F records tSettingsSeparate becomes
             ' Nothing.
             For i As Integer = 0 To tRead.tSeparateFile.Count - 1
-                ' PreviousMode counts the DF lines of this file and starts at -1, so the first
+                ' cntDF counts the DF lines of this file and starts at -1, so the first
                 ' DF lands on entry 0. RD and RF lines use it, so they must come after the DF
                 ' of their entry; those before any DF are dropped.
-                PreviousMode = -1
+                cntDF = -1
                 If tSepa Is Nothing Then
                     ReDim tSepa(0)
                 Else
@@ -619,9 +619,9 @@ Public Class ReadWriteSettingFiles
                             isExists = True
                             AnalyzeS_Common(line, tSepa(i), isExists)
                         Case "DF"
-                            If isExists Then AnalyzeS_DF(line, tSepa(i), PreviousMode)
+                            If isExists Then AnalyzeS_DF(line, tSepa(i), cntDF)
                         Case "RD", "RF"
-                            If isExists Then AnalyzeS_RDRF(line, tSepa(i), PreviousMode)
+                            If isExists Then AnalyzeS_RDRF(line, tSepa(i), cntDF)
                         Case "DS"
                             If isExists Then AnalyzeS_DS(line, tSepa(i))
                     End Select
@@ -836,11 +836,11 @@ NEXT_I:
             strTmp = strTmp & ChgBoolToBin(Not tSettingMain.IsUpdateProg) & "|"
             strTmp = strTmp & ChgBoolToBin(tSettingMain.IsOneGeneration) & "|"
             strTmp = strTmp & tSettingMain.SaveLogInterval.ToString & "|"
-            Dim GetFileName As String = ""
+            Dim FileNames As String = ""
             For i As Integer = 0 To tSettingMain.RejectFileName.Count - 1
-                GetFileName = GetFileName & tSettingMain.RejectFileName(i) & CHAR_LIMIT_3
+                FileNames = FileNames & tSettingMain.RejectFileName(i) & CHAR_LIMIT_3
             Next
-            If GetFileName <> "" Then strTmp = strTmp & GetFileName.Remove(GetFileName.Length - 1, 1)
+            If FileNames <> "" Then strTmp = strTmp & FileNames.Remove(FileNames.Length - 1, 1)
             sw.WriteLine(strTmp)
         Catch ex As Exception
             Throw New ApplicationException(System.Reflection.MethodInfo.GetCurrentMethod.Name & ":" & ex.Message)

@@ -197,9 +197,9 @@ Public Class AccessLog
                 LogFolderPath = IO.Path.GetTempPath()
             End If
             LogFolder = LogFolderPath    ' 2014/03/20 オリジナル修正
-            Dim sName As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
+            Dim asm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
             ' Messages come from the resource set "<assembly name>.message" of this assembly.
-            rm = New System.Resources.ResourceManager(sName.GetName.Name & ".message", sName)
+            rm = New System.Resources.ResourceManager(asm.GetName.Name & ".message", asm)
         Catch ex As Exception
             Throw New ApplicationException(ex.Message & vbCrLf & _
                                         System.Reflection.MethodBase.GetCurrentMethod.Name)
