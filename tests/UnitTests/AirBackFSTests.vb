@@ -526,7 +526,7 @@ Public Class AirBackFSTests
     <Fact>
     Public Sub SecurityPasswordIsSetThenRefusedWhenTheCurrentOneIsWrongAndANamedAgentAccountNeedsTheLoginTest()
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\RI\RX77C-111").DeleteValue("PW", False)
-        Dim strPW As Func(Of Object) = Function() Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\RI\RX77C-111").GetValue("PW")
+        Dim readPW As Func(Of Object) = Function() Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\RI\RX77C-111").GetValue("PW")
         Using t As New Tray(True)
             Dim home As frmHome = OpenHome()
             home.btnOption.PerformClick()
@@ -538,14 +538,14 @@ Public Class AirBackFSTests
             Assert.Contains("新しいパスワードと確認用パスワードが一致しません。", t.Driver.Messages)
             home.txtNewPasswordR.Text = "abc"
             home.btnPanel61OK.PerformClick()
-            Assert.Equal(CommonFunc.CalcMD5("abc"), strPW())
+            Assert.Equal(CommonFunc.CalcMD5("abc"), readPW())
 
             home.txtOldPassword.Text = "abd"
             home.txtNewPassword.Text = "x"
             home.txtNewPasswordR.Text = "x"
             home.btnPanel61OK.PerformClick()
             Assert.Contains("セキュリティパスワードが一致しません。", t.Driver.Messages)
-            Assert.Equal(CommonFunc.CalcMD5("abc"), strPW())
+            Assert.Equal(CommonFunc.CalcMD5("abc"), readPW())
 
             home.rdbUseAccount2.Checked = True
             home.txtAccountName.Text = "nobody"
@@ -671,18 +671,18 @@ Public Class AirBackFSTests
         Dim home As frmHome = OpenHome()
         home.btnRestore.PerformClick()
         Dim sr As SettingRestore.SettingRestore = home.TabRestore.TabPages(0).Controls.OfType(Of SettingRestore.SettingRestore).Single
-        WaitFor(Function() ListOf(sr).Items.Count = 1)
+        WaitFor(Function() RestoreList(sr).Items.Count = 1)
         ModalDriver.Find(Of TextBox)(sr, "txtRestoreFolderPath").Text = Path.Combine(t.Dir.Path, "rst")
         Return sr
     End Function
 
-    Private Shared Function ListOf(ByVal sr As SettingRestore.SettingRestore) As ListView
+    Private Shared Function RestoreList(ByVal sr As SettingRestore.SettingRestore) As ListView
         Return ModalDriver.Find(Of ListView)(sr, "ListViewRestore")
     End Function
 
     ''' <summary>一覧の項目にチェックを入れて、ボタン (btnDoRestore、btnDoDelete) を押す</summary>
     Private Shared Sub DoAction(ByVal sr As SettingRestore.SettingRestore, ByVal strItem As String, ByVal strButton As String)
-        ListOf(sr).Items.Cast(Of ListViewItem).Single(Function(i) i.Text = strItem).Checked = True
+        RestoreList(sr).Items.Cast(Of ListViewItem).Single(Function(i) i.Text = strItem).Checked = True
         ModalDriver.Find(Of Button)(sr, strButton).PerformClick()
     End Sub
 

@@ -46,9 +46,9 @@ Public Class AirBackRestoreTests
                 info.UseShellExecute = False
                 info.RedirectStandardOutput = True
                 Using p As Process = Process.Start(info)
-                    Dim strOut As Threading.Tasks.Task(Of String) = p.StandardOutput.ReadToEndAsync
+                    Dim outputTask As Threading.Tasks.Task(Of String) = p.StandardOutput.ReadToEndAsync
                     If Not p.WaitForExit(180000) Then p.Kill()
-                    Assert.True(strOut.Result.Contains("Total: 1, Errors: 0, Failed: 0"), strOut.Result)
+                    Assert.True(outputTask.Result.Contains("Total: 1, Errors: 0, Failed: 0"), outputTask.Result)
                 End Using
                 ' 選んだファイルだけがリストア先へ
                 Assert.Equal("a", File.ReadAllText(Path.Combine(dir.Path, "rst", "a.txt")))
