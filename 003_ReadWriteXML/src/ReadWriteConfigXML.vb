@@ -1062,7 +1062,7 @@ Partial Public Class ReadWriteConfigXML
                                                 ' The returned UNC prefix replaces every occurrence
                                                 ' of DrvStr in the path. An empty result leaves the
                                                 ' drive path as it is.
-                                                Dim UNCPath As String = CommonFunc.GetDriveNameFromUNC(task.BackupObject, DrvStr)
+                                                Dim UNCPath As String = CommonFunc.GetUNCFromDrivePath(task.BackupObject, DrvStr)
                                                 If UNCPath <> "" Then
                                                     task.BackupObject = UNCPath & task.BackupObject.Replace(DrvStr, "")
                                                 End If

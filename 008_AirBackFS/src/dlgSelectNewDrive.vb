@@ -46,7 +46,7 @@ Public Class dlgSelectNewDrive
                 .Description = "バックアップ先フォルダを指定してください"
                 If .ShowDialog(Me) = DialogResult.OK Then
                     ' The picked path is used only when this returns True.
-                    If CommonVB.CommonFunc.CheckDriveCanNotUse(.SelectedPath) Then
+                    If CommonVB.CommonFunc.CheckDriveCanUse(.SelectedPath) Then
                         Me.txtFolder.Text = .SelectedPath
                         ' For example, "E:\Backup\Daily" gives "E:\", which is compared
                         ' case-insensitively with each listed drive.

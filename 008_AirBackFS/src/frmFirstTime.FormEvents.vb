@@ -446,8 +446,8 @@ Partial Public Class frmFirstTime
                 .Description = "バックアップ先フォルダを指定してください"
 
                 If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                    ' The chosen path is taken only when CheckDriveCanNotUse returns True.
-                    If CommonFunc.CheckDriveCanNotUse(.SelectedPath) Then
+                    ' The chosen path is taken only when CheckDriveCanUse returns True.
+                    If CommonFunc.CheckDriveCanUse(.SelectedPath) Then
                         txtFolder.Text = .SelectedPath
                         Dim Rootdir As String = System.IO.Path.GetPathRoot(.SelectedPath)
                         For idx As Integer = 0 To _DispDriveInfo.Count - 1

@@ -302,7 +302,7 @@ Public Module CommonFunc
     ''' ネットワークドライブ上のパスの UNC 名を返す。driveStr にはドライブ名(「Z:」)を返す
     ''' </summary>
     ''' <returns>UNC 名。ネットワークドライブでなければ ""</returns>
-    Public Function GetDriveNameFromUNC(ByVal path As String, ByRef driveStr As String) As String
+    Public Function GetUNCFromDrivePath(ByVal path As String, ByRef driveStr As String) As String
         driveStr = ""
         If path.Length < 2 OrElse path(1) <> ":"c Then Return ""
         driveStr = path.Substring(0, 2)
@@ -411,7 +411,7 @@ Public Module CommonFunc
     ''' </summary>
     Public Function GetUNCFromFullPath(ByVal path As String) As String
         Dim drv As String = ""
-        Dim unc As String = GetDriveNameFromUNC(path, drv)
+        Dim unc As String = GetUNCFromDrivePath(path, drv)
         If unc = "" Then Return path
         Return unc & path.Substring(drv.Length)
     End Function
@@ -509,7 +509,7 @@ Public Module CommonFunc
     ''' ネットワークドライブ (「Z:」) の接続先。割り当てがなければ ""
     ''' </summary>
     Public Function GetRemotePath(ByVal drive As String) As String
-        Return GetDriveNameFromUNC(drive, "")
+        Return GetUNCFromDrivePath(drive, "")
     End Function
 
     ''' <summary>
@@ -582,7 +582,7 @@ Public Module CommonFunc
     ''' <summary>
     ''' バックアップ先に使えるフォルダか (CD/DVD と準備のできていないドライブは使えない)。使えなければ注意を出して False
     ''' </summary>
-    Public Function CheckDriveCanNotUse(ByVal path As String) As Boolean
+    Public Function CheckDriveCanUse(ByVal path As String) As Boolean
         Try
             Dim drv As New DriveInfo(IO.Path.GetPathRoot(path))
             If drv.DriveType <> DriveType.CDRom AndAlso drv.DriveType <> DriveType.NoRootDirectory AndAlso drv.IsReady Then Return True
