@@ -647,7 +647,6 @@ Public Class ReadWriteSettingFiles
     Public Function Write(ByVal SettingPath As String, _
                           ByVal IsWriteSeparate As Boolean, ByVal tSettingMain As typSettingMain, ByVal tSettingsSeparate() As typSeparateSettings, _
                           Optional ByVal IndexTabOfBackupFrom As Integer = -1, Optional ByVal listNotDelete As List(Of String) = Nothing) As Boolean
-        Dim sr As System.IO.StreamReader = Nothing
         Dim sw As System.IO.StreamWriter = Nothing
 
         Try
@@ -737,8 +736,6 @@ NEXT_I:
                 Next i
             End If
 
-            Dim isSKip As Boolean = False
-            Dim isOccur2 As Boolean = False
             Dim FilePath As String = My.Computer.FileSystem.GetTempFileName()
             sw = New System.IO.StreamWriter(System.IO.File.OpenWrite(FilePath), System.Text.Encoding.UTF8)
 
@@ -853,10 +850,8 @@ NEXT_I:
     Private Sub WriteRecordM_E(ByVal sw As System.IO.StreamWriter, ByVal tSettingMain As typSettingMain)
         Try
             If tSettingMain.RejectFolderName.Count = 0 Then Exit Sub
-            Dim strTmp As String = ""
             For Each strDefName As String In tSettingMain.RejectFolderName
-                strTmp = "E|" & strDefName.ToLower
-                sw.WriteLine(strTmp)
+                sw.WriteLine("E|" & strDefName.ToLower)
             Next
 
         Catch ex As Exception
@@ -868,13 +863,10 @@ NEXT_I:
         Try
             If tSettingMain.tSeparateFile Is Nothing Then Exit Sub
 
-            Dim strTmp As String = ""
-            Dim previous As String = ""
             For i As Integer = 0 To tSettingMain.tSeparateFile.Count - 1
                 With tSettingMain.tSeparateFile(i)
-                    strTmp = "F|" & .FileName & "|" & .BackupToFolder & "|" & _
-                                                                 .index.ToString
-                    sw.WriteLine(strTmp)
+                    sw.WriteLine("F|" & .FileName & "|" & .BackupToFolder & "|" & _
+                                                                 .index.ToString)
                 End With
             Next i
         Catch ex As Exception
@@ -955,17 +947,16 @@ NEXT_I:
             If fields.Length < 2 Then Exit Sub
             If cntDF < 0 Then Exit Sub
 
-            Dim index As Integer = cntDF
             Select Case fields(0)
                 Case "RD"
-                    tReadSeparate.tSetting(index).RejectFolder.Clear()
+                    tReadSeparate.tSetting(cntDF).RejectFolder.Clear()
                     For i As Integer = 1 To fields.Length - 1
-                        If fields(i).Trim <> "" Then tReadSeparate.tSetting(index).RejectFolder.Add(fields(i))
+                        If fields(i).Trim <> "" Then tReadSeparate.tSetting(cntDF).RejectFolder.Add(fields(i))
                     Next i
                 Case "RF"
-                    tReadSeparate.tSetting(index).RejectFile.Clear()
+                    tReadSeparate.tSetting(cntDF).RejectFile.Clear()
                     For i As Integer = 1 To fields.Length - 1
-                        If fields(i).Trim <> "" Then tReadSeparate.tSetting(index).RejectFile.Add(fields(i))
+                        If fields(i).Trim <> "" Then tReadSeparate.tSetting(cntDF).RejectFile.Add(fields(i))
                     Next i
             End Select
         Catch ex As Exception
