@@ -162,7 +162,6 @@ Public Class AccessLog
     ''' </summary>
     Private Const CR As Integer = 13
     Private Const LF As Integer = 10
-    Private ColSizeFix As Integer() = {19, 1, 32, 32, 4, 4, 5, 64, 128}
     Private LogFolderPath As String = ""
     '2020/04/17 メッセージIDで取り出す処理を追加
     Private Enum FormatMessageOptions
@@ -527,7 +526,6 @@ Public Class AccessLog
                                       Optional ByVal mainIndex As String = "",
                                       Optional ByVal logKey As String = ""
                                       ) As Boolean
-        Dim sEncoding As System.Text.Encoding = System.Text.Encoding.UTF8        ' 出力ファイルの文字コード1.3.1対応
         Dim fs As IO.FileStream = Nothing
         Try
             If LogKind = enmLogKind.UPDATE Then Return False
@@ -724,7 +722,7 @@ Public Class AccessLog
     ''' </summary>
     Private Function DumpMessageLevel(ByVal e As enmMessageLevel) As UInt16
         Try
-            Return CInt(e)
+            Return e
         Catch ex As Exception
             Throw New ApplicationException(ex.Message & vbCrLf &
                                         System.Reflection.MethodBase.GetCurrentMethod.Name)
