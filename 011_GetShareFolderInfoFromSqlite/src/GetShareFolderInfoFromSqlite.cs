@@ -195,18 +195,16 @@ namespace GetShareFolderInfoFromSqlite
                 }
                 if (File.Exists(outFile)) { File.Delete(outFile); }
 
-                String dbPath = inFile;
-
                 String sqlLogFolder = "SELECT logfolder FROM config";
                 String sqlFolders = "SELECT nick_name, share_folder, share_name, enabled FROM folders ORDER BY disp_order";
 
-                if (File.Exists(dbPath) == false)
+                if (File.Exists(inFile) == false)
                 {
                     WriteLog(logFile, "Not exists db file");
                     return;
                 }
-                clsSQLiteHelper SqliteLog = new clsSQLiteHelper(dbPath);
-                clsSQLiteHelper SqliteFolders = new clsSQLiteHelper(dbPath);
+                clsSQLiteHelper SqliteLog = new clsSQLiteHelper(inFile);
+                clsSQLiteHelper SqliteFolders = new clsSQLiteHelper(inFile);
 
                 DataTable dtLogFolder = SqliteLog.ExecuteDataTable(sqlLogFolder, null, ref errMsg);
                 DataTable dtFolders = SqliteFolders.ExecuteDataTable(sqlFolders, null, ref errMsg);
