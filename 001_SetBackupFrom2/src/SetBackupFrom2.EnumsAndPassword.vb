@@ -38,7 +38,7 @@ Partial Public Class SetBackupFrom2
 
         Dim strBackupObject As String
         Dim targetBackupKind As CommonVB.CommonFunc.enmBackupKind
-        Dim indexest As Integer
+        Dim index As Integer
 
         Try
             If Me.TreeViewCategory.SelectedNode Is Nothing Then Exit Sub
@@ -47,11 +47,11 @@ Partial Public Class SetBackupFrom2
             strBackupObject = ""
             GetBackupKind(Me.TreeViewCategory.SelectedNode, targetBackupKind, strBackupObject)
 
-            ' indexest starts at -1. Unless the search sets it, the setting is appended below
+            ' index starts at -1. Unless the search sets it, the setting is appended below
             ' rather than stored over an existing entry.
-            indexest = -1
+            index = -1
             Dim sSetting As clsSetting
-            sSetting = SearchSettingByBackupKind(targetBackupKind, indexest, "")
+            sSetting = SearchSettingByBackupKind(targetBackupKind, index, "")
             If sSetting Is Nothing Then
                 sSetting = New clsSetting
                 sSetting.Initialize(targetBackupKind, False)
@@ -60,12 +60,12 @@ Partial Public Class SetBackupFrom2
             sSetting.IsDoAct = e.Node.Checked
             e.Node.ForeColor = GetNodeTextForeColor(sSetting)
 
-            If indexest < 0 Then
+            If index < 0 Then
                 Me._tSeparateSetting.tSetting.Add(sSetting)
             Else
                 ' An existing entry is replaced by CloneCopy of the edited setting. A new setting
                 ' is added as it is.
-                Me._tSeparateSetting.tSetting(indexest) = sSetting.CloneCopy
+                Me._tSeparateSetting.tSetting(index) = sSetting.CloneCopy
             End If
 
         Catch ex As Exception
@@ -489,17 +489,17 @@ Partial Public Class SetBackupFrom2
                 ' compared within the S list.
                 If isFind Then Continue For
 
-                For loopSybTarget As Integer = 0 To Me._tSeparateSettingS.tSetting.Count - 1
+                For loopOther As Integer = 0 To Me._tSeparateSettingS.tSetting.Count - 1
 
-                    If loopSybTarget = loopTarget Then Continue For
+                    If loopOther = loopTarget Then Continue For
 
                     targetPath = CommonVB.CommonFunc.AddFolderSlash(Me._tSeparateSettingS.tSetting(loopTarget).BackupObject).ToLower
-                    comparePath = CommonVB.CommonFunc.AddFolderSlash(Me._tSeparateSettingS.tSetting(loopSybTarget).BackupObject).ToLower
+                    comparePath = CommonVB.CommonFunc.AddFolderSlash(Me._tSeparateSettingS.tSetting(loopOther).BackupObject).ToLower
 
                     If targetPath.IndexOf(comparePath) > -1 Then
-                        If Me._tSeparateSettingS.tSetting(loopSybTarget).IsCompress <> Me._tSeparateSettingS.tSetting(loopTarget).IsCompress _
-                                Or Me._tSeparateSettingS.tSetting(loopSybTarget).IsEncryption <> Me._tSeparateSettingS.tSetting(loopTarget).IsEncryption _
-                                Or Me._tSeparateSettingS.tSetting(loopSybTarget).PassPhrase <> Me._tSeparateSettingS.tSetting(loopTarget).PassPhrase _
+                        If Me._tSeparateSettingS.tSetting(loopOther).IsCompress <> Me._tSeparateSettingS.tSetting(loopTarget).IsCompress _
+                                Or Me._tSeparateSettingS.tSetting(loopOther).IsEncryption <> Me._tSeparateSettingS.tSetting(loopTarget).IsEncryption _
+                                Or Me._tSeparateSettingS.tSetting(loopOther).PassPhrase <> Me._tSeparateSettingS.tSetting(loopTarget).PassPhrase _
                            Then
                             If Me._tSeparateSettingS.tSetting(loopTarget).myShare Then
                                 ' Entries without a match use _tSeparateFileS.Dst and the

@@ -216,12 +216,12 @@ Partial Public Class SetBackupFrom2
 
         ' lblDebug5 and lblDebug6 are built by appending, so they depend on being cleared above;
         ' each entry ends with a comma.
-        For Each rrr As String In tSet.RejectFolder
-            lblDebug5.Text &= rrr & ","
+        For Each item As String In tSet.RejectFolder
+            lblDebug5.Text &= item & ","
         Next
 
-        For Each rrr As String In tSet.RejectFile
-            lblDebug6.Text &= rrr & ","
+        For Each item As String In tSet.RejectFile
+            lblDebug6.Text &= item & ","
         Next
         '---------------続き
         lblDebug7.Text = TreeViewFolder.SelectedNode.ForeColor.ToString
@@ -594,7 +594,7 @@ Partial Public Class SetBackupFrom2
         Else
             'すでに入ってないかをチェックする
             Dim importFlag As Boolean = False       '追加が重複したときに追加しないフラグ
-            Dim reoveSw As Boolean = False          'リムーブフラグ:上位にあった場合true
+            Dim isRemove As Boolean = False         'リムーブフラグ:上位にあった場合true
             Dim index As Integer = -1
             For Each strReject As String In tSetParent.RejectFolder
                 index += 1
@@ -603,11 +603,11 @@ Partial Public Class SetBackupFrom2
                 ' stay. The duplicate check below then finds the added entry and adds nothing
                 ' more.
                 If strReject.ToLower.StartsWith(targetPath & "\") Then
-                    reoveSw = True
+                    isRemove = True
                     Exit For
                 End If
             Next
-            If reoveSw AndAlso index >= 0 Then
+            If isRemove AndAlso index >= 0 Then
                 '上位にあるので削除しておく
                 tSetParent.RejectFolder.RemoveAt(index)
                 tSetParent.RejectFolder.Add(targetPath)

@@ -343,17 +343,17 @@ Partial Public Class SetBackupFrom2
             _listUnSelect(3) = "C:\ProgramData".ToLower
             _listUnSelect(4) = "C:\Windows".ToLower
 
-            Dim strTmp As String = Environment.GetEnvironmentVariable("SystemDrive").ToLower
+            Dim strSystemDrive As String = Environment.GetEnvironmentVariable("SystemDrive").ToLower
             Dim strProgramFiles As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).ToLower
             ' Removing " (x86)" turns "c:\program files (x86)" into "c:\program files". When the
             ' path has no " (x86)", this matches strProgramFiles.
-            Dim strProgramItit As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).Replace(" (x86)", "").ToLower
+            Dim strProgramFilesNative As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).Replace(" (x86)", "").ToLower
             Dim strProgramData As String = Environment.GetEnvironmentVariable("ProgramData").ToLower
             Dim strWindir As String = Environment.GetEnvironmentVariable("SystemRoot").ToLower
-            If strTmp <> "" Then _listUnSelect(0) = strTmp
+            If strSystemDrive <> "" Then _listUnSelect(0) = strSystemDrive
             If strProgramFiles <> "" Then _listUnSelect(1) = strProgramFiles
-            If strProgramItit <> "" Then _listUnSelect(2) = strProgramItit
-            If strTmp <> "" Then _listUnSelect(3) = strProgramData
+            If strProgramFilesNative <> "" Then _listUnSelect(2) = strProgramFilesNative
+            If strSystemDrive <> "" Then _listUnSelect(3) = strProgramData
             If strWindir <> "" Then _listUnSelect(4) = strWindir
             If strProgramData <> "" Then _pathRI = Path.Combine(strProgramData, "RI").ToLower
 

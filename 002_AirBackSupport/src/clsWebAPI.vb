@@ -253,7 +253,7 @@ Public Class clsWebAPI
             '' Server Request
             ''
             ''HttpWebRequestオブジェクトの作成
-            Dim objHCWQ As System.Net.HttpWebRequest = CType(System.Net.WebRequest.Create(URL), System.Net.HttpWebRequest)
+            Dim request As System.Net.HttpWebRequest = CType(System.Net.WebRequest.Create(URL), System.Net.HttpWebRequest)
 
             '' プロキシ設定
             Dim down As String = ""
@@ -265,18 +265,18 @@ Public Class clsWebAPI
                 proxyHost = down
                 Dim proxy As System.Net.WebProxy = New System.Net.WebProxy(proxyHost)
                 proxy.Credentials = New NetworkCredential(proxyUser, proxyPass)
-                objHCWQ.Proxy = proxy
+                request.Proxy = proxy
             Else
                 If proxyHost <> "" Then
                     '' プロキシ設定
                     WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod().Name & " : [2]")
                     Dim proxy As System.Net.WebProxy = New System.Net.WebProxy(proxyHost)
                     proxy.Credentials = New NetworkCredential(proxyUser, proxyPass)
-                    objHCWQ.Proxy = proxy
+                    request.Proxy = proxy
                 Else
                     ''Proxy無効
                     WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod().Name & " : [3]")
-                    objHCWQ.Proxy = Nothing
+                    request.Proxy = Nothing
                     ' These parameters are ByRef, so with no proxy host the caller's proxy
                     ' settings come back cleared and isUseIESetting comes back False.
                     proxyUser = ""
@@ -285,21 +285,21 @@ Public Class clsWebAPI
                     isUseIESetting = False
                 End If
             End If
-            objHCWQ.UserAgent = RequestHeader
+            request.UserAgent = RequestHeader
             ''メソッドとしてPOSTを設定
-            objHCWQ.Method = "POST"
+            request.Method = "POST"
             ''コンテンツタイプは"application/x-www-form-urlencoded"を応用
-            objHCWQ.ContentType = "application/x-www-form-urlencoded"
+            request.ContentType = "application/x-www-form-urlencoded"
             ''送信するデータ長を指定
-            objHCWQ.ContentLength = CType(postDataBytes.Length, Long)
+            request.ContentLength = CType(postDataBytes.Length, Long)
             ' Six minutes, in milliseconds.
-            objHCWQ.Timeout = 360000
+            request.Timeout = 360000
             ''
             '' Post Data 設定
             ''
-            Dim objRequestStreamRDOI As System.IO.Stream = Nothing
+            Dim requestStream As System.IO.Stream = Nothing
             Try
-                objRequestStreamRDOI = objHCWQ.GetRequestStream()
+                requestStream = request.GetRequestStream()
                 WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod().Name & " : [4]")
             Catch ex As System.Net.WebException
                 errmsg = ex.Message
@@ -312,14 +312,14 @@ Public Class clsWebAPI
             End Try
 
             ''送信するデータを書き込む
-            objRequestStreamRDOI.Write(postDataBytes, 0, postDataBytes.Length)
-            objRequestStreamRDOI.Close()
+            requestStream.Write(postDataBytes, 0, postDataBytes.Length)
+            requestStream.Close()
             ''
             '' Reply To Server
             ''
-            Dim objWebResponseDMPF As System.Net.WebResponse = Nothing
+            Dim response As System.Net.WebResponse = Nothing
             Try
-                objWebResponseDMPF = objHCWQ.GetResponse()
+                response = request.GetResponse()
                 WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod().Name & " : Response Get")
             Catch ex As System.Net.WebException
                 errmsg = ex.Message
@@ -332,21 +332,21 @@ Public Class clsWebAPI
             End Try
 
             ''応答データを受信するためのStreamを取得
-            If CType(objHCWQ.GetResponse(), System.Net.HttpWebResponse).StatusCode <> System.Net.HttpStatusCode.OK Then
-                errmsg = (CType(objHCWQ.GetResponse(), System.Net.HttpWebResponse)).StatusDescription
+            If CType(request.GetResponse(), System.Net.HttpWebResponse).StatusCode <> System.Net.HttpStatusCode.OK Then
+                errmsg = (CType(request.GetResponse(), System.Net.HttpWebResponse)).StatusDescription
                 WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod().Name & " : " & errmsg)
                 Return False
             End If
-            Dim objResponseStreamKDPV As System.IO.Stream = objWebResponseDMPF.GetResponseStream()
+            Dim responseStream As System.IO.Stream = response.GetResponseStream()
             ''受信して表示
-            Dim objStreamReaderKJDT As New System.IO.StreamReader(objResponseStreamKDPV, System.Text.Encoding.UTF8)
-            Dim strSourceDTPE As String = objStreamReaderKJDT.ReadToEnd()
+            Dim reader As New System.IO.StreamReader(responseStream, System.Text.Encoding.UTF8)
+            Dim responseText As String = reader.ReadToEnd()
             ''閉じる
-            objStreamReaderKJDT.Close()
-            objResponseStreamKDPV.Close()
+            reader.Close()
+            responseStream.Close()
 
             '' レスポンスをハッシュテーブルに
-            resTable = ConvertToJaonHashTable(strSourceDTPE)
+            resTable = ConvertToJaonHashTable(responseText)
 
             Return True
 
@@ -449,8 +449,8 @@ Public Class clsWebAPI
             Dim c As WebClient = New WebClient()
             Dim enc As Encoding = Encoding.UTF8
             Dim data As Byte() = c.DownloadData("http://zip.ricollab.jp/" & zipCode & ".json")
-            Dim A_Str As String = enc.GetString(data)
-            Dim srclines() As String = A_Str.Split(vbLf.ToCharArray)
+            Dim json As String = enc.GetString(data)
+            Dim srclines() As String = json.Split(vbLf.ToCharArray)
             For Each strTemp As String In srclines
                 ' Lines from the first one containing "yomi" onward are not read. A matching line
                 ' is skipped even if it also names a field. The result is True even when nothing
@@ -509,21 +509,21 @@ Public Class clsWebAPI
             json = json.Replace(vbTab, "")
             json = json.Replace(""": """, """:""")
             Dim itemArry() As String = json.Split(",".ToCharArray)
-            Dim jsonKey1 As Hashtable = New Hashtable
+            Dim table As Hashtable = New Hashtable
             For Each item As String In itemArry
                 Dim tp As Integer = item.IndexOf(":")
                 Dim items() As String = item.Split(":".ToCharArray)
                 If items.Length = 2 Then
                     Dim jsonKey As String = items(0)
                     Dim jsonVal As String = items(1)
-                    jsonKey1.Add(RemoveUniCodeESC(RemoveTopTail1Byte(jsonKey)), RemoveUniCodeESC(RemoveTopTail1Byte(jsonVal)))
+                    table.Add(RemoveUniCodeESC(RemoveTopTail1Byte(jsonKey)), RemoveUniCodeESC(RemoveTopTail1Byte(jsonVal)))
                 ElseIf items.Length = 3 Then
                     Dim jsonKey As String = items(0)
                     Dim jsonVal As String = items(1) & ":" & items(2)
-                    jsonKey1.Add(RemoveUniCodeESC(RemoveTopTail1Byte(jsonKey)), RemoveUniCodeESC(RemoveTopTail1Byte(jsonVal)))
+                    table.Add(RemoveUniCodeESC(RemoveTopTail1Byte(jsonKey)), RemoveUniCodeESC(RemoveTopTail1Byte(jsonVal)))
                 End If
             Next
-            Return jsonKey1
+            Return table
         Catch ex As Exception
             WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod().Name & ":" & ex.Message)
             Return Nothing

@@ -57,7 +57,7 @@ Public Class frmUserEntry
     End Property
 
     Private Sub frmUserEntry_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim mssger As String = ""
+        Dim errmsg As String = ""
         Try
             ' Width fits one group box plus its left margin on both sides. With the designer sizes
             ' that is 513 + 14 * 2 + 5 = 546. The company box is moved on top of the personal box
@@ -84,7 +84,7 @@ Public Class frmUserEntry
             InitControls()
             ' InitControls must run first. It sets every combo to index 0 and selects the personal
             ' view, and stored values then overwrite those defaults.
-            SetControlsFromHashTable(mssger)
+            SetControlsFromHashTable(errmsg)
         Catch ex As Exception
             WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod.Name & ":" & ex.Message)
             MessageBox.Show(Me, System.Reflection.MethodBase.GetCurrentMethod().ReflectedType.Name & ":" & System.Reflection.MethodBase.GetCurrentMethod().Name & vbCrLf & ex.Message, TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -732,10 +732,10 @@ Public Class frmUserEntry
                     cmbFromCM.SelectedIndex = CInt(ReadStringFromIni(_iniFile, "UserInfomation", "question_product", ""))
                 End If
                 txtFromCM.Text = ReadStringFromIni(_iniFile, "UserInfomation", "question_product_detail", "")
-                Dim rder As String = ReadStringFromIni(_iniFile, "UserInfomation", "question_send_information", "")
+                Dim sendInfo As String = ReadStringFromIni(_iniFile, "UserInfomation", "question_send_information", "")
                 ' Anything other than "no", including a missing value, selects yes.
-                rdbRcvYes.Checked = rder <> "no"
-                rdbRcvNo.Checked = rder = "no"
+                rdbRcvYes.Checked = sendInfo <> "no"
+                rdbRcvNo.Checked = sendInfo = "no"
             Else
                 lastName.Text = CStr(_JsonHashTable("last_name"))
                 firstName.Text = CStr(_JsonHashTable("first_name"))
@@ -815,9 +815,9 @@ Public Class frmUserEntry
 
                 cmbFromCM.SelectedIndex = CInt(_JsonHashTable("question_product"))
                 txtFromCM.Text = CStr(_JsonHashTable("question_product_detail"))
-                Dim rder As String = CStr(_JsonHashTable("question_send_information"))
-                rdbRcvYes.Checked = rder <> "no"
-                rdbRcvNo.Checked = rder = "no"
+                Dim sendInfo As String = CStr(_JsonHashTable("question_send_information"))
+                rdbRcvYes.Checked = sendInfo <> "no"
+                rdbRcvNo.Checked = sendInfo = "no"
             End If
             Return True
         Catch ex As Exception
