@@ -282,12 +282,12 @@ Partial Public Class SetBackupFrom2
                 Next
             Else
                 Dim tnFind As TreeNode = Nothing
-                Dim tabNo As Integer = 0
+                Dim localRootIndex As Integer = 0
                 Select Case _eModeAct
                     Case enmActMode.PC, enmActMode.PCPro
-                        tabNo = 0
+                        localRootIndex = 0
                     Case enmActMode.FS, enmActMode.FSPro
-                        tabNo = 1
+                        localRootIndex = 1
                 End Select
                 Dim path As String = txtFolder.Text.Trim
                 ' Strips one trailing backslash so the text has the form compared against
@@ -298,7 +298,7 @@ Partial Public Class SetBackupFrom2
                 If path.EndsWith("\") Then
                     path = path.Substring(0, path.Length - 1)
                 End If
-                FindPathFromTreeNode(Me.TreeViewFolder.Nodes.Item(tabNo), path, tnFind)
+                FindPathFromTreeNode(Me.TreeViewFolder.Nodes.Item(localRootIndex), path, tnFind)
                 If tnFind IsNot Nothing Then
                     isExists = True
                 End If
@@ -577,7 +577,7 @@ Partial Public Class SetBackupFrom2
 
             ' This returns the top-level ancestor, not the direct parent, so the check below tells
             ' whether the node lies under the secret-folder server root.
-            tnParent = Me.GetParentNode(e.Node)
+            tnParent = Me.GetRootNode(e.Node)
 
             tSetP.Initialize(enmBackupKind.Folder, False)
             tSetP.BackupObject = e.Node.Name
@@ -652,7 +652,7 @@ Partial Public Class SetBackupFrom2
     ''' <param name="nodeStart">属性を取得したいNode</param>
     ''' <returns>属性が区分けの場合はその設定、親がない場合はNothing、該当が見つからない場合もNothing</returns>
     ''' <remarks></remarks>
-    Private Function GetParentNode(ByVal nodeStart As TreeNode) As TreeNode
+    Private Function GetRootNode(ByVal nodeStart As TreeNode) As TreeNode
         ' A node with no parent is returned as it is.
         While True
             '親要素がない場合はその要素を返す

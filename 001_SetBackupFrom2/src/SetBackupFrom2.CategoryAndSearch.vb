@@ -19,32 +19,32 @@ Partial Public Class SetBackupFrom2
                 Exit Sub
             End If
 
-            Dim folderKind As String = ""
+            Dim folderPath As String = ""
             Dim _index As Integer
             Dim tNode As TreeNode
 
             ' Only these five node texts go on; any other text exits here, whatever the level.
             Select Case node.Text
                 Case "デスクトップ"
-                    folderKind = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
+                    folderPath = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
                     _index = 0
                 Case "ドキュメント"
-                    folderKind = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+                    folderPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
                     _index = 1
                 Case "ミュージック"
-                    folderKind = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)
+                    folderPath = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)
                     _index = 2
                 Case "ピクチャ"
-                    folderKind = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
+                    folderPath = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
                     _index = 3
                 Case "ビデオ"
-                    folderKind = IO.Path.Combine(IO.Path.GetDirectoryName(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)), "videos")
+                    folderPath = IO.Path.Combine(IO.Path.GetDirectoryName(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)), "videos")
                     _index = 4
                 Case Else
                     Exit Sub
             End Select
 
-            tNode = GetNodeFromPath(folderKind, TreeViewFolder.Nodes(0))
+            tNode = GetNodeFromPath(folderPath, TreeViewFolder.Nodes(0))
             If tNode Is Nothing Then
                 Exit Sub
             End If
@@ -485,19 +485,19 @@ Partial Public Class SetBackupFrom2
         End If
 
         If e.Node.Tag IsNot Nothing Then
-            Dim _pathSrc As clsSetting = CType(e.Node.Tag, clsSetting).CloneCopy
+            Dim tSetSrc As clsSetting = CType(e.Node.Tag, clsSetting).CloneCopy
 
             Dim isDoAct As Boolean = False
             ' A child node without its own setting inherits the parent node's setting but keeps
             ' its own IsDoAct, which is passed separately.
-            If Not _pathSrc.isParent Then
-                isDoAct = _pathSrc.IsDoAct
-                _pathSrc = GetParentNodeSetting(e.Node)
+            If Not tSetSrc.isParent Then
+                isDoAct = tSetSrc.IsDoAct
+                tSetSrc = GetParentNodeSetting(e.Node)
             Else
-                isDoAct = _pathSrc.IsDoAct
+                isDoAct = tSetSrc.IsDoAct
             End If
 
-            SearchFolderUnderNode(e, _pathSrc, isDoAct)
+            SearchFolderUnderNode(e, tSetSrc, isDoAct)
         End If
     End Sub
 

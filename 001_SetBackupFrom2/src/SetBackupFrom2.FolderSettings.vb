@@ -593,7 +593,7 @@ Partial Public Class SetBackupFrom2
             tSetParent.RejectFolder.Add(targetPath)
         Else
             'すでに入ってないかをチェックする
-            Dim importFlag As Boolean = False       '追加が重複したときに追加しないフラグ
+            Dim isListed As Boolean = False         '追加が重複したときに追加しないフラグ
             Dim isRemove As Boolean = False         'リムーブフラグ:上位にあった場合true
             Dim index As Integer = -1
             For Each strReject As String In tSetParent.RejectFolder
@@ -614,11 +614,11 @@ Partial Public Class SetBackupFrom2
             End If
             For Each strReject As String In tSetParent.RejectFolder
                 If strReject.ToLower = targetPath Then
-                    importFlag = True
+                    isListed = True
                     Exit For
                 End If
             Next
-            If importFlag = False Then '存在しなければ追加
+            If isListed = False Then '存在しなければ追加
                 tSetParent.RejectFolder.Add(targetPath)
             End If
         End If
@@ -635,17 +635,17 @@ Partial Public Class SetBackupFrom2
         ' The flag is needed because a loop that ends without a match leaves index equal to Count,
         ' which RemoveAt would reject. Only the first match is removed, and entries below
         ' targetPath stay.
-        Dim importFlag As Boolean = False
+        Dim isFound As Boolean = False
         Dim index As Integer = -1
         For index = 0 To tSetParent.RejectFolder.Count - 1
             If tSetParent.RejectFolder(index).ToLower = targetPath.ToLower Then
-                importFlag = True
+                isFound = True
                 Exit For
             End If
         Next
 
         '削除できるのはtSetParent.RejectFolder(index)のtSetParent.RejectFolder.RemoveAt(index)
-        If importFlag Then
+        If isFound Then
             tSetParent.RejectFolder.RemoveAt(index)
         End If
     End Sub

@@ -34,7 +34,7 @@ Partial Public Class SetBackupFrom2
                 treeViewTmp.Nodes(idxNode).ImageIndex = 1
                 treeViewTmp.Nodes(idxNode).SelectedImageIndex = 1
                 Dim tmplist As Dictionary(Of String, String) = GetSharedResources(False)
-                Dim firstNodeName As String = ""
+                Dim shareName As String = ""
                 For Each kvp As KeyValuePair(Of String, String) In tmplist
                     ' Share names ending in "$" are hidden Windows shares and are not listed.
                     If kvp.Key.EndsWith("$") Then
@@ -48,10 +48,10 @@ Partial Public Class SetBackupFrom2
                     If Not Directory.Exists(AddFolderSlash(kvp.Value.ToString())) Then
                         Continue For
                     End If
-                    firstNodeName = kvp.Key.ToString
+                    shareName = kvp.Key.ToString
                     ' The key is the UNC path and the text is only the share name.
                     ' SearchAndExpandTree finds nodes by this key.
-                    treeViewTmp.Nodes(idxNode).Nodes.Add("\\" & My.Computer.Name & "\" & firstNodeName, firstNodeName)
+                    treeViewTmp.Nodes(idxNode).Nodes.Add("\\" & My.Computer.Name & "\" & shareName, shareName)
                     treeViewTmp.Nodes(idxNode).Nodes(treeViewTmp.Nodes(idxNode).Nodes.Count - 1).ImageIndex = 4
                     treeViewTmp.Nodes(idxNode).Nodes(treeViewTmp.Nodes(idxNode).Nodes.Count - 1).SelectedImageIndex = 4
                     ' The placeholder child gives the node an expand button before any of its
@@ -60,7 +60,7 @@ Partial Public Class SetBackupFrom2
 
                     tSetting = New clsSetting
                     tSetting.Initialize(enmBackupKind.ShareFolder, False)
-                    tSetting.BackupObject = "\\" & My.Computer.Name & "\" & firstNodeName
+                    tSetting.BackupObject = "\\" & My.Computer.Name & "\" & shareName
                     tSetting.isNetworkDrive = False
                     tSetting.myShare = True
                     treeViewTmp.Nodes(idxNode).Nodes(treeViewTmp.Nodes(idxNode).Nodes.Count - 1).Tag = tSetting.CloneCopy
@@ -376,7 +376,7 @@ lblSkipSecretFolder:
                 Return True
             End If
 
-            Dim strParent As String = GetParentNode(startNode).Text
+            Dim strParent As String = GetRootNode(startNode).Text
             ' A leaf reached without a match ends this branch.
             If startNode.Nodes.Count = 0 Then
                 Return False

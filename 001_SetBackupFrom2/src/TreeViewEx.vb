@@ -1,7 +1,7 @@
 Public Class TreeViewEx
 
     Private _tvHit As TreeViewHitTestInfo
-    Private _isCheckBox As Boolean = False
+    Private _isOutsideLabel As Boolean = False
 
     ''' <summary>
     ''' A double-click whose mouse-down fell outside the node label is swallowed and never reaches
@@ -10,7 +10,7 @@ Public Class TreeViewEx
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
 
         Try
-            If m.Msg = &H203 And Me._isCheckBox Then
+            If m.Msg = &H203 And Me._isOutsideLabel Then
                 ' ラベル以外でダブルクリックされた時は無効
                 m.Result = IntPtr.Zero
             Else
@@ -39,7 +39,7 @@ Public Class TreeViewEx
             _tvHit = Me.HitTest(e.X, e.Y)
 
             ' ノードのラベル以外の部分がクリックされたかを判定
-            Me._isCheckBox = Not (_tvHit.Location = TreeViewHitTestLocations.Label)
+            Me._isOutsideLabel = Not (_tvHit.Location = TreeViewHitTestLocations.Label)
 
         Catch ex As Exception
         End Try

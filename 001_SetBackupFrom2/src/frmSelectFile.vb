@@ -17,7 +17,7 @@ Public Class frmSelectFile
         _dispPath = dispPath
         _dispBase = dispBase
     End Sub
-    Private Sub frmSelectFolderAndFile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSelectFile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             If _rm IsNot Nothing Then
                 Me.Icon = DirectCast(_rm.GetObject("iconLB"), System.Drawing.Icon)

@@ -75,10 +75,10 @@ Public Class clsWebAPI
             ' write.
             req.Timeout = 3600000
             '' プロキシ設定
-            Dim down As String = ""
+            Dim ieProxyHost As String = ""
             If isUseIESetting = True Then
-                IsUseProxyFromIE(down)
-                proxyHost = down
+                IsUseProxyFromIE(ieProxyHost)
+                proxyHost = ieProxyHost
                 Dim proxy As WebProxy = New WebProxy(proxyHost)
                 proxy.Credentials = New NetworkCredential(proxyUser, proxyPass)
                 req.Proxy = proxy
@@ -256,13 +256,13 @@ Public Class clsWebAPI
             Dim request As System.Net.HttpWebRequest = CType(System.Net.WebRequest.Create(URL), System.Net.HttpWebRequest)
 
             '' プロキシ設定
-            Dim down As String = ""
+            Dim ieProxyHost As String = ""
             If isUseIESetting = True Then
                 WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod().Name & " : [1]")
-                IsUseProxyFromIE(down)
-                ' The host string filled into down replaces the caller's proxyHost, and the caller
+                IsUseProxyFromIE(ieProxyHost)
+                ' The host string filled into ieProxyHost replaces the caller's proxyHost, and the caller
                 ' sees it through ByRef.
-                proxyHost = down
+                proxyHost = ieProxyHost
                 Dim proxy As System.Net.WebProxy = New System.Net.WebProxy(proxyHost)
                 proxy.Credentials = New NetworkCredential(proxyUser, proxyPass)
                 request.Proxy = proxy
@@ -391,13 +391,13 @@ Public Class clsWebAPI
                 If pIP Is Nothing OrElse pIP.Length < 2 Then
                     Return False
                 End If
-                Dim down As String = ""
+                Dim ieProxyHost As String = ""
                 Dim client As System.Net.WebClient = New WebClient()
                 Dim proxy As WebProxy = New WebProxy(pIP(0), CInt(pIP(1)))
 
                 If isUseIESetting = True Then
-                    IsUseProxyFromIE(down)
-                    proxyHost = down
+                    IsUseProxyFromIE(ieProxyHost)
+                    proxyHost = ieProxyHost
                     ' With the IE setting, the host:port proxy built above is replaced by one made
                     ' from the IE proxy string.
                     proxy = New WebProxy(proxyHost)

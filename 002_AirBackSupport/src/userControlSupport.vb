@@ -1513,22 +1513,22 @@ RETRY:
     End Sub
     Private Sub MakeSupportData()
         Try
-            Dim err As String = ""
+            Dim zipPath As String = ""
             Dim ret As Boolean = False
 
-            ' err receives the chosen zip path, not an error text. It is empty only when a
+            ' MakeCompressData fills in the chosen zip path. It is empty only when a
             ' dialog was cancelled, which is why a cancel produces no message.
-            ret = MakeCompressData(_iniFile, err)
+            ret = MakeCompressData(_iniFile, zipPath)
             If Not ret Then
-                If Not err = "" Then
+                If Not zipPath = "" Then
                     MessageBox.Show(Me, "サポートデータの作成に失敗しました。" & vbCrLf _
-                    & err, "警告", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    & zipPath, "警告", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 Exit Sub
             End If
-            ' err still holds the zip path here and is shown under the success text.
+            ' The zip path is shown under the success text.
             MessageBox.Show(Me, "サポートデータの作成に成功しました。" & vbCrLf _
-            & err, "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            & zipPath, "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             ' With a resource manager the archive is only made, not sent.
             If Not _rm Is Nothing Then
@@ -1559,23 +1559,23 @@ RETRY:
             Application.DoEvents()
             Dim sNo As String = ""
             Dim errMsg As String = ""
-            ' The zip path in err is the file that gets uploaded.
-            ret = SendCompressData(err, sNo, errMsg)
+            ' The file at zipPath is the one that gets uploaded.
+            ret = SendCompressData(zipPath, sNo, errMsg)
             If Not ret Then
                 ' This exact text from the upload call means the file upload was cancelled
                 ' after the inquiry itself was registered.
                 If errMsg = "Upload File Canceled" Then
                     MessageBox.Show(Me, "サポートファイルのアップロードはキャンセルされました。" & vbCrLf _
                     & "お問い合わせ情報の登録のみ行いました。" & vbCrLf _
-                    & err, "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    & zipPath, "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
                 MessageBox.Show(Me, "サポートデータの送信に失敗しました。" & vbCrLf _
                 & errMsg & vbCrLf _
-                & err, "警告", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                & zipPath, "警告", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show(Me, "サポートデータの送信に成功しました。" & vbCrLf _
-                & "送信ファイル：" & err & vbCrLf _
+                & "送信ファイル：" & zipPath & vbCrLf _
                 & "サポートNo.：" & sNo, "情報", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
@@ -1735,7 +1735,7 @@ RETRY:
                 Exit Sub
             End If
             url = ""
-            Dim manualPath As String
+            Dim manualFileName As String
 
             Select Case _eAirBack
                 Case clsActivation.enmAirBack.ForPC
@@ -1749,10 +1749,10 @@ RETRY:
                 Case clsActivation.enmAirBack.PlusServer
                     url = ReadStringFromIni(_iniFile, "Download", "manual", MANUAL_PLUSSV)
             End Select
-            manualPath = System.IO.Path.GetFileName(url)
+            manualFileName = System.IO.Path.GetFileName(url)
 
             If Not IsInternetConnected(_proxyUser, _proxyPass, _proxyHost, _isUseIESetting, False) Then
-                Dim fp2 As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(_iniFile), "manual\" & manualPath)
+                Dim fp2 As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(_iniFile), "manual\" & manualFileName)
                 If Not System.IO.File.Exists(fp2) Then
                     MessageBox.Show(Me, "オフラインマニュアルが存在しません。[" & fp2 & "]", "警告", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Else

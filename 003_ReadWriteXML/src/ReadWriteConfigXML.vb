@@ -1506,7 +1506,7 @@ Partial Public Class ReadWriteConfigXML
             Next
 
             ''段階一 確認
-            Dim orgRecMax As Integer = CInt(recMax)
+            Dim lastLogNo As Integer = CInt(recMax)
             Dim isNewLogNo As Boolean = False
             For Each xSeparateSetting As clsSeparateSettings In tSettingsSeparate
                 For Each xSetting As clsSetting In xSeparateSetting.tSetting
@@ -1525,14 +1525,14 @@ Partial Public Class ReadWriteConfigXML
             For Each xSeparateSetting As clsSeparateSettings In tSettingsSeparate
                 For Each xSetting As clsSetting In xSeparateSetting.tSetting
                     If xSetting.logPrefix = "" Then
-                        orgRecMax += 1
+                        lastLogNo += 1
                         ' Five-digit format; numbers above 99999 simply get more digits.
-                        xSetting.logPrefix = orgRecMax.ToString("00000")
+                        xSetting.logPrefix = lastLogNo.ToString("00000")
                     End If
                 Next
             Next
             '出力引数にログ番号の最大数を保存する
-            recMax = orgRecMax
+            recMax = lastLogNo
             Return True
 
         Catch ex As Exception
