@@ -263,9 +263,9 @@ Partial Public Class SetBackupFrom2
                         Select Case CInt(Me.cmbBackupMethod.AutoCompleteCustomSource(Me.cmbBackupMethod.SelectedIndex))
                             Case 0 'RealTime
                                 tSet.BackupMode = enmBackupMode.FULL
-                            Case 1 'Interval
+                            Case 1 'Schedule
                                 tSet.BackupMode = enmBackupMode.DIFFERENTIAL
-                            Case 2 'Schedule
+                            Case 2 'Interval
                                 tSet.BackupMode = enmBackupMode.INCREMENTAL
                             Case 3 'ShutDown
                                 tSet.BackupMode = enmBackupMode.MIRROR

@@ -133,7 +133,7 @@ Partial Public Class SetBackupFrom2
                         ' their previous state.
                         Select Case (.BackupMode)
                             Case 4
-                                '***ミラーリング
+                                '***バックアップしない
                                 cmbBackupMethod.SelectedIndex = 0
 
                                 If (_eModeAct = enmActMode.PCPro) Or (_eModeAct = enmActMode.FSPro) Then
@@ -144,7 +144,7 @@ Partial Public Class SetBackupFrom2
                                 chbCompress.Enabled = True
                                 chbEncryption.Enabled = True
                             Case 0
-                                '***通常
+                                '***リアルタイム
                                 cmbBackupMethod.SelectedIndex = 1
 
                                 'VSS fixed

@@ -252,8 +252,8 @@ Public Class frmSelectFolderAndFile
             Dim lstApp As New List(Of IntPtr)
 
             ' The array is sized for every entry that is enumerated, or only for files when
-            ' _isOnlyFile is set. Each skipped entry must add 1 to intDel so that the resize at
-            ' 542 drops exactly the unused tail. For example, 3 folders and 5 files with 2 skipped
+            ' _isOnlyFile is set. Each skipped entry must add 1 to intDel so that the Array.Resize
+            ' below drops exactly the unused tail. For example, 3 folders and 5 files with 2 skipped
             ' gives an array of 8, resized to 6.
             Dim itmdata(If(_isOnlyFile = True, cDI.GetFiles.Length - 1, cDI.GetDirectories.Length + cDI.GetFiles.Length - 1)) As ListViewItem
 
