@@ -3,7 +3,6 @@ Imports System.Security.AccessControl
 Imports Microsoft.Win32
 Imports ReadWriteXML.ReadWriteConfigXML
 Imports CommonVB.CommonFunc
-Imports CLF = CommonVB.LogFramework
 
 Partial Public Class SetBackupFrom2
     Inherits System.Windows.Forms.UserControl

@@ -1,7 +1,5 @@
 Imports System.ComponentModel
 Imports SetBackupFrom2.frmSelectFolderAndFile
-Imports CommonClass.Functions.Strings
-Imports CommonClass.Functions.MsgBox
 Imports ReadWriteXML
 
 '一覧表示の列項目の内容はFixed定数として保持

@@ -1,6 +1,3 @@
-Imports CommonVB.FileOps
-Imports CommonVB.ExtensionMethods
-
 Module modCommon
 
   ''' <summary>
