@@ -88,8 +88,7 @@ Partial Public Class SetBackupFrom2
             ' Order matters: DelRejectFolder works on tSetParent before it is written back to
             ' tnParent.Tag, and the subfolder's own entry is then dropped from _tSeparateSetting
             ' so only the setting taken from the parent remains.
-            Dim tSetSubOld As clsSetting = tSetSub
-            Dim pathNew As String = tSetSubOld.BackupObject
+            Dim pathNew As String = tSetSub.BackupObject
             DelRejectFolder(tnSub.Name, tSetParent)
 
             For idx As Integer = 0 To Me._tSeparateSetting.tSetting.Count - 1

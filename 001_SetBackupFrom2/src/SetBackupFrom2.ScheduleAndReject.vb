@@ -54,8 +54,6 @@ Partial Public Class SetBackupFrom2
             ' Assigning the WithEvents field hooks SendSchduleData to this new form.
             _frmSchedule = New frmSchedule()
 
-            Dim tSchdule As frmSchedule.typSchdule
-            tSchdule = _frmSchedule.InfoSchedule
             Dim SetSchdule As frmSchedule.typSchdule
             SetSchdule.Initialize()
 
@@ -82,7 +80,6 @@ Partial Public Class SetBackupFrom2
             _frmSchedule.InfoSchedule = SetSchdule
 
             'フォームの再設定
-            tSchdule = Nothing
             _frmSchedule.ShowDialog(Me)
             _frmSchedule.Dispose()
         Catch ex As Exception
@@ -615,8 +612,6 @@ Partial Public Class SetBackupFrom2
             If TreeViewCategory.CheckBoxes Then
                 tSettingCategory.IsDoAct = node.Checked
             End If
-
-            Dim tSetting As clsSetting = nodeFolderStart.Tag
 
             'フォルダビューに反映
             nodeFolderStart.Tag = tSettingCategory.CloneCopy

@@ -57,13 +57,12 @@ Public Class clsWebAPI
             Dim postFileName As String = outPath
             'ファイル名を取得
             Dim uploadFileName As String = System.IO.Path.GetFileName(postFileName)
-            Dim NewUrl As String = UploadUrl
             '文字コードを指定する
             Dim enc As System.Text.Encoding = Encoding.GetEncoding("utf-8")
             'バウンダリーとして使用する、ランダムな文字列を作成する
             Dim boundary As String = System.Environment.TickCount.ToString
             'HttpWebRequestオブジェクトを作成
-            Dim req As System.Net.HttpWebRequest = DirectCast(System.Net.WebRequest.Create(NewUrl), HttpWebRequest)
+            Dim req As System.Net.HttpWebRequest = DirectCast(System.Net.WebRequest.Create(UploadUrl), HttpWebRequest)
             'バッファリングを無効化
             req.AllowWriteStreamBuffering = False
             'メソッドに PUT を指定

@@ -132,7 +132,7 @@ Public Class dlgProxy
     ''' <summary>数字のみ入力可</summary>
     Private Sub txtkey_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPort.KeyPress, txtIP1.KeyPress, txtIP2.KeyPress, txtIP3.KeyPress, txtIP4.KeyPress
         ' Only digits 0-9 and backspace get through; every other typed character is discarded.
-        If (e.KeyChar < Chr(Asc("0"c)) Or Chr(Asc("9"c)) < e.KeyChar) And e.KeyChar <> vbBack Then
+        If (e.KeyChar < "0"c Or "9"c < e.KeyChar) And e.KeyChar <> vbBack Then
             e.Handled = True
         End If
     End Sub

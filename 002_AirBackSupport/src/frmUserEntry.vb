@@ -409,8 +409,7 @@ Public Class frmUserEntry
     ''' becomes "012" in the first box and "5" becomes "0005" in the second.
     ''' </summary>
     Private Sub txtZipCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtZipCode1.LostFocus, txtZipCode2.LostFocus
-        Dim IsState As Boolean = True
-        Select Case IsState
+        Select Case True
             Case sender Is Me.txtZipCode1
                 If Me.txtZipCode1.Text.Trim <> "" Then
                     ''郵便番号１

@@ -1506,7 +1506,7 @@ Partial Public Class ReadWriteConfigXML
             Next
 
             ''段階一 確認
-            Dim lastLogNo As Integer = CInt(recMax)
+            Dim lastLogNo As Integer = recMax
             Dim isNewLogNo As Boolean = False
             For Each xSeparateSetting As clsSeparateSettings In tSettingsSeparate
                 For Each xSetting As clsSetting In xSeparateSetting.tSetting
