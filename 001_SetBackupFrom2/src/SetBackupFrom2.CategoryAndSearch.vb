@@ -27,19 +27,19 @@ Partial Public Class SetBackupFrom2
             Select Case node.Text
                 Case "デスクトップ"
                     folderPath = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-                    _index = 0
+                    _index = CInt(enmBackupKind.Desktop)
                 Case "ドキュメント"
                     folderPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-                    _index = 1
+                    _index = CInt(enmBackupKind.MyDocuments)
                 Case "ミュージック"
                     folderPath = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)
-                    _index = 2
+                    _index = CInt(enmBackupKind.MyMusic)
                 Case "ピクチャ"
                     folderPath = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
-                    _index = 3
+                    _index = CInt(enmBackupKind.MyPictures)
                 Case "ビデオ"
                     folderPath = IO.Path.Combine(IO.Path.GetDirectoryName(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)), "videos")
-                    _index = 4
+                    _index = CInt(enmBackupKind.MyVideos)
                 Case Else
                     Exit Sub
             End Select

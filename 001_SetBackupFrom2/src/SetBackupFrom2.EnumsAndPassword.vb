@@ -476,7 +476,7 @@ Partial Public Class SetBackupFrom2
                                 ' otherwise. Matched entries use _tSeparateFile.Dst and the
                                 ' BackupObject from the R setting.
                                 lstRtn.Add(loopTarget.ToString & "|" & Me._tSeparateFile.Dst & "|" & Me._tSeparateSettingR.tSetting(loopCompare).BackupObject & "|1")
-                            ElseIf Me._tSeparateSettingR.tSetting(loopCompare).kindSfs > 0 Then
+                            ElseIf Me._tSeparateSettingR.tSetting(loopCompare).kindSfs > clsSetting.Sfs.OFF Then
                                 lstRtn.Add(loopTarget.ToString & "|" & Me._tSeparateFile.Dst & "|" & Me._tSeparateSettingR.tSetting(loopCompare).BackupObject & "|2")
                             Else
                                 lstRtn.Add(loopTarget.ToString & "|" & Me._tSeparateFile.Dst & "|" & Me._tSeparateSettingR.tSetting(loopCompare).BackupObject & "|0")
@@ -505,7 +505,7 @@ Partial Public Class SetBackupFrom2
                                 ' Entries without a match use _tSeparateFileS.Dst and the
                                 ' BackupObject from the S setting, with the same flag rule.
                                 lstRtn.Add(loopTarget.ToString & "|" & Me._tSeparateFileS.Dst & "|" & Me._tSeparateSettingS.tSetting(loopTarget).BackupObject & "|1")
-                            ElseIf Me._tSeparateSettingS.tSetting(loopTarget).kindSfs > 0 Then
+                            ElseIf Me._tSeparateSettingS.tSetting(loopTarget).kindSfs > clsSetting.Sfs.OFF Then
                                 lstRtn.Add(loopTarget.ToString & "|" & Me._tSeparateFileS.Dst & "|" & Me._tSeparateSettingS.tSetting(loopTarget).BackupObject & "|2")
                             Else
                                 lstRtn.Add(loopTarget.ToString & "|" & Me._tSeparateFileS.Dst & "|" & Me._tSeparateSettingS.tSetting(loopTarget).BackupObject & "|0")

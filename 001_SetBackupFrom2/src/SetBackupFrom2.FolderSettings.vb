@@ -421,23 +421,23 @@ Partial Public Class SetBackupFrom2
                             ' The numeric mode is chosen by the combo text and must agree with the
                             ' enmBackupMode values read elsewhere. Only "バックアップしない" turns IsDoAct
                             ' off.
-                            d.BackupMode = 4            'dontbackup = 
+                            d.BackupMode = enmBackupMode.NONE            'dontbackup = 
                             d.IsDoAct = False
 
                         Case "リアルタイム" 'Realtime
-                            d.BackupMode = 0            'realTime = 0
+                            d.BackupMode = enmBackupMode.FULL            'realTime = 0
                             d.IsDoAct = True
 
                         Case "スケジュール" 'Schedule
-                            d.BackupMode = 1            'schedule = 1
+                            d.BackupMode = enmBackupMode.DIFFERENTIAL    'schedule = 1
                             d.IsDoAct = True
 
                         Case "インターバル" 'Interval
-                            d.BackupMode = 2            'Interval(x hour)
+                            d.BackupMode = enmBackupMode.INCREMENTAL     'Interval(x hour)
                             d.IsDoAct = True
 
                         Case "シャットダウン" 'Shutdown
-                            d.BackupMode = 3            'ShutDown
+                            d.BackupMode = enmBackupMode.MIRROR          'ShutDown
                             d.IsDoAct = True
 
                     End Select

@@ -164,7 +164,7 @@ Partial Public Class SetBackupFrom2
                 End If
                 ' Only settings with kindSfs 0 are matched under the drives. Secret-folder
                 ' settings are matched further down.
-                If Not tSeparateSetting.tSetting(idxSetting).kindSfs = 0 Then
+                If Not tSeparateSetting.tSetting(idxSetting).kindSfs = clsSetting.Sfs.OFF Then
                     Continue For
                 End If
                 pathScan = tSeparateSetting.tSetting(idxSetting).BackupObject
@@ -245,7 +245,7 @@ Partial Public Class SetBackupFrom2
 
             ''11/30/2011 -------------------------- start Edit
             For idxSetting As Integer = 0 To tSeparateSetting.tSetting.Count - 1
-                If tSeparateSetting.tSetting(idxSetting).kindSfs = 0 Then
+                If tSeparateSetting.tSetting(idxSetting).kindSfs = clsSetting.Sfs.OFF Then
                     Continue For
                 End If
                 If Not tSeparateSetting.tSetting(idxSetting).IsDoAct Then

@@ -63,7 +63,7 @@ Partial Public Class SetBackupFrom2
                                 End If
                                 chbCompress.Enabled = True
                                 chbEncryption.Enabled = True
-                                If .SchduleMode = 0 Then
+                                If .SchduleMode = enmScheduleMode.None Then
                                     lblSchdule.Text = "設定無"
                                 Else
                                     lblSchdule.Text = "設定有"
@@ -128,11 +128,10 @@ Partial Public Class SetBackupFrom2
 
                         grpBoxShell.Enabled = False
 
-                        ' Here BackupMode is matched by its numeric value rather than by enum
-                        ' name. A value not listed leaves cmbBackupMethod and the check boxes in
-                        ' their previous state.
+                        ' A value not listed leaves cmbBackupMethod and the check boxes in their
+                        ' previous state.
                         Select Case (.BackupMode)
-                            Case 4
+                            Case enmBackupMode.NONE
                                 '***バックアップしない
                                 cmbBackupMethod.SelectedIndex = 0
 
@@ -143,7 +142,7 @@ Partial Public Class SetBackupFrom2
 
                                 chbCompress.Enabled = True
                                 chbEncryption.Enabled = True
-                            Case 0
+                            Case enmBackupMode.FULL
                                 '***リアルタイム
                                 cmbBackupMethod.SelectedIndex = 1
 
@@ -155,7 +154,7 @@ Partial Public Class SetBackupFrom2
 
                                 If (_eModeAct = enmActMode.FS) Or (_eModeAct = enmActMode.FSPro) Then
                                     chbCompress.Enabled = True
-                                    If tSet.kindSfs > 0 Then
+                                    If tSet.kindSfs > clsSetting.Sfs.OFF Then
                                         chbCompress.Enabled = False
                                         chbCompress.Visible = False
                                         chbEncryption.Enabled = False
@@ -166,7 +165,7 @@ Partial Public Class SetBackupFrom2
                                         chbEncryption.Enabled = True
                                     End If
                                 End If
-                            Case 1
+                            Case enmBackupMode.DIFFERENTIAL
                                 '***スケジュール設定状況
                                 btnSchedule.Enabled = True
                                 lblSchdule.Enabled = True
@@ -193,7 +192,7 @@ Partial Public Class SetBackupFrom2
 
                                 If (_eModeAct = enmActMode.FS) Or (_eModeAct = enmActMode.FSPro) Then
                                     chbCompress.Enabled = True
-                                    If tSet.kindSfs > 0 Then
+                                    If tSet.kindSfs > clsSetting.Sfs.OFF Then
                                         chbCompress.Enabled = False
                                         chbCompress.Visible = False
                                         chbEncryption.Enabled = False
@@ -205,14 +204,14 @@ Partial Public Class SetBackupFrom2
                                     End If
                                 End If
 
-                                If .SchduleMode = 0 Then
+                                If .SchduleMode = enmScheduleMode.None Then
                                     lblSchdule.Text = "設定無"
                                 Else
                                     lblSchdule.Text = "設定有"
                                 End If
 
                                 grpBoxShell.Enabled = True
-                            Case 3
+                            Case enmBackupMode.MIRROR
                                 cmbBackupMethod.SelectedIndex = 3
 
                                 If (_eModeAct = enmActMode.PCPro) Or (_eModeAct = enmActMode.FSPro) Then
@@ -241,7 +240,7 @@ Partial Public Class SetBackupFrom2
 
                 ' This is applied after both branches so that a secret-folder kind or a cloud
                 ' target hides VSS whatever the mode selected above.
-                If (tSet.kindSfs > 0) Or _isCloud Then
+                If (tSet.kindSfs > clsSetting.Sfs.OFF) Or _isCloud Then
                     chbVSS.Enabled = False
                     chbVSS.Visible = False
                 End If
@@ -254,7 +253,7 @@ Partial Public Class SetBackupFrom2
                 If (_eModeAct = enmActMode.FS) Or (_eModeAct = enmActMode.FSPro) Then
                     chbCompress.Checked = .IsCompress
                     chbEncryption.Checked = .IsEncryption
-                    If tSet.kindSfs = 0 AndAlso chbEncryption.Checked Then btnPassword.Enabled = True
+                    If tSet.kindSfs = clsSetting.Sfs.OFF AndAlso chbEncryption.Checked Then btnPassword.Enabled = True
 
                     ' Path and parameter are shown in one box, joined by a single space, so path
                     ' "C:\a.bat" with parameter "/q" shows "C:\a.bat /q". A blank path empties the

@@ -139,7 +139,7 @@ Partial Public Class SetBackupFrom2
             If tSchdule.IsEveryWeek Then
                 tSetting.SchduleMode = &H1F
             Else
-                tSetting.SchduleMode = 0
+                tSetting.SchduleMode = enmScheduleMode.None
                 For intCnt As Integer = 0 To UBound(tSchdule.IsWeek)
                     If tSchdule.IsWeek(intCnt) Then
                         ' Each ticked IsWeek entry adds its bit, so entries 0 and 2 give 1 + 4 =

@@ -215,7 +215,7 @@ Public Class frmSelectFolderAndFile
             End If
 
             ' For a UNC path the server is pinged first. For example, \\srv\share splits into "",
-            ' "", "srv", so index 2 is the host. A status of 0 is IPStatus.Success.
+            ' "", "srv", so index 2 is the host.
             If TargetFolder.StartsWith("\\") Then
                 Dim aryPath() As String
                 Dim target As System.Net.NetworkInformation.Ping, targetres As System.Net.NetworkInformation.PingReply
@@ -223,7 +223,7 @@ Public Class frmSelectFolderAndFile
                 aryPath = TargetFolder.Split("\"c)
                 target = New System.Net.NetworkInformation.Ping
                 targetres = target.Send(aryPath(2))
-                If Not CInt(targetres.Status) = 0 Then
+                If Not targetres.Status = System.Net.NetworkInformation.IPStatus.Success Then
                     Cursor = Cursors.Default
                     MessageBox.Show(Me, "ネットワーク接続ができませんでした。", CommonVB.CommonFunc.TITLE_ATTENTION, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub

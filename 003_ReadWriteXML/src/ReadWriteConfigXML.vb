@@ -541,7 +541,7 @@ Partial Public Class ReadWriteConfigXML
             DeleteMode = 1                                      'default = 1
             IgnoreSyncGenDelete = 0                             'デフォルトは0:同期で変更・削除された項目を無視しない
             '----------------------------------------------------------------------------------------------------------
-            SchduleMode = 0
+            SchduleMode = CommonFunc.enmScheduleMode.None
             ' ReDim(6) gives seven lists, indexes 0 to 6, one per schedule day, each holding time
             ' strings.
             ReDim DayOfWeek(6)                                   '* Backup run Day
@@ -1566,7 +1566,7 @@ Partial Public Class ReadWriteConfigXML
             Dim convRtnString As String = ""                    'モード「1|0/00,01|1/00,01,02」こんな感じ
             Dim tDayOfWeek() As List(Of String) = Nothing
             ' Mode 0 means no schedule and is stored as an empty string.
-            If tSetDst.SchduleMode = 0 Then Return ""           '無設定の場合は空白返し
+            If tSetDst.SchduleMode = CommonFunc.enmScheduleMode.None Then Return "" '無設定の場合は空白返し
             ' The format is the mode, then one day/times group per day that has times. Mode 1 with
             ' times 00,01 on day 0 and 05 on day 2 gives "1|0/00,01|2/05". Days with no times are
             ' left out.
