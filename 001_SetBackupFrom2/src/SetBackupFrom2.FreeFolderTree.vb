@@ -252,7 +252,7 @@ Partial Public Class SetBackupFrom2
                     Continue For
                 End If
                 For Each nodeScan As TreeNode In treeViewTmp.Nodes(idxNode).Nodes
-                    ''fix bug #292
+                    ''fix bug
                     Dim tmpFolderName As String = GetShareNameFromNick(nodeScan.Name).ToLower
                     Dim tmpBackupObject As String = tSeparateSetting.tSetting(idxSetting).BackupObject.ToLower
                     If tmpBackupObject = tmpFolderName Then
@@ -288,11 +288,11 @@ lblSkipSecretFolder:
                 If tSeparateSetting.tSetting(idx).myShare Then
                     Continue For
                 End If
-                ''BUG#227 -------------------------- start Edit
+                ''-------------------------- start Edit
                 If Not tSeparateSetting.tSetting(idx).BackupObject.StartsWith("\\") Or tSeparateSetting.tSetting(idx).isNetworkDrive Then
                     Continue For
                 End If
-                ''BUG#227 -------------------------- end Edit
+                ''-------------------------- end Edit
                 pathScan = tSeparateSetting.tSetting(idx).BackupObject
                 If Not directoryExistsWithTimeout(pathScan, _timeOut) Then  '05/10/2012
                     Continue For
