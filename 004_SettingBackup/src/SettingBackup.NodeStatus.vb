@@ -27,25 +27,25 @@ Partial Public Class SettingBackup
 
             Dim typNowTag As typNodeTag = nodeSelected.Tag
             Dim typParentNodeTag As New typNodeTag
-            Dim toper = nodeSelected
+            Dim ancestorNode = nodeSelected
 
             ' Walks up to the nearest ancestor that owns its own setting (isTopSet). If no
             ' ancestor does, typParentNodeTag ends as the tree root's tag. For a node with no
             ' parent it stays the empty tag created above.
             Do
                 '一番上の枝の上部ノードを取得
-                toper = toper.Parent
+                ancestorNode = ancestorNode.Parent
 
-                If toper Is Nothing Then
+                If ancestorNode Is Nothing Then
                     Exit Do
                 Else
-                    typParentNodeTag = toper.Tag
+                    typParentNodeTag = ancestorNode.Tag
                     If typParentNodeTag.isTopSet Then Exit Do
                 End If
             Loop
 
             ' No ancestor owns a setting, so this node becomes the top of its own branch.
-            If toper Is Nothing Then typNowTag.isTopSet = True
+            If ancestorNode Is Nothing Then typNowTag.isTopSet = True
 
             Dim isChangedParent As Boolean = False
 
@@ -582,8 +582,7 @@ Partial Public Class SettingBackup
             changeNode.ImageIndex = enmImages.iconUncheckEmptyFolder
             changeNode.SelectedImageIndex = enmImages.iconUncheckEmptyFolder
 
-            Dim eProcJudge As Boolean = typChangeTag.isTopSet
-            Select Case eProcJudge
+            Select Case typChangeTag.isTopSet
                 Case False
                     If typChangeTag.BackupKind = enmBackupKindFolder.RejectFolder Then
                         changeNode.ImageIndex = enmImages.iconUncheckEmptyFolder

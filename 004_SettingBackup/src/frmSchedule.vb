@@ -163,7 +163,7 @@ Public Class frmSchedule
             End If
 
             With DataGridViewWeek
-                Dim levisval As Integer = 0
+                Dim setTimeCount As Integer = 0
 
                 Dim row As Integer
                 Dim col As Integer
@@ -177,13 +177,13 @@ Public Class frmSchedule
                             ' The cell holds the combo text, such as "05", which is converted to
                             ' the Short 5.
                             _tScheduleEdit.SettingDay(col - 1, row) = .Item(col, row).Value
-                            levisval += 1
+                            setTimeCount += 1
                         End If
                     Next
                 Next
 
                 ' At least one run time in the whole grid is required, whatever the week mode.
-                If levisval = 0 Then
+                If setTimeCount = 0 Then
                     MessageBox.Show(Me, "最低１個の時刻設定が必要です。", _
                                                 "FileBackup 注意", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub

@@ -1741,11 +1741,11 @@ FORMATTING_LIST:
         Try
 
             '対象フォルダに含まれるものをアイテムに追加
-            Dim retdeo As modRestore.enmRetMakeList =
+            Dim retItems As modRestore.enmRetMakeList =
                 MakeDeleteItem(pathDel, pd, lstDelete, cntF, cntD)
-            If retdeo = enmRetMakeList.CANCEL Then
+            If retItems = enmRetMakeList.CANCEL Then
                 Return enmRetMakeList.CANCEL
-            ElseIf retdeo = enmRetMakeList.NG Then
+            ElseIf retItems = enmRetMakeList.NG Then
                 Return enmRetMakeList.NG
             End If
             ' The folder itself comes after its contents, so a consumer working in order empties
@@ -2022,8 +2022,7 @@ FORMATTING_LIST:
             ' "LD\02\". Example: "E:\RI\$AFS\LD\02\C\Users" becomes "LD\02\C\Users", then
             ' "C\Users", then "C:\Users". The offset of 6 holds only while generation folders keep
             ' exactly two digits.
-            Dim X As String = RealPath.Substring(0, 2)
-            Select Case X
+            Select Case RealPath.Substring(0, 2)
                 Case "LD"
                     RealPath = RealPath.Substring(6, RealPath.Length - 6)
                     RealPath = RealPath.Substring(0, 1) & ":\" & RealPath.Substring(2, RealPath.Length - 2)

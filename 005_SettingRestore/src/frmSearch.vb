@@ -291,12 +291,12 @@ Public Class frmSearch
             ' The whole form is disabled from here on; every exit path below must set Me.Enabled
             ' back to True.
             Me.Enabled = False
-            Dim tmpClass As New clsListForRestoreOrDelete
-            tmpClass.Clear()
+            Dim restoreList As New clsListForRestoreOrDelete
+            restoreList.Clear()
             Dim cntF As Long = 0
             Dim cntD As Long = 0
-            tmpClass.list = MakeListOfRestore(_tSettingIndex, _tSeparateSettings.tSetting(_tSettingIndex).logPrefix, SelectedListViewItems, cntF, cntD)
-            If tmpClass Is Nothing OrElse tmpClass.list.Count = 0 Then
+            restoreList.list = MakeListOfRestore(_tSettingIndex, _tSeparateSettings.tSetting(_tSettingIndex).logPrefix, SelectedListViewItems, cntF, cntD)
+            If restoreList Is Nothing OrElse restoreList.list.Count = 0 Then
                 MessageBox.Show(Me, "リストアできるものがありません。", TITLE_ATTENTION, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Enabled = True
                 Exit Sub
@@ -305,7 +305,7 @@ Public Class frmSearch
             _RestoreOrDelete = New RestoreOrDelete(_emode, _tSeparateSettings, Nothing)
             ' Restore passes False and 0 where delete passes True and 1; rdbRestoreSelect1.Checked
             ' is passed in both.
-            _RestoreOrDelete.DoAction(_logPath, _isDomain, False, 0, tmpClass.list, Me, _
+            _RestoreOrDelete.DoAction(_logPath, _isDomain, False, 0, restoreList.list, Me, _
                                       _tSettingMain.tSeparateFile(_tSeparateIndex).Dst, _tSeparateSettings.tSetting(_tSettingIndex), cntF, cntD, rdbRestoreSelect1.Checked, False, False, False, False)
             '検索インスタンス破棄
             If _RestoreOrDelete IsNot Nothing Then
@@ -313,8 +313,8 @@ Public Class frmSearch
                 ' returns.
                 _RestoreOrDelete.Dispose()
             End If
-            If tmpClass IsNot Nothing Then
-                tmpClass.Dispose()
+            If restoreList IsNot Nothing Then
+                restoreList.Dispose()
             End If
             ' The log entry is written only when no exception occurred.
             _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Operation, Now, AccessLog.AccessLog.enmMessageLevel.None, Me.Name, "frmSearch", 0, 0, 0, "", "リストア実行されました。", "", "", "")
@@ -347,24 +347,24 @@ Public Class frmSearch
             ' Controls are re-enabled by EnabledControls(True) in Finally on every path, including
             ' the early exit below.
             EnabledControls(False)
-            Dim tmpClass As New clsListForRestoreOrDelete
+            Dim deleteList As New clsListForRestoreOrDelete
             Dim cntF As Long = 0
             Dim cntD As Long = 0
-            tmpClass.list = MakeListOfDelete(SelectedListViewItems, cntF, cntD)
-            If tmpClass Is Nothing OrElse tmpClass.list.Count = 0 Then
+            deleteList.list = MakeListOfDelete(SelectedListViewItems, cntF, cntD)
+            If deleteList Is Nothing OrElse deleteList.list.Count = 0 Then
                 MessageBox.Show(Me, "削除できるものがありません。", TITLE_ATTENTION, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Me.Enabled = True
                 Exit Sub
             End If
             '削除実行
             _RestoreOrDelete = New RestoreOrDelete(_emode, _tSeparateSettings, Nothing)
-            Dim result As Boolean = _RestoreOrDelete.DoAction(_logPath, _isDomain, True, 1, tmpClass.list, Me, _
+            Dim result As Boolean = _RestoreOrDelete.DoAction(_logPath, _isDomain, True, 1, deleteList.list, Me, _
                                              _tSettingMain.tSeparateFile(_tSeparateIndex).Dst, _tSeparateSettings.tSetting(_tSettingIndex), cntF, cntD, rdbRestoreSelect1.Checked, False, False, False, False)
             If _RestoreOrDelete IsNot Nothing Then
                 _RestoreOrDelete.Dispose()
             End If
-            If tmpClass IsNot Nothing Then
-                tmpClass.Dispose()
+            If deleteList IsNot Nothing Then
+                deleteList.Dispose()
             End If
             ' Rows stay in the list when DoAction reports failure.
             If result = False Then
@@ -447,7 +447,7 @@ Public Class frmSearch
                 ' Only the name and size columns get their own sort kind; all other columns use
                 ' Nan.
                 Case 2
-                    enumSort = enmSortItem.tmpLenght
+                    enumSort = enmSortItem.Size
             End Select
             ' Assigning the comparer sorts the list at once. It is cleared straight after, so the
             ' order stays, but rows added by a later search are not re-sorted.
@@ -540,25 +540,25 @@ Public Class frmSearch
             EnabledControls(False)
             ' Keywords are separated by colons. An empty keyword between two colons yields the
             ' pattern ^.*().*$, which matches every path.
-            Dim tmp As String() = Split(txtFreeWord.Text.Trim, ":")
-            If tmp Is Nothing OrElse tmp.Length = 0 Then Exit Sub
+            Dim keywords As String() = Split(txtFreeWord.Text.Trim, ":")
+            If keywords Is Nothing OrElse keywords.Length = 0 Then Exit Sub
             '-----------------------------------
             'これより検索
             '-----------------------------------
             _isSearchCanceled = False
             Me.Cursor = Cursors.WaitCursor
-            If tmp.Length = 1 Then
-                If tmp(0) = "" Or tmp(0) = _SaveHint Then
-                    tmp(0) = "*"
+            If keywords.Length = 1 Then
+                If keywords(0) = "" Or keywords(0) = _SaveHint Then
+                    keywords(0) = "*"
                 End If
             End If
             If chkboxIncludeUpdate.Checked Then
                 ' The dates are passed as eight-digit yyyyMMdd strings, or as empty strings for an
                 ' open end.
                 SearchAndDisp(txtYearS.Text & txtMonthS.Text & txtDayS.Text, _
-                              txtYearE.Text & txtMonthE.Text & txtDayE.Text, tmp)
+                              txtYearE.Text & txtMonthE.Text & txtDayE.Text, keywords)
             Else
-                SearchAndDisp("", "", tmp)
+                SearchAndDisp("", "", keywords)
             End If
             Me.Cursor = Cursors.Default
             ' After a cancel, the rows found so far stay in the list.
@@ -639,16 +639,16 @@ Public Class frmSearch
                 If _isSearchCanceled Then
                     Exit For
                 End If
-                Dim lp2 As Integer = 0
+                Dim generation As Integer = 0
                 Do
                     ' The ** in txtSearchPath is replaced by each generation number from 00 to 99
                     ' in turn, and missing generation folders are skipped.
-                    serchPathNow = txtSearchPath.Text.Replace("**", lp2.ToString("00"))
+                    serchPathNow = txtSearchPath.Text.Replace("**", generation.ToString("00"))
                     If Directory.Exists(AddFolderSlash(serchPathNow)) Then
                         SearchFile(serchPathNow, findStart, findEnd, StrDiv(lp).Trim)
                     End If
-                    lp2 += 1
-                Loop Until lp2 > 99
+                    generation += 1
+                Loop Until generation > 99
             Next
         Catch ex As Exception
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodInfo.GetCurrentMethod.Name)
@@ -700,7 +700,6 @@ Public Class frmSearch
                 Dim itemName As String = lvi.SubItems(0).Text
                 Dim itemPath As String = lvi.SubItems(1).Text
                 Dim itemSize As String = lvi.SubItems(2).Text
-                Dim generation As String = lvi.SubItems(4).Text
                 If itemSize = "" Then
                     ' The folder's own entry goes before its contents so that it exists before
                     ' files are restored into it.
@@ -740,7 +739,6 @@ Public Class frmSearch
                 Dim itemName As String = lvi.SubItems(0).Text
                 Dim itemPath As String = lvi.SubItems(1).Text
                 Dim itemSize As String = lvi.SubItems(2).Text
-                Dim generation As String = lvi.SubItems(4).Text
                 If itemSize = "" Then
                     ' Contents are listed before the folder itself, so each folder is empty by the
                     ' time its own entry is processed.
@@ -968,7 +966,7 @@ skipProcess:
 #Region " DispListViewItem "
     ''' <summary>
     ''' The sub-item order of name, folder, size, update time and generation is what
-    ''' MakeListOfRestore and MakeListOfDelete read back at indexes 0 to 4. A folder (length -1)
+    ''' MakeListOfRestore and MakeListOfDelete read back at indexes 0 to 2. A folder (length -1)
     ''' gets an empty size cell.
     ''' </summary>
     Private Function DispListViewItem(ByVal nameObj As String, _

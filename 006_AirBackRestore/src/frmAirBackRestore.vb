@@ -62,10 +62,10 @@ Public Class frmAirBackRestore
                 Exit Sub
             End If
 
-            Dim seinss As enmModeRestore = enmModeRestore.HardDisk
+            Dim restoreMode As enmModeRestore = enmModeRestore.HardDisk
             'StandAloneの場合
             If _isStandAlone = True Then
-                seinss = enmModeRestore.StandAlone
+                restoreMode = enmModeRestore.StandAlone
             Else
                 ' A failure here shows its own message, and loading still continues to Init.
                 MakeSettingForBackupTo()
@@ -80,7 +80,7 @@ Public Class frmAirBackRestore
                 seinssKey = GetOneDayPassword()
 
             End If
-            Me.SettingRestore.Init(seinss, _SetPath, _LogPath, _SettingMain, _SettingsSeparate, _AccessLog, _LKey, seinssKey, _rm)
+            Me.SettingRestore.Init(restoreMode, _SetPath, _LogPath, _SettingMain, _SettingsSeparate, _AccessLog, _LKey, seinssKey, _rm)
 
             Me.Cursor = Cursors.Default
 
@@ -189,7 +189,7 @@ Public Class frmAirBackRestore
 
         Try
 
-            Dim richPath As String = Application.ExecutablePath
+            Dim exePath As String = Application.ExecutablePath
 
             If srcPath.StartsWith("\\") = True Then
                 Return srcPath
@@ -199,7 +199,7 @@ Public Class frmAirBackRestore
             ' For example, exe "D:\Tools\r.exe" and path "E:\data" give "D:\data". UNC paths are
             ' returned unchanged. A path shorter than two characters throws, shows a message and
             ' returns "".
-            Return richPath.Substring(0, 2) + srcPath.Substring(2, srcPath.Length - 2)
+            Return exePath.Substring(0, 2) + srcPath.Substring(2, srcPath.Length - 2)
 
         Catch ex As Exception
             MessageBox.Show(Me, MethodBase.GetCurrentMethod().ReflectedType.Name + ":" + MethodBase.GetCurrentMethod().Name + vbCrLf + ex.Message, TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Error)

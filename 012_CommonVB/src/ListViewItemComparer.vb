@@ -18,7 +18,6 @@ Public Class ListViewItemComparer
         STR = Name1
         Name = Name1
         VALUE = Size
-        tmpLenght = Size
         PATH = Other
         Nan = Other
         ' 008 の呼び名

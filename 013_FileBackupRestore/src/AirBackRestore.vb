@@ -32,7 +32,7 @@ Module AirBackRestore
     ''' リストアに必要なフォルダ (バックアップ先の設定フォルダ) を用意する
     ''' </summary>
     ''' <returns>用意できた場合 True</returns>
-    Public Function d_NewBackRestore() As Boolean
+    Public Function CreateSettingFolder() As Boolean
         Try
             System.IO.Directory.CreateDirectory(_SetPath)
             Return True

@@ -85,7 +85,7 @@ Public Class frmStartup
             _FromAgent.StartServer(_HostName, _PortAgentToAR)
 
             '(最後のバックアップデータを作成する)
-            Dim bolRetParam As Boolean = d_NewBackRestore()
+            Dim bolRetParam As Boolean = CreateSettingFolder()
             ' A failure ends up in the Catch below, which shows the message and exits.
             If Not bolRetParam Then Throw New DirectoryNotFoundException("操作に必要なディレクトリが生成できませんでした。")
 
