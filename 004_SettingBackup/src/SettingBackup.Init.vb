@@ -351,7 +351,7 @@ Partial Public Class SettingBackup
     End Sub
 
     Private Sub _frmSelectFile_SendRejectData(ByVal dispFolder As String, ByVal lstFile As System.Collections.Generic.List(Of String), ByVal lstFlag As System.Collections.Generic.List(Of Boolean)) Handles _frmSelectFile.SendRejectData
-        Dim msg As String
+        Dim rejectFile As String
         Dim tNodeTag As typNodeTag
         Dim Hit As Integer = 0
         Dim chkFile As String = ""
@@ -366,7 +366,7 @@ Partial Public Class SettingBackup
             tNodeTag = CType(Me.TreeViewBackup.SelectedNode.Tag, typNodeTag)
             If tNodeTag.index < 0 Then Exit Sub
 
-            msg = ""
+            rejectFile = ""
             ' Makes dispFolder relative to the target. For a share, the "<shareName>" marker is
             ' cut from BackupObject and then "\\machine\share" plus the rest is removed: with
             ' BackupObject "<data>\docs", share "data" and machine "PC1", "\\PC1\data\docs\sub"
@@ -422,8 +422,8 @@ Partial Public Class SettingBackup
             _tSeparateSettingsBk.tSetting(tNodeTag.index).RejectFile.Clear()
             ' The target's list is refilled item by item from _tNowSetting rather than pointed at
             ' the same list.
-            For Each msg In _tNowSetting.RejectFile
-                _tSeparateSettingsBk.tSetting(tNodeTag.index).RejectFile.Add(msg)
+            For Each rejectFile In _tNowSetting.RejectFile
+                _tSeparateSettingsBk.tSetting(tNodeTag.index).RejectFile.Add(rejectFile)
             Next
 
             If _isPossibleChange Then ChangeNodeStatus(Me.TreeViewBackup.SelectedNode, _tNowSetting.BackupKindFolder, False, True)

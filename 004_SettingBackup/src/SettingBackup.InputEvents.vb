@@ -138,8 +138,8 @@ Partial Public Class SettingBackup
 
     Private Sub btnPassword_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPassword.Click
         Try
-            Dim isSetOtherAccount As Boolean = False
-            Dim strSetOtherAccountPasswd As String = Nothing
+            Dim hasStoredPassphrase As Boolean = False
+            Dim storedPassphrase As String = Nothing
 
             ' This searches the copy that btnReset restores from, not the edited list, for an
             ' encrypted entry with the same backup target, compared case-insensitively. If several
@@ -147,16 +147,16 @@ Partial Public Class SettingBackup
             For icntFile As Integer = 0 To _tSeparateSettingsComp.tSetting.Count - 1
                 If _tSeparateSettingsComp.tSetting(icntFile).BackupObject.ToLower = _tNowSetting.BackupObject.ToLower() Then
                     If _tSeparateSettingsComp.tSetting(icntFile).IsEncryption Then
-                        isSetOtherAccount = True
-                        strSetOtherAccountPasswd = _tSeparateSettingsComp.tSetting(icntFile).PassPhrase
+                        hasStoredPassphrase = True
+                        storedPassphrase = _tSeparateSettingsComp.tSetting(icntFile).PassPhrase
                     End If
                 End If
             Next
             ' Once that copy holds an encrypted passphrase for the target, this button can only
             ' check it, not replace it. The input dialog opens only when no such entry exists.
-            If isSetOtherAccount = True Then
+            If hasStoredPassphrase = True Then
                 Dim dlgCheck As New dlgCheckPassphrase
-                dlgCheck.SetPassphrase = DoDecryptPassphrase(strSetOtherAccountPasswd)
+                dlgCheck.SetPassphrase = DoDecryptPassphrase(storedPassphrase)
                 dlgCheck.ShowDialog(Me)
                 dlgCheck.Dispose()
             Else

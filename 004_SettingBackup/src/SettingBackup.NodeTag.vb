@@ -218,16 +218,16 @@ Partial Public Class SettingBackup
 
     Private Function GetRootPath(pathSrc As String) As String
         Try
-            ' InStr is 1-based, so exclude_1 is also the 0-based index of the character after "<".
+            ' InStr is 1-based, so posOpen is also the 0-based index of the character after "<".
             ' For "<docs>\a", InStr gives 1 and 6, and Substring(1, 4) returns "docs".
-            Dim exclude_1 As Integer = InStr(pathSrc, "<")
-            Dim exclude_2 As Integer = InStr(pathSrc, ">")
-            If exclude_1 = 0 Or exclude_2 = 0 Then
+            Dim posOpen As Integer = InStr(pathSrc, "<")
+            Dim posClose As Integer = InStr(pathSrc, ">")
+            If posOpen = 0 Or posClose = 0 Then
                 ' Path.GetPathRoot gives "C:\", which is trimmed to "C:" to match GetRealPath of a
                 ' top node.
                 Return Path.GetPathRoot(pathSrc).Replace(":\", ":")
             Else
-                Return "<" & pathSrc.Substring(exclude_1, exclude_2 - exclude_1 - 1) & ">"
+                Return "<" & pathSrc.Substring(posOpen, posClose - posOpen - 1) & ">"
             End If
         Catch ex As Exception
             ' A malformed path yields "", which matches no top node.

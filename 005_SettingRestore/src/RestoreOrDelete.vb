@@ -293,7 +293,7 @@ Public Class RestoreOrDelete
             Dim arr = GetInfoCount(FolderBackupTo)
 
             Dim preKey As String = ""
-            Dim preFile As String = ""
+            Dim preLogKey As String = ""
 
             _pd = New ProgressDialog
             _pd.Title = "リストア進捗状況"
@@ -308,7 +308,7 @@ Public Class RestoreOrDelete
             Do
                 If Not (i < lstRestore.Count) Then
                     '!!! 最後のキーのログを出力
-                    _AccessLog.WriteLog(enmLogKind.AllUser, Now, enmMessageLevel.Infomation, "RestoreOrDelete", "GoRestore", 0, 0, 0, FolderBackupTo, EditSuccessString(cntOkF, cntNgF, cntOkD, cntNgD), " ", preKey, preFile)
+                    _AccessLog.WriteLog(enmLogKind.AllUser, Now, enmMessageLevel.Infomation, "RestoreOrDelete", "GoRestore", 0, 0, 0, FolderBackupTo, EditSuccessString(cntOkF, cntNgF, cntOkD, cntNgD), " ", preKey, preLogKey)
                     Exit Do
                 End If
 
@@ -498,7 +498,7 @@ Public Class RestoreOrDelete
                 _pd.Message = _pd.Value.ToString & "/" & lstRestore.Count.ToString & "件 リストア完了..."
 
                 preKey = sp(0)
-                preFile = sp(1)
+                preLogKey = sp(1)
                 preGroup = sp(2)
 
                 i += 1
@@ -668,7 +668,7 @@ Public Class RestoreOrDelete
             End If
 
             Dim dlgConfFileOverWrite As dlgOverWrite
-            Dim IntReturn As enmDlgRet = enmDlgRet.YES
+            Dim dlgRet As enmDlgRet = enmDlgRet.YES
             dlgConfFileOverWrite = New dlgOverWrite(isReadonly, System.IO.Path.GetFileName(FileName), pd.Location)
             dlgConfFileOverWrite.Location = pd.Location
             isReadonly = False
@@ -678,17 +678,17 @@ Public Class RestoreOrDelete
             isAllNo = False
             Select Case dlgConfFileOverWrite.ShowDialog()
                 Case DialogResult.Yes
-                    IntReturn = enmDlgRet.YES
+                    dlgRet = enmDlgRet.YES
                 Case DialogResult.OK
                     isOverWrite = True
-                    IntReturn = enmDlgRet.ALL
+                    dlgRet = enmDlgRet.ALL
                 Case DialogResult.No
-                    IntReturn = enmDlgRet.NO
+                    dlgRet = enmDlgRet.NO
                 Case DialogResult.Ignore
                     isAllNo = True
-                    IntReturn = enmDlgRet.ALLNO
+                    dlgRet = enmDlgRet.ALLNO
                 Case DialogResult.Cancel
-                    IntReturn = enmDlgRet.CANCEL
+                    dlgRet = enmDlgRet.CANCEL
             End Select
             dlgConfFileOverWrite.Dispose()
 
@@ -702,7 +702,7 @@ Public Class RestoreOrDelete
             pd.TopMost = True
             pd.Message = "リストア中です"
 
-            Return IntReturn
+            Return dlgRet
 
         Catch ex As System.Exception
             Throw New ApplicationException(ex.Message & vbCrLf & System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -817,7 +817,7 @@ Public Class RestoreOrDelete
                                     isAttributeRet = False
                                     ' Clearing the attribute is tried up to 10 times, 100 ms
                                     ' apart. Only the 10th failed attempt is logged.
-                                    For Attr As Integer = 1 To 10
+                                    For attempt As Integer = 1 To 10
                                         Try
                                             System.IO.File.SetAttributes(RestoreSplitter(2), System.IO.FileAttributes.Normal)
                                             tFileAttributes = System.IO.File.GetAttributes(RestoreSplitter(2))
@@ -826,7 +826,7 @@ Public Class RestoreOrDelete
                                                 Exit For
                                             End If
                                         Catch ex As Exception
-                                            If Attr >= 10 Then
+                                            If attempt >= 10 Then
                                                 _AccessLog.WriteLog(enmLogKind.Close, Now, enmMessageLevel.Warning, "RestoreOrDelete", "GoDelete(File)", 0, 0, GetLastError(), RestoreSplitter(2), "", " ", "", "")
                                             Else
                                                 System.Threading.Thread.Sleep(100)
@@ -844,7 +844,7 @@ Public Class RestoreOrDelete
 
                             ' Delete is retried like this too. An item counts as a success only
                             ' once the path is really gone.
-                            For Attr As Integer = 1 To 10
+                            For attempt As Integer = 1 To 10
                                 Try
                                     System.IO.File.Delete(RestoreSplitter(2))
                                     If System.IO.File.Exists(RestoreSplitter(2)) = False Then
@@ -852,7 +852,7 @@ Public Class RestoreOrDelete
                                         Exit For
                                     End If
                                 Catch ex As Exception
-                                    If Attr >= 10 Then
+                                    If attempt >= 10 Then
                                         _AccessLog.WriteLog(enmLogKind.Close, Now, enmMessageLevel.Warning, "RestoreOrDelete", "GoDelete(File)", 0, 0, GetLastError(), RestoreSplitter(2), "", " ", "", "")
                                     Else
                                         System.Threading.Thread.Sleep(100)
@@ -880,7 +880,7 @@ Public Class RestoreOrDelete
                                 If IsDelReadOnly Then
                                     '!!! 読み取り専用属性を上書き
                                     isAttributeRet = False
-                                    For Attr As Integer = 1 To 10
+                                    For attempt As Integer = 1 To 10
                                         Try
                                             System.IO.File.SetAttributes(CommonVB.CommonFunc.AddFolderSlash(RestoreSplitter(2)), System.IO.FileAttributes.Normal)
                                             tFileAttributes = System.IO.File.GetAttributes(CommonVB.CommonFunc.AddFolderSlash(RestoreSplitter(2)))
@@ -889,7 +889,7 @@ Public Class RestoreOrDelete
                                                 Exit For
                                             End If
                                         Catch ex As Exception
-                                            If Attr >= 10 Then
+                                            If attempt >= 10 Then
                                                 _AccessLog.WriteLog(enmLogKind.Close, Now, enmMessageLevel.Warning, "RestoreOrDelete", "GoDelete(Folder)", 0, 0, GetLastError(), RestoreSplitter(2), "", " ", "", "")
                                             Else
                                                 System.Threading.Thread.Sleep(100)
@@ -905,7 +905,7 @@ Public Class RestoreOrDelete
                                 End If
                             End If
 
-                            For Attr As Integer = 1 To 10
+                            For attempt As Integer = 1 To 10
                                 Try
                                     ' Directory.Delete without the recursive flag removes only
                                     ' empty folders. A folder that still has contents fails all 10
@@ -916,7 +916,7 @@ Public Class RestoreOrDelete
                                         Exit For
                                     End If
                                 Catch ex As Exception
-                                    If Attr >= 10 Then
+                                    If attempt >= 10 Then
                                         _AccessLog.WriteLog(enmLogKind.Close, Now, enmMessageLevel.Warning, "RestoreOrDelete", "GoDelete(Folder)", 0, 0, GetLastError(), RestoreSplitter(2), "", " ", "", "")
                                     Else
                                         System.Threading.Thread.Sleep(100)

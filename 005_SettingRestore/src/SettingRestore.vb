@@ -1673,7 +1673,7 @@ FORMATTING_LIST:
             End If
             '別世代バックアップ先パス
             Dim targetBaseGen As String = GetTargetBase(eRX77SourceType, Me.cmbSelBackupSet.Text) & GetGenerationString()
-            Dim strMkDir As String = ""
+            Dim pathItem As String = ""
             For Each item As ListViewItem In ListViewTmp.Items
                 If pd.Canceled Then
                     lstMake.Clear()
@@ -1684,21 +1684,21 @@ FORMATTING_LIST:
                 ' basePath is the selected node's Tag, a full path, so Path.Combine returns
                 ' basePath unchanged and the result is "<Tag>\<item>". targetBaseGen has no effect
                 ' on the path here.
-                strMkDir = IO.Path.Combine(IO.Path.Combine(targetBaseGen, basePath), item.Text)
+                pathItem = IO.Path.Combine(IO.Path.Combine(targetBaseGen, basePath), item.Text)
 
                 Select Case True
-                    Case Directory.Exists(AddFolderSlash(strMkDir))
-                        Dim retMk As enmRetMakeList = MakeListOfDelete(strMkDir, lstMake, pd, Me.ParentForm, cntF, cntD)
+                    Case Directory.Exists(AddFolderSlash(pathItem))
+                        Dim retMk As enmRetMakeList = MakeListOfDelete(pathItem, lstMake, pd, Me.ParentForm, cntF, cntD)
                         ' One failing or cancelled folder clears everything gathered so far, so no
                         ' partial delete list is returned.
                         If Not retMk = modRestore.enmRetMakeList.OK Then
                             lstMake.Clear()
                             Return retMk
                         End If
-                    Case File.Exists(strMkDir)
+                    Case File.Exists(pathItem)
                         ' Delete records start with an empty field, "|<entry kind>|<path>", unlike
                         ' restore records.
-                        lstMake.Add("|" & enmKindFileLOG.FILE & "|" & strMkDir)
+                        lstMake.Add("|" & enmKindFileLOG.FILE & "|" & pathItem)
                         cntF += 1
                         pd.CountUp()
                         pd.Message = "削除リスト作成中... " & pd.Total.ToString
@@ -2314,7 +2314,7 @@ FORMATTING_LIST:
                 'List作成
                 .Nodes.Clear()
                 Dim ii As Int32 = 0
-                Dim strNP As String = ""
+                Dim backupRelPath As String = ""
                 Dim indexSet = If(_hasCloud, cmbSelBackupSet.SelectedIndex + 1, cmbSelBackupSet.SelectedIndex)
 
                 For Each tSet As clsSetting In _SeparateSettingsPC(indexSet).tSetting
@@ -2329,24 +2329,24 @@ FORMATTING_LIST:
                         .Nodes(.Nodes.Count - 1).ImageIndex = 0
                         .Nodes(.Nodes.Count - 1).SelectedImageIndex = 0
                         .Nodes(.Nodes.Count - 1).ToolTipText = tSet.BackupObject
-                        strNP = ChangeShareToBackupPath(tSet.BackupObject)
-                        If Not strNP = "" Then
+                        backupRelPath = ChangeShareToBackupPath(tSet.BackupObject)
+                        If Not backupRelPath = "" Then
                             If tSet.BackupObject.StartsWith("\\") Then
                                 'SP MyShareの場合は先頭の要素を除いたパス
                                 If tSet.myShare = True Then
                                     '########################################################################
-                                    Dim x() As String = strNP.Split(CType("\", Char))
+                                    Dim x() As String = backupRelPath.Split(CType("\", Char))
                                     ' Drops the first segment: "a\b\c" becomes "\b\c". Because
-                                    ' strNP now starts with "\", the SP Tag adds none after the
+                                    ' backupRelPath now starts with "\", the SP Tag adds none after the
                                     ' generation.
-                                    strNP = ""
+                                    backupRelPath = ""
                                     For jj As Int32 = 1 To x.Length - 1
-                                        strNP &= "\" & x(jj)
+                                        backupRelPath &= "\" & x(jj)
                                     Next
                                     '########################################################################
-                                    .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(cmbSelBackupSet.Text, "RI\$AFS\" & FIX_DIR(2) & "\" & GetGenerationString() & strNP)
+                                    .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(cmbSelBackupSet.Text, "RI\$AFS\" & FIX_DIR(2) & "\" & GetGenerationString() & backupRelPath)
                                 Else
-                                    .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(cmbSelBackupSet.Text, "RI\$AFS\" & FIX_DIR(1) & "\" & GetGenerationString() & "\" & strNP)
+                                    .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(cmbSelBackupSet.Text, "RI\$AFS\" & FIX_DIR(1) & "\" & GetGenerationString() & "\" & backupRelPath)
                                 End If
                             End If
                         Else
@@ -2370,22 +2370,22 @@ FORMATTING_LIST:
 
                         Dim isNP As Boolean
                         If tSet.kindSfs > 0 Then
-                            strNP = tSet.BackupObject
+                            backupRelPath = tSet.BackupObject
                             isNP = False
                         Else
                             ' Mapped drives resolve to UNC form and are stored under the network
                             ' kind. SFS folders use BackupObject as is.
-                            strNP = GetUNCFromFullPath(tSet.BackupObject)
-                            isNP = strNP.StartsWith("\\")
+                            backupRelPath = GetUNCFromFullPath(tSet.BackupObject)
+                            isNP = backupRelPath.StartsWith("\\")
                         End If
-                        strNP = ChangeShareToBackupPath(strNP)
-                        If Not strNP = "" Then
+                        backupRelPath = ChangeShareToBackupPath(backupRelPath)
+                        If Not backupRelPath = "" Then
                             If isNP Then
-                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(1) & "\" & GetGenerationString() & "\" & strNP)
+                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(1) & "\" & GetGenerationString() & "\" & backupRelPath)
                             ElseIf tSet.kindSfs > 0 Then
-                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(3) & "\" & GetGenerationString() & "\" & strNP)
+                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(3) & "\" & GetGenerationString() & "\" & backupRelPath)
                             Else
-                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(0) & "\" & GetGenerationString() & "\" & strNP)
+                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(0) & "\" & GetGenerationString() & "\" & backupRelPath)
                             End If
                         Else
                             .Nodes(.Nodes.Count - 1).Tag = ""

@@ -832,14 +832,14 @@ Public Class frmSearch
             ' relative to that first root.
             Static savePath As String = SearchPath
             Dim viewName As String = ""
-            Dim viewPath As String = ""
+            Dim sourceDir As String = ""
             Dim viewGeneration As String = ""
             Dim eRX77Source As enmRX77SourceType = enmRX77SourceType.Nan
             Dim fInfo As System.IO.FileInfo = Nothing
             ' 見つけたパス (FullName) と同じ書き方にする (Mono (MONO_IOMAP) の FullName は区切りが「/」)
             Dim realPath As String = New System.IO.DirectoryInfo(System.IO.Path.Combine(AddFolderSlash(_SetBackupPath), "RI\$AFS")).FullName
             Dim isTarget As Boolean = False
-            Dim searchKey As String = ""
+            Dim updateDate As String = ""
             Dim Searching As Boolean = False
             Dim sKey As String = ""
             For Each pathNow As String In System.IO.Directory.GetFiles(SearchPath & "\")
@@ -852,15 +852,15 @@ Public Class frmSearch
                 ' Removing realPath leaves \<source folder>\<generation>\..., the layout built by
                 ' GetTargetBase and txtSearchPath. For \LD\03\C\a.txt, characters 1-2 give LD and
                 ' characters 4-5 give 03.
-                viewPath = viewName.Substring(1, 2) '\01\D\ -> 01
+                sourceDir = viewName.Substring(1, 2) '\LD\03\C\ -> LD
                 viewGeneration = viewName.Substring(4, 2) '\01\D\世代番号 -> 世代番号
-                eRX77Source = ChgRx77SourceType(viewPath)
+                eRX77Source = ChgRx77SourceType(sourceDir)
                 isTarget = False
                 Searching = False
                 ' yyyyMMdd text compares correctly as a plain string against findStart and findEnd
                 ' only because the date boxes are zero-padded on LostFocus. Both ends of the range
                 ' are inclusive, at day granularity.
-                searchKey = fInfo.LastWriteTime.ToString("yyyyMMdd")
+                updateDate = fInfo.LastWriteTime.ToString("yyyyMMdd")
                 sKey = StrDiv.ToLower
                 sKey = sKey.Replace(".", "\.")
                 sKey = sKey.Replace("*", ".*")
@@ -876,15 +876,15 @@ Public Class frmSearch
                         Case findStart = "" And findEnd = ""
                             isTarget = True
                         Case findStart <> "" And findEnd = ""
-                            If findStart <= searchKey Then
+                            If findStart <= updateDate Then
                                 isTarget = True
                             End If
                         Case findStart = "" And findEnd <> ""
-                            If searchKey <= findEnd Then
+                            If updateDate <= findEnd Then
                                 isTarget = True
                             End If
                         Case findStart <> "" And findEnd <> ""
-                            If findStart <= searchKey And searchKey <= findEnd Then
+                            If findStart <= updateDate And updateDate <= findEnd Then
                                 isTarget = True
                             End If
                     End Select
@@ -918,7 +918,7 @@ Public Class frmSearch
                 End If
                 If Searching Then
                     viewName = diInfo.FullName.Replace(realPath, "")
-                    viewPath = viewName.Substring(1, 2) '\01\D\ -> 01
+                    sourceDir = viewName.Substring(1, 2) '\LD\03\C\ -> LD
                     ' Substring(4, 2) needs at least six characters; shorter names get an empty
                     ' generation instead of throwing.
                     If viewName.Length < 6 Then
@@ -926,23 +926,23 @@ Public Class frmSearch
                     Else
                         viewGeneration = viewName.Substring(4, 2) '\01\D\世代番号 -> 世代番号
                     End If
-                    eRX77Source = ChgRx77SourceType(viewPath)
+                    eRX77Source = ChgRx77SourceType(sourceDir)
                     isTarget = False
-                    searchKey = diInfo.LastWriteTime.ToString("yyyyMMdd")
+                    updateDate = diInfo.LastWriteTime.ToString("yyyyMMdd")
 
                     Select Case True
                         Case findStart = "" And findEnd = ""
                             isTarget = True
                         Case findStart <> "" And findEnd = ""
-                            If findStart <= searchKey Then
+                            If findStart <= updateDate Then
                                 isTarget = True
                             End If
                         Case findStart = "" And findEnd <> ""
-                            If searchKey <= findEnd Then
+                            If updateDate <= findEnd Then
                                 isTarget = True
                             End If
                         Case findStart <> "" And findEnd <> ""
-                            If findStart <= searchKey And searchKey <= findEnd Then
+                            If findStart <= updateDate And updateDate <= findEnd Then
                                 isTarget = True
                             End If
                     End Select

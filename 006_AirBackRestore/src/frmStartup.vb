@@ -122,17 +122,17 @@ Public Class frmStartup
     ''' Returns True if at least one AirBackAgent process is running. Returns False if none is
     ''' running or the lookup throws.
     ''' </summary>
-    Public Function KillAndKickAgent() As Boolean
+    Public Function IsAgentRunning() As Boolean
         Try
-            Dim prc0 As Process() = Process.GetProcessesByName("AirBackAgent")
+            Dim agents As Process() = Process.GetProcessesByName("AirBackAgent")
 
-            Dim b As Boolean = False
-            Dim ep As Process
-            For Each ep In prc0
-                b = True
+            Dim isRunning As Boolean = False
+            Dim agent As Process
+            For Each agent In agents
+                isRunning = True
                 Exit For
             Next
-            Return b
+            Return isRunning
         Catch ex As Exception
             Return False
         End Try

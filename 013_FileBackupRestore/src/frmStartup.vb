@@ -100,7 +100,7 @@ Public Class frmStartup
 
     Public Function SendRST() As Boolean
         Try
-            Dim bolRet As Boolean = KillAndKickAgent()
+            Dim bolRet As Boolean = IsAgentRunning()
             If False = bolRet Then
                 Return False
             End If
@@ -119,7 +119,7 @@ Public Class frmStartup
         End Try
     End Function
 
-    Public Function KillAndKickAgent() As Boolean
+    Public Function IsAgentRunning() As Boolean
         Try
             ' True only if at least one AirBackAgent process is running; False if there is none or
             ' the lookup fails.
