@@ -94,11 +94,11 @@ Partial Public Class SettingBackup
             If tSrc.tSetting(Loop1).keyLog.ToLower() <> tDst.tSetting(Loop1).keyLog.ToLower() Then Return True
             If tSrc.tSetting(Loop1).RejectFolder.Count <> tDst.tSetting(Loop1).RejectFolder.Count Then Return True
             For Loop2 = 0 To tSrc.tSetting(Loop1).RejectFolder.Count - 1
-                If tSrc.tSetting(Loop1).RejectFolder(Loop2).ToString.ToLower() <> tDst.tSetting(Loop1).RejectFolder(Loop2).ToString.ToLower() Then Return True
+                If tSrc.tSetting(Loop1).RejectFolder(Loop2).ToLower() <> tDst.tSetting(Loop1).RejectFolder(Loop2).ToLower() Then Return True
             Next
             If tSrc.tSetting(Loop1).RejectFile.Count <> tDst.tSetting(Loop1).RejectFile.Count Then Return True
             For Loop2 = 0 To tSrc.tSetting(Loop1).RejectFile.Count - 1
-                If tSrc.tSetting(Loop1).RejectFile(Loop2).ToString.ToLower() <> tDst.tSetting(Loop1).RejectFile(Loop2).ToString.ToLower() Then Return True
+                If tSrc.tSetting(Loop1).RejectFile(Loop2).ToLower() <> tDst.tSetting(Loop1).RejectFile(Loop2).ToLower() Then Return True
             Next
             If tSrc.tSetting(Loop1).BackupKindFolder <> tDst.tSetting(Loop1).BackupKindFolder Then Return True
             If tSrc.tSetting(Loop1).BackupInterval <> tDst.tSetting(Loop1).BackupInterval Then Return True

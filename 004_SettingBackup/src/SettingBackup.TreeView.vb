@@ -326,9 +326,9 @@ nextSetting:
                 ' skipped.
                 If li.Key.EndsWith("$") Then Continue For
                 ' Shares whose local folder is missing are not listed.
-                If IO.Directory.Exists(CommonVB.CommonFunc.AddFolderSlash(li.Value.ToString)) = False Then Continue For
+                If IO.Directory.Exists(CommonVB.CommonFunc.AddFolderSlash(li.Value)) = False Then Continue For
 
-                drive_Title = li.Key.ToString
+                drive_Title = li.Key
 
                 With trvTmp
                     .Nodes.Add("共有<" & drive_Title & ">")
@@ -348,9 +348,9 @@ nextSetting:
             For Each li As KeyValuePair(Of String, String) In _listLocal
 
                 ' A: and B: are skipped.
-                If li.Key.ToString = "A:" Or li.Key.ToString = "B:" Then Continue For
+                If li.Key = "A:" Or li.Key = "B:" Then Continue For
 
-                drive_Path = li.Key.ToString
+                drive_Path = li.Key
 
                 With trvTmp
                     .Nodes.Add("ローカルディスク<" & drive_Path & ">")

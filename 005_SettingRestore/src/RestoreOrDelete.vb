@@ -570,8 +570,7 @@ Public Class RestoreOrDelete
     End Function
 
     Private Function EditSuccessString(ByVal cntOkF As Long, ByVal cntNgF As Long, ByVal cntOkD As Long, ByVal cntNgD As Long) As String
-        Dim ret As String = "ファイル成功数:" & cntOkF.ToString & " ファイル失敗数:" & cntNgF.ToString & " フォルダ成功数:" & cntOkD.ToString & " フォルダ失敗数:" & cntNgD.ToString
-        Return ret
+        Return "ファイル成功数:" & cntOkF.ToString & " ファイル失敗数:" & cntNgF.ToString & " フォルダ成功数:" & cntOkD.ToString & " フォルダ失敗数:" & cntNgD.ToString
     End Function
 
     ''' <summary>

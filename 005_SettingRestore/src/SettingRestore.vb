@@ -1068,7 +1068,6 @@ Public Class SettingRestore
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub btnDoAction_Click(sender As Object, e As System.EventArgs) Handles btnDoRestore.Click, btnDoDelete.Click
-        Dim lvTmp As New ListView
         Dim isChecked As Boolean
         Try
             isChecked = False
@@ -2335,7 +2334,7 @@ FORMATTING_LIST:
                                 'SP MyShareの場合は先頭の要素を除いたパス
                                 If tSet.myShare = True Then
                                     '########################################################################
-                                    Dim x() As String = backupRelPath.Split(CType("\", Char))
+                                    Dim x() As String = backupRelPath.Split("\"c)
                                     ' Drops the first segment: "a\b\c" becomes "\b\c". Because
                                     ' backupRelPath now starts with "\", the SP Tag adds none after the
                                     ' generation.

@@ -30,7 +30,6 @@ Public Class frmAirBackRestore
             ' -------------------------------------------------
             Dim ver As Version = My.Application.Info.Version
             Me.Text = Me.Text + "   Version " + ver.Major.ToString + "." + ver.Minor.ToString + "." + ver.Build.ToString
-            ver = Nothing
 
             _RdWrSettingFiles = New ReadWriteSettingFiles.ReadWriteSettingFiles(_SetPath, _LogPath)
             ' バックアップ先設定ファイルを読込む

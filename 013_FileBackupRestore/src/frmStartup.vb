@@ -85,9 +85,8 @@ Public Class frmStartup
             _FromAgent.StartServer(_HostName, _PortAgentToAR)
 
             '(最後のバックアップデータを作成する)
-            Dim bolRetParam As Boolean = CreateSettingFolder()
             ' A failure ends up in the Catch below, which shows the message and exits.
-            If Not bolRetParam Then Throw New DirectoryNotFoundException("操作に必要なディレクトリが生成できませんでした。")
+            If Not CreateSettingFolder() Then Throw New DirectoryNotFoundException("操作に必要なディレクトリが生成できませんでした。")
 
             _frmAirBackRestore = New frmAirBackRestore()
             _frmAirBackRestore.Show()
@@ -100,8 +99,7 @@ Public Class frmStartup
 
     Public Function SendRST() As Boolean
         Try
-            Dim bolRet As Boolean = IsAgentRunning()
-            If False = bolRet Then
+            If False = IsAgentRunning() Then
                 Return False
             End If
             ' StartRST is sent only while the agent process is running.
