@@ -11,7 +11,7 @@ Partial Public Class SettingBackup
             Dim EnumNode As enmBackupKindFolder
             ' Index 0 maps to File, 1 to Folder with the schedule button enabled, and 2 to
             ' NotBackup. The Program Files check runs only when backup is being turned on.
-            If cmbBackupMethod.SelectedIndex <> 2 Then
+            If cmbBackupMethod.SelectedIndex <> enmBackupKindFolder.NotBackup Then
                 Dim ProgramX86Path As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).ToLower
                 ' In a 32-bit process on 64-bit Windows, ProgramFiles returns the " (x86)" folder.
                 ' Removing that suffix gives the plain Program Files folder, so the share path is
@@ -25,18 +25,18 @@ Partial Public Class SettingBackup
                     ' Setting SelectedIndex raises this handler again, and that inner call applies
                     ' the not-backed-up state. This outer call then reads the new index and
                     ' applies the same state again, so both passes end on NotBackup.
-                    cmbBackupMethod.SelectedIndex = 2
+                    cmbBackupMethod.SelectedIndex = enmBackupKindFolder.NotBackup
                 End If
             End If
             Select Case cmbBackupMethod.SelectedIndex
-                Case 0
+                Case enmBackupKindFolder.File
                     btnSchedule.Enabled = False
                     lblSchdule.Visible = False
                     grpBoxCompress.Enabled = True
                     grpBoxEncryption.Enabled = True
                     grpBoxSaveDel.Enabled = True
                     EnumNode = enmBackupKindFolder.File
-                Case 1
+                Case enmBackupKindFolder.Folder
                     btnSchedule.Enabled = True
                     lblSchdule.Visible = True
                     lblSchdule.Text = "設定無"
@@ -55,7 +55,7 @@ Partial Public Class SettingBackup
                     grpBoxEncryption.Enabled = True
                     grpBoxSaveDel.Enabled = True
                     EnumNode = enmBackupKindFolder.Folder
-                Case 2
+                Case enmBackupKindFolder.NotBackup
                     btnSchedule.Enabled = False
                     lblSchdule.Visible = False
                     grpBoxCompress.Enabled = False

@@ -991,9 +991,9 @@ Public Class RestoreOrDelete
     ''' </summary>
     Private Function CheckFolderOrFile(ByVal StrSplit As String) As enmRestoreType
         Select Case StrSplit
-            Case 0.ToString
+            Case CStr(enmKindFileLOG.FOLDER)
                 Return enmRestoreType.Folder
-            Case 1.ToString
+            Case CStr(enmKindFileLOG.FILE)
                 Return enmRestoreType.File
             Case Else
                 Return enmRestoreType.Error

@@ -2343,9 +2343,9 @@ FORMATTING_LIST:
                                         backupRelPath &= "\" & x(jj)
                                     Next
                                     '########################################################################
-                                    .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(cmbSelBackupSet.Text, "RI\$AFS\" & FIX_DIR(2) & "\" & GetGenerationString() & backupRelPath)
+                                    .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(cmbSelBackupSet.Text, "RI\$AFS\" & FIX_DIR(enmRX77SourceType.SP) & "\" & GetGenerationString() & backupRelPath)
                                 Else
-                                    .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(cmbSelBackupSet.Text, "RI\$AFS\" & FIX_DIR(1) & "\" & GetGenerationString() & "\" & backupRelPath)
+                                    .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(cmbSelBackupSet.Text, "RI\$AFS\" & FIX_DIR(enmRX77SourceType.NP) & "\" & GetGenerationString() & "\" & backupRelPath)
                                 End If
                             End If
                         Else
@@ -2380,11 +2380,11 @@ FORMATTING_LIST:
                         backupRelPath = ChangeShareToBackupPath(backupRelPath)
                         If Not backupRelPath = "" Then
                             If isNP Then
-                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(1) & "\" & GetGenerationString() & "\" & backupRelPath)
+                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(enmRX77SourceType.NP) & "\" & GetGenerationString() & "\" & backupRelPath)
                             ElseIf tSet.kindSfs > 0 Then
-                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(3) & "\" & GetGenerationString() & "\" & backupRelPath)
+                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(enmRX77SourceType.SF) & "\" & GetGenerationString() & "\" & backupRelPath)
                             Else
-                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(0) & "\" & GetGenerationString() & "\" & backupRelPath)
+                                .Nodes(.Nodes.Count - 1).Tag = IO.Path.Combine(AddFolderSlash(cmbSelBackupSet.Text), "RI\$AFS\" & FIX_DIR(enmRX77SourceType.LD) & "\" & GetGenerationString() & "\" & backupRelPath)
                             End If
                         Else
                             .Nodes(.Nodes.Count - 1).Tag = ""

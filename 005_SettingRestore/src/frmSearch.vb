@@ -303,9 +303,9 @@ Public Class frmSearch
             End If
             'リストア実行
             _RestoreOrDelete = New RestoreOrDelete(_emode, _tSeparateSettings, Nothing)
-            ' Restore passes False and 0 where delete passes True and 1; rdbRestoreSelect1.Checked
-            ' is passed in both.
-            _RestoreOrDelete.DoAction(_logPath, _isDomain, False, 0, restoreList.list, Me, _
+            ' Restore passes False and enmActModeUI.Restore where delete passes True and
+            ' enmActModeUI.Delete; rdbRestoreSelect1.Checked is passed in both.
+            _RestoreOrDelete.DoAction(_logPath, _isDomain, False, RestoreOrDelete.enmActModeUI.Restore, restoreList.list, Me, _
                                       _tSettingMain.tSeparateFile(_tSeparateIndex).Dst, _tSeparateSettings.tSetting(_tSettingIndex), cntF, cntD, rdbRestoreSelect1.Checked, False, False, False, False)
             '検索インスタンス破棄
             If _RestoreOrDelete IsNot Nothing Then
@@ -358,7 +358,7 @@ Public Class frmSearch
             End If
             '削除実行
             _RestoreOrDelete = New RestoreOrDelete(_emode, _tSeparateSettings, Nothing)
-            Dim result As Boolean = _RestoreOrDelete.DoAction(_logPath, _isDomain, True, 1, deleteList.list, Me, _
+            Dim result As Boolean = _RestoreOrDelete.DoAction(_logPath, _isDomain, True, RestoreOrDelete.enmActModeUI.Delete, deleteList.list, Me, _
                                              _tSettingMain.tSeparateFile(_tSeparateIndex).Dst, _tSeparateSettings.tSetting(_tSettingIndex), cntF, cntD, rdbRestoreSelect1.Checked, False, False, False, False)
             If _RestoreOrDelete IsNot Nothing Then
                 _RestoreOrDelete.Dispose()
@@ -703,7 +703,7 @@ Public Class frmSearch
                 If itemSize = "" Then
                     ' The folder's own entry goes before its contents so that it exists before
                     ' files are restored into it.
-                    retList.Add(indexMain & "|" & keyLog & "|" & eRX77SourceType.ToString & "|" & 0 & "|" & _
+                    retList.Add(indexMain & "|" & keyLog & "|" & eRX77SourceType.ToString & "|" & enmKindFileLOG.FOLDER & "|" & _
                                          Path.Combine(itemPath, itemName) & "|" & _
                                          Path.Combine(toRestore, itemName))
                     cntD += 1
@@ -713,7 +713,7 @@ Public Class frmSearch
                     ReSerachFolderAndFile(indexMain, keyLog, eRX77SourceType, itemPath, toRestore, Path.Combine(itemPath, itemName), retList, cntF, cntD)
                 Else
                     ' A selected file lands directly in toRestore, without its backup path.
-                    retList.Add(indexMain & "|" & keyLog & "|" & eRX77SourceType.ToString & "|" & 1 & "|" & _
+                    retList.Add(indexMain & "|" & keyLog & "|" & eRX77SourceType.ToString & "|" & enmKindFileLOG.FILE & "|" & _
                                          Path.Combine(itemPath, itemName) & "|" & _
                                          Path.Combine(toRestore, itemName))
                     cntF += 1
@@ -743,10 +743,10 @@ Public Class frmSearch
                     ' Contents are listed before the folder itself, so each folder is empty by the
                     ' time its own entry is processed.
                     ReSerachFolderAndFileForDelete(eRX77SourceType, Path.Combine(itemPath, itemName), retList, cntF, cntD)
-                    retList.Add(eRX77SourceType.ToString & "|" & 0 & "|" & Path.Combine(itemPath, itemName))
+                    retList.Add(eRX77SourceType.ToString & "|" & enmKindFileLOG.FOLDER & "|" & Path.Combine(itemPath, itemName))
                     cntD += 1
                 Else
-                    retList.Add(eRX77SourceType.ToString & "|" & 1 & "|" & Path.Combine(itemPath, itemName))
+                    retList.Add(eRX77SourceType.ToString & "|" & enmKindFileLOG.FILE & "|" & Path.Combine(itemPath, itemName))
                     cntF += 1
                 End If
             Next
@@ -769,12 +769,12 @@ Public Class frmSearch
         Try
             Dim dirInfoForSearch As New System.IO.DirectoryInfo(AddFolderSlash(StartPath))
             For Each fInfo As System.IO.FileInfo In dirInfoForSearch.GetFiles()
-                lstTmp.Add(eRX77SourceType.ToString & "|" & 1 & "|" & fInfo.FullName)
+                lstTmp.Add(eRX77SourceType.ToString & "|" & enmKindFileLOG.FILE & "|" & fInfo.FullName)
                 cntF += 1
             Next
             For Each dirF As System.IO.DirectoryInfo In dirInfoForSearch.GetDirectories
                 ReSerachFolderAndFileForDelete(eRX77SourceType, dirF.FullName, lstTmp, cntF, cntD)
-                lstTmp.Add(eRX77SourceType.ToString & "|" & 0 & "|" & dirF.FullName)
+                lstTmp.Add(eRX77SourceType.ToString & "|" & enmKindFileLOG.FOLDER & "|" & dirF.FullName)
                 cntD += 1
             Next
             Return True
@@ -801,14 +801,14 @@ Public Class frmSearch
             Dim dirInfoForSearch As New System.IO.DirectoryInfo(AddFolderSlash(StartPath))
             For Each fInfo As System.IO.FileInfo In dirInfoForSearch.GetFiles()
                 lstTmp.Add(indexMain.ToString & "|" & keyLog & "|" & _
-                           eRX77SourceType.ToString & "|" & 1 & "|" & _
+                           eRX77SourceType.ToString & "|" & enmKindFileLOG.FILE & "|" & _
                            fInfo.FullName & "|" & _
                            Path.Combine(ToRestore, fInfo.FullName.Replace(BackupFolder & "\", "")))
                 cntF += 1
             Next
             For Each dirF As System.IO.DirectoryInfo In dirInfoForSearch.GetDirectories
                 lstTmp.Add(indexMain.ToString & "|" & keyLog & "|" & _
-                           eRX77SourceType.ToString & "|" & 0 & "|" & _
+                           eRX77SourceType.ToString & "|" & enmKindFileLOG.FOLDER & "|" & _
                            dirF.FullName & "|" & _
                            Path.Combine(ToRestore, dirF.FullName.Replace(BackupFolder & "\", "")))
                 cntD += 1
