@@ -94,8 +94,8 @@ Public Class UserStatusMonitor
     ''' <remarks></remarks>
     Private Sub dgvStatusBackup_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvStatusBackup.CellContentClick
         Try
-            Dim vntTmp As String = ""
-            Dim vntTmp1 As String = ""
+            Dim strIndex As String = ""
+            Dim strLogKey As String = ""
             Dim iLimit As Integer
             Dim iCount As Integer
 
@@ -110,15 +110,15 @@ Public Class UserStatusMonitor
 
             ' Hidden columns 6 and 7 hold the index and log key set by SetData. Rows that SetData
             ' did not fill leave these empty, and the checks below make them do nothing.
-            vntTmp = CStr(dgvStatusBackup.Item(6, e.RowIndex).Value)
-            vntTmp1 = CStr(dgvStatusBackup.Item(7, e.RowIndex).Value)
+            strIndex = CStr(dgvStatusBackup.Item(6, e.RowIndex).Value)
+            strLogKey = CStr(dgvStatusBackup.Item(7, e.RowIndex).Value)
 
-            If vntTmp = Nothing OrElse vntTmp = "" _
+            If strIndex = Nothing OrElse strIndex = "" _
             Then
                 Exit Sub
             End If
 
-            If vntTmp1 = Nothing OrElse vntTmp1 = "" _
+            If strLogKey = Nothing OrElse strLogKey = "" _
             Then
                 Exit Sub
             End If
@@ -137,7 +137,7 @@ Public Class UserStatusMonitor
             End If
 
             Dim dispLogForm As New frmDispLog
-            dispLogForm.SetCondition(_eLogMode, _dtDisp, _backupPath, vntTmp, vntTmp1, dgvStatusBackup.Item(0, e.RowIndex).Value.ToString)
+            dispLogForm.SetCondition(_eLogMode, _dtDisp, _backupPath, strIndex, strLogKey, dgvStatusBackup.Item(0, e.RowIndex).Value.ToString)
             dispLogForm.Show()
 
         Catch ex As Exception
@@ -204,7 +204,7 @@ Public Class UserStatusMonitor
             Dim strTmp As String = ""
             Dim datToRowCounter As Integer = 0
             Dim datBackupTo As String = ""
-            Dim vntTmp() As String
+            Dim fields() As String
 
             With dgvStatusBackup
                 ' The grid is first sized to every key so that .Item can write any row. Keys with
@@ -220,7 +220,7 @@ Public Class UserStatusMonitor
                     If strTmp.Trim = "" Then
                         Continue For
                     End If
-                    vntTmp = strTmp.Split(",".ToCharArray)
+                    fields = strTmp.Split(",".ToCharArray)
 
                     ' The first character of the log key picks the label: "S" for a shared folder,
                     ' "L" for a local disk.
@@ -233,16 +233,16 @@ Public Class UserStatusMonitor
                             .Item(0, datToRowCounter).Value = ""
                     End Select
 
-                    .Item(2, datToRowCounter).Value = vntTmp(0)
-                    .Item(3, datToRowCounter).Value = vntTmp(1)
+                    .Item(2, datToRowCounter).Value = fields(0)
+                    .Item(3, datToRowCounter).Value = fields(1)
                     .Item(6, datToRowCounter).Value = _index.ToString
                     .Item(7, datToRowCounter).Value = _logSet(i)
 
-                    If vntTmp.Length > 2 Then
+                    If fields.Length > 2 Then
                         ' The next run time is shown only when the chosen day is today, compared
                         ' as yyyyMMdd strings. Otherwise it shows "-----".
-                        If strDtDisp = strDate AndAlso vntTmp(2).Trim <> "" Then
-                            .Item(1, datToRowCounter).Value = vntTmp(2)
+                        If strDtDisp = strDate AndAlso fields(2).Trim <> "" Then
+                            .Item(1, datToRowCounter).Value = fields(2)
                         Else
                             .Item(1, datToRowCounter).Value = "-----"
                         End If

@@ -103,8 +103,8 @@ Public Class dlgSelectNewDrive
     Private Sub tmrWatch_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrWatch.Tick
         Try
             Dim sing As CommonVB.SingletonDrives
-            Dim tmp1() As String
-            Dim tmp2() As String
+            Dim shownFields() As String
+            Dim currentFields() As String
             Dim idx As Integer
 
             Try
@@ -131,12 +131,12 @@ Public Class dlgSelectNewDrive
                     ' rebuild happens only if some name or ready flag differs.
                     If _lstDrive.Length = _lstChgDrives.Length Then
                         For idx = 0 To _lstDrive.Length - 1
-                            tmp1 = Split(_lstDrive(idx), ",")
-                            tmp2 = Split(_lstChgDrives(idx), ",")
+                            shownFields = Split(_lstDrive(idx), ",")
+                            currentFields = Split(_lstChgDrives(idx), ",")
 
-                            If tmp1(0) <> tmp2(0) Then
+                            If shownFields(0) <> currentFields(0) Then
                                 Exit For
-                            ElseIf tmp1(0) = tmp2(0) And tmp1(1) <> tmp2(1) Then
+                            ElseIf shownFields(0) = currentFields(0) And shownFields(1) <> currentFields(1) Then
                                 Exit For
                             End If
                         Next

@@ -216,18 +216,18 @@ Partial Public Class frmFirstTime
             ElseIf ((_lstDrive Is Nothing) = False And _
                     (_lstChgDrives Is Nothing) = False) = False OrElse _
                     _lstDrive.Length = _lstChgDrives.Length Then
-                Dim str() As String
-                Dim chgstr() As String
+                Dim shownFields() As String
+                Dim currentFields() As String
 
                 For idx = 0 To _lstDrive.Length - 1
                     ' Each entry is split on commas. Index 0 holds the drive letter and index 1
                     ' the drive type, and every entry must have at least two fields.
-                    str = Split(_lstDrive(idx), ",", , CompareMethod.Binary)
-                    chgstr = Split(_lstChgDrives(idx), ",", , CompareMethod.Binary)
+                    shownFields = Split(_lstDrive(idx), ",", , CompareMethod.Binary)
+                    currentFields = Split(_lstChgDrives(idx), ",", , CompareMethod.Binary)
 
                     'ドライブレター・ドライブタイプが異なっていればループを抜ける
-                    If str(0) <> chgstr(0) Then Exit For
-                    If (str(0) = chgstr(0)) And (str(1) <> chgstr(1)) Then Exit For
+                    If shownFields(0) <> currentFields(0) Then Exit For
+                    If (shownFields(0) = currentFields(0)) And (shownFields(1) <> currentFields(1)) Then Exit For
                 Next
 
                 'すべて一致していれば何もしない

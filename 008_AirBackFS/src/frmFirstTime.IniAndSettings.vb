@@ -77,10 +77,10 @@ Partial Public Class frmFirstTime
 
             '時刻
             Dim strSendTime As String = ReadStringFromIni(strIniPath, "Mail", "Sendtime", "00:00")
-            Dim strWk1() As String = Split(strSendTime, ":")
-            If strWk1.Length = 2 Then
-                cmbSendHH.SelectedIndex = cmbSendHH.FindStringExact(strWk1(0))
-                cmbSendMM.SelectedIndex = cmbSendMM.FindStringExact(strWk1(1))
+            Dim sendTimeParts() As String = Split(strSendTime, ":")
+            If sendTimeParts.Length = 2 Then
+                cmbSendHH.SelectedIndex = cmbSendHH.FindStringExact(sendTimeParts(0))
+                cmbSendMM.SelectedIndex = cmbSendMM.FindStringExact(sendTimeParts(1))
             Else
                 cmbSendHH.SelectedIndex = 0
                 cmbSendMM.SelectedIndex = 0
@@ -393,48 +393,48 @@ Partial Public Class frmFirstTime
             End If
 
             '集約フォルダ情報作成
-            Dim wk1 As New typSetting
-            Dim wk2() As String
+            Dim folderSetting As New typSetting
+            Dim tagParts() As String
             For Each nodeFolder As TreeNode In TreeViewSelect.Nodes
                 If nodeFolder.Checked = False Then Continue For
 
-                wk1.Initialize()
-                wk1.SetDoAct(enmActMode.Auto)
-                wk1.BackupKindFolder = enmBackupKindFolder.Normal
-                wk2 = Split(nodeFolder.Tag.ToString, "|")
-                Select Case wk2(0)
+                folderSetting.Initialize()
+                folderSetting.SetDoAct(enmActMode.Auto)
+                folderSetting.BackupKindFolder = enmBackupKindFolder.Normal
+                tagParts = Split(nodeFolder.Tag.ToString, "|")
+                Select Case tagParts(0)
                     Case "0"
-                        wk1.BackupObject = "<" & wk2(1) & ">"
+                        folderSetting.BackupObject = "<" & tagParts(1) & ">"
                     Case "1"
-                        wk1.BackupObject = wk2(1)
+                        folderSetting.BackupObject = tagParts(1)
                 End Select
                 'バックアップ間隔は初期値は緊急時バックアップとする
-                wk1.BackupInterval = 0
+                folderSetting.BackupInterval = 0
 
                 If isModeNorm Then
                     '世代数
                     Select Case cmbGeneration.SelectedIndex
                         Case 0
-                            wk1.SaveGeneration = 0
+                            folderSetting.SaveGeneration = 0
                         Case 1
-                            wk1.SaveGeneration = numUpDwGeneration.Value
+                            folderSetting.SaveGeneration = numUpDwGeneration.Value
                     End Select
 
                     '削除方法
-                    wk1.DeleteMode = cmbDelMethod.SelectedIndex.ToString()
+                    folderSetting.DeleteMode = cmbDelMethod.SelectedIndex.ToString()
 
                     '圧縮
-                    wk1.IsCompress = rdbCompression2.Checked
+                    folderSetting.IsCompress = rdbCompression2.Checked
 
                     '暗号化
-                    wk1.IsEncryption = rdbEncryption2.Checked
+                    folderSetting.IsEncryption = rdbEncryption2.Checked
 
                     'パスフレーズ
-                    wk1.PassPhrase = DoEncryptPassphrase(txtPassphrase.Text)
+                    folderSetting.PassPhrase = DoEncryptPassphrase(txtPassphrase.Text)
                 End If
 
-                wk1.keyLog = _SettingsSeparate(0).GetMaxKey(wk1)
-                _SettingsSeparate(0).tSetting.Add(wk1)
+                folderSetting.keyLog = _SettingsSeparate(0).GetMaxKey(folderSetting)
+                _SettingsSeparate(0).tSetting.Add(folderSetting)
             Next
 
             '取得したファイル名を設定する
@@ -444,10 +444,10 @@ Partial Public Class frmFirstTime
             End If
 
             '設定情報書き込み
-            Dim strMCode As String = ""
-            If Not _RdWrSettingFiles.WriteMediaSettings(0, _SettingMain, _SettingsSeparate, "LB\$AFS", Nothing, False, strMCode) Then
+            Dim strError As String = ""
+            If Not _RdWrSettingFiles.WriteMediaSettings(0, _SettingMain, _SettingsSeparate, "LB\$AFS", Nothing, False, strError) Then
                 _AccessLog.WriteLog(enmLogKind.Err, Now, enmMessageLevel.Err, _
-                                                    Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name(), 0, 0, 0, "", strMCode, "", "", "")
+                                                    Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name(), 0, 0, 0, "", strError, "", "", "")
                 Return False
             End If
             _RdWrSettingFiles.Write(_SetPath, True, _SettingMain, _SettingsSeparate, 0, Nothing)

@@ -80,7 +80,7 @@ Partial Public Class frmHome
     End Sub
 
     Private Sub btnPanel7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPanel7OK.Click, btnPanel7Cancel.Click
-        Dim strFolInsSet As String
+        Dim strSettingsFolder As String
         Dim strSettingFile As String
         Dim passwd_enc() As Byte
 
@@ -101,9 +101,9 @@ Partial Public Class frmHome
                         Exit Sub
                     End If
                     '設定ファイル書き込み
-                    strFolInsSet = System.IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI\" & System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
+                    strSettingsFolder = System.IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI\" & System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
                     strSettingFile = System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".ini"
-                    strSettingFile = System.IO.Path.Combine(strFolInsSet, strSettingFile)
+                    strSettingFile = System.IO.Path.Combine(strSettingsFolder, strSettingFile)
 
                     CommonVB.CommonFunc.WriteToIni(strSettingFile, "Mail", "ServerName", txtServerName.Text)
                     CommonVB.CommonFunc.WriteToIni(strSettingFile, "Mail", "ServerPort", txtServerPort.Text)

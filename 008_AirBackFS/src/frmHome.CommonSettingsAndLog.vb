@@ -510,7 +510,7 @@ Partial Public Class frmHome
 
     Private Sub DispLogOperation(ByVal dtDisp As DateTime, ByVal ListViewTmp As ListView)
 
-        Dim objArt() As AccessLog.AccessLog.typLogRecordVar = Nothing
+        Dim logRecords() As AccessLog.AccessLog.typLogRecordVar = Nothing
         Dim cntList As Integer
         Dim msg As String
 
@@ -518,7 +518,7 @@ Partial Public Class frmHome
 
             _AccessLog.ReadLogVar(AccessLog.AccessLog.enmLogKind.Op, _
                                                       0, _
-                                                      objArt, _
+                                                      logRecords, _
                                                       0, _
                                                       -1, _
                                                       dtDisp.ToString("yyyyMMdd"), _
@@ -528,25 +528,25 @@ Partial Public Class frmHome
             ' Layout is suspended on the form, not on the ListView, while rows are added.
             Me.SuspendLayout()
             ListViewTmp.Items.Clear()
-            If objArt Is Nothing OrElse objArt.Length = 0 Then
+            If logRecords Is Nothing OrElse logRecords.Length = 0 Then
             Else
                 cntList = 0
                 msg = ""
 
-                For intCount As Integer = objArt.Length - 1 To 0 Step -1
+                For intCount As Integer = logRecords.Length - 1 To 0 Step -1
                     With ListViewTmp
                         ' cntList is the row just appended. Records are read from the end of
-                        ' objArt, so the last record returned appears first.
-                        .Items.Add(ChgMsgLevelToString(objArt(intCount).MessageLevel, ""))
+                        ' logRecords, so the last record returned appears first.
+                        .Items.Add(ChgMsgLevelToString(logRecords(intCount).MessageLevel, ""))
                         ' The message level doubles as the image index, so the ListView's image
                         ' list must follow the level order.
-                        .Items(cntList).ImageIndex = objArt(intCount).MessageLevel
-                        .Items(cntList).SubItems.Add(objArt(intCount).DateEvent)
+                        .Items(cntList).ImageIndex = logRecords(intCount).MessageLevel
+                        .Items(cntList).SubItems.Add(logRecords(intCount).DateEvent)
                         msg = ""
                         ' A code of 0 means no OS message is looked up, and only the file name is
                         ' shown.
-                        If objArt(intCount).RunTimeErrCode <> 0 Then msg = _AccessLog.GetCodeToMsgFromOS(objArt(intCount).RunTimeErrCode)
-                        .Items(cntList).SubItems.Add(objArt(intCount).SrcFileName & " " & msg)
+                        If logRecords(intCount).RunTimeErrCode <> 0 Then msg = _AccessLog.GetCodeToMsgFromOS(logRecords(intCount).RunTimeErrCode)
+                        .Items(cntList).SubItems.Add(logRecords(intCount).SrcFileName & " " & msg)
                     End With
                     cntList = cntList + 1
                 Next 'intCount

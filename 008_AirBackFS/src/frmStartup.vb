@@ -1103,7 +1103,7 @@ Public Class frmStartup
                 afterLetter = beforeLetter
             End If
 
-            ' The call passes before as s0 and after as s3, so stored paths on the after letter
+            ' The call passes before as toLetter and after as fromLetter, so stored paths on the after letter
             ' are rewritten to the before letter.
             If ChangeNewDriveSetting(beforeLetter, afterLetter) = False Then
                 Exit Try
@@ -1390,13 +1390,13 @@ Public Class frmStartup
     End Sub
 
     ''' <summary>
-    ''' Moves every stored destination path from drive s3 to drive s0. For example, with s3 = "E"
-    ''' and s0 = "F", "E:\Backup" becomes "F:\Backup". The work runs in two passes so that no path
+    ''' Moves every stored destination path from drive fromLetter to drive toLetter. For example, with fromLetter = "E"
+    ''' and toLetter = "F", "E:\Backup" becomes "F:\Backup". The work runs in two passes so that no path
     ''' is rewritten until every affected medium has been checked. The loops index
     ''' _SettingMain.tSeparateFile and _SettingsSeparate by the same cou, so the two arrays must
     ''' stay parallel.
     ''' </summary>
-    Private Function ChangeNewDriveSetting(ByVal s0 As String, ByVal s3 As String) As Boolean
+    Private Function ChangeNewDriveSetting(ByVal toLetter As String, ByVal fromLetter As String) As Boolean
         Try
             Dim cou As Integer
             Dim sepaFile As typSeparateFile
@@ -1412,9 +1412,9 @@ Public Class frmStartup
             '移行後のバックアップドライブがAFS 3ファイルを現在の設定と
             '同じならいいよ
             For cou = 0 To _SettingsSeparate.Length - 1
-                If _SettingMain.tSeparateFile(cou).BackupToFolder.ToUpper.IndexOf(s3 & ":\") >= 0 Then
+                If _SettingMain.tSeparateFile(cou).BackupToFolder.ToUpper.IndexOf(fromLetter & ":\") >= 0 Then
                     sepaFile = CType(_SettingMain.tSeparateFile(cou).CloneCopy, typSeparateFile)
-                    sepaFile.BackupToFolder = sepaFile.BackupToFolder.Replace(s3 & ":\", s0 & ":\")
+                    sepaFile.BackupToFolder = sepaFile.BackupToFolder.Replace(fromLetter & ":\", toLetter & ":\")
 
                     Dim objDestDrive As New System.IO.DriveInfo(System.IO.Path.GetPathRoot(sepaFile.BackupToFolder))
                     If Not objDestDrive.IsReady Then
@@ -1480,9 +1480,9 @@ Public Class frmStartup
             ' whose drive is not ready still moves letters, but no media settings are written for
             ' it.
             For cou = 0 To _SettingsSeparate.Length - 1
-                If _SettingMain.tSeparateFile(cou).BackupToFolder.ToUpper.IndexOf(s3 & ":\") >= 0 Then
+                If _SettingMain.tSeparateFile(cou).BackupToFolder.ToUpper.IndexOf(fromLetter & ":\") >= 0 Then
                     sepaFile = CType(_SettingMain.tSeparateFile(cou).CloneCopy, typSeparateFile)
-                    sepaFile.BackupToFolder = sepaFile.BackupToFolder.Replace(s3 & ":\", s0 & ":\")
+                    sepaFile.BackupToFolder = sepaFile.BackupToFolder.Replace(fromLetter & ":\", toLetter & ":\")
                     _SettingMain.tSeparateFile(cou) = CType(sepaFile.CloneCopy, typSeparateFile)
 
                     Dim objDestDrive As New System.IO.DriveInfo(System.IO.Path.GetPathRoot(sepaFile.BackupToFolder))
@@ -1496,8 +1496,8 @@ Public Class frmStartup
                     _SettingMain.RejectFolderName.Clear()
                     For i = 0 To lstFolderReject.Count - 1
                         ' Reject folders are stored lower-cased, with the letter swapped. For
-                        ' example, "E:\Data\Tmp" with s3 = "E" and s0 = "F" becomes "f:\data\tmp".
-                        _SettingMain.AddRejectFolder(lstFolderReject(i).ToLower.Replace(s3.ToLower & ":\", s0.ToLower & ":\"))
+                        ' example, "E:\Data\Tmp" with fromLetter = "E" and toLetter = "F" becomes "f:\data\tmp".
+                        _SettingMain.AddRejectFolder(lstFolderReject(i).ToLower.Replace(fromLetter.ToLower & ":\", toLetter.ToLower & ":\"))
                     Next
 
                     ' A failed write is logged with the reader's error text and stops the

@@ -204,10 +204,10 @@ End Function
 ''' </summary>
 Public Function CopyAirBackRestore(ByVal copyPath As String) As Boolean
     Try
-        Dim semap() As String
+        Dim uncParts() As String
         If copyPath.StartsWith("\\") = True Then
-            semap = Split(copyPath, "\")
-            If semap IsNot Nothing AndAlso semap.Length > 2 AndAlso Directory.Exists(CommonFunc.AddFolderSlash(copyPath)) = False Then
+            uncParts = Split(copyPath, "\")
+            If uncParts IsNot Nothing AndAlso uncParts.Length > 2 AndAlso Directory.Exists(CommonFunc.AddFolderSlash(copyPath)) = False Then
                 Return False
             End If
         End If
@@ -303,10 +303,10 @@ Public Function DeleteOldBackupFromList(ByVal listDel As List(Of String), ByVal 
         Dim lstItem As New clsListForRestoreOrDelete
         Dim idx As Integer
         For idx = 0 To listDel.Count - 1
-            Dim semap() As String = Split(listDel(idx), "|")
-            If Directory.Exists(CommonFunc.AddFolderSlash(semap(2))) Then
+            Dim entryFields() As String = Split(listDel(idx), "|")
+            If Directory.Exists(CommonFunc.AddFolderSlash(entryFields(2))) Then
                 Dim retMake As enmRetMakeList = _
-                    modCommon.MakeListOfDelete(semap(2), lstItem.list, pd, frmOwner)
+                    modCommon.MakeListOfDelete(entryFields(2), lstItem.list, pd, frmOwner)
                 If retMake = enmRetMakeList.CANCEL Or retMake = enmRetMakeList.NG Then
                     Return False
                 End If
