@@ -320,20 +320,20 @@ Public Class RestoreOrDelete
                     Return cntOK
                 End If
 
-                ' Bit 1 is encryption and bit 2 is compression, so with both set nSetting is 3.
-                Dim nSetting As Integer = 0
+                ' Bit 1 is encryption and bit 2 is compression, so with both set restoreFlags is 3.
+                Dim restoreFlags As Integer = 0
                 If IsEncryption = True Then
-                    nSetting += 1
+                    restoreFlags += 1
                 End If
                 If IsCompress = True Then
-                    nSetting = nSetting Or 2
+                    restoreFlags = restoreFlags Or 2
                 End If
 
                 Dim ctRestoreType As CommonFunc.enmRestoreType = CommonFunc.enmRestoreType.Other
                 ctRestoreType = CheckFolderOrFile(s(3))
                 Dim bRet As Boolean = True
                 DlgRet = enmDlgRet.YES
-                Dim IsFileNameLength As Boolean = False
+                Dim isPathTooLong As Boolean = False
                 ' Folder entries only create the directory. They, and entries of any other type,
                 ' keep bRet True and are logged and counted as successes.
                 Select Case ctRestoreType
@@ -344,9 +344,9 @@ Public Class RestoreOrDelete
                             System.IO.Directory.CreateDirectory(CommonFunc.AddFolderSlash(s(5)))
                         End If
                     Case CommonFunc.enmRestoreType.File
-                        IsFileNameLength = False
+                        isPathTooLong = False
                         ' 260 is the Windows MAX_PATH limit. Such an entry gets its own log
-                        ' message, and IsFileNameLength keeps the generic failure entry below from
+                        ' message, and isPathTooLong keeps the generic failure entry below from
                         ' also being written. It still counts as a failure.
                         If s(5).Length > 260 Then
                             bRet = False
@@ -354,7 +354,7 @@ Public Class RestoreOrDelete
                                         AccessLog.AccessLog.enmMessageLevel.Level3, _
                                         "RestoreOrDelete", "GoRestore", 2, 0, 0, _
                                         FolderBackupTo, "リストア先パス名の長さが長すぎるためにリストアできません。", s(5), s(0), s(1))
-                            IsFileNameLength = True
+                            isPathTooLong = True
                         Else
                             If System.IO.Directory.Exists(CommonFunc.AddFolderSlash(System.IO.Path.GetDirectoryName(s(5)))) = False Then
                                 System.IO.Directory.CreateDirectory(CommonFunc.AddFolderSlash(System.IO.Path.GetDirectoryName(s(5))))
@@ -389,7 +389,7 @@ Public Class RestoreOrDelete
                             End Select
 
                             If DlgRet = enmDlgRet.YES OrElse DlgRet = enmDlgRet.ALL Then
-                                bRet = CommonFunc.RX77Restore(s(4), s(5), 0, 0, 0, 0, nSetting, KeyPass)
+                                bRet = CommonFunc.RX77Restore(s(4), s(5), 0, 0, 0, 0, restoreFlags, KeyPass)
                             End If
 
 
@@ -407,7 +407,7 @@ Public Class RestoreOrDelete
                          FolderBackupTo, s(4), s(5), s(0), s(1))
                     cntOK += 1
                 Else
-                    If IsFileNameLength = False Then
+                    If isPathTooLong = False Then
                         _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Summary, Now(), _
                             AccessLog.AccessLog.enmMessageLevel.Level3, _
                             "RestoreOrDelete", "GoRestore", 2, 0, 0, _

@@ -44,7 +44,7 @@ Public Class UserStatusMonitor
         _index = indexMain
 
         'ログキーの取得
-        _logSet = GetMaxQtyAct()
+        _logSet = GetActiveLogKeys()
     End Sub
 
     ''' <summary>
@@ -52,7 +52,7 @@ Public Class UserStatusMonitor
     ''' </summary>
     ''' <returns>ログキー配列</returns>
     ''' <remarks></remarks>
-    Private Function GetMaxQtyAct() As String()
+    Private Function GetActiveLogKeys() As String()
         Try
             Dim maxQtyAct As Integer = 0
             For i = 0 To _tSettings.Count - 1
@@ -96,8 +96,8 @@ Public Class UserStatusMonitor
         Try
             Dim strIndex As String = ""
             Dim strLogKey As String = ""
-            Dim iLimit As Integer
-            Dim iCount As Integer
+            Dim cntNg As Integer
+            Dim cntOk As Integer
 
             'カラム以外で反応しない
             If e.RowIndex < 0 Then Exit Sub
@@ -124,13 +124,13 @@ Public Class UserStatusMonitor
             End If
 
             'ログ件数が500件以上だったらメッセージボックスを表示する
-            iCount = CInt(dgvStatusBackup.Item(e.ColumnIndex - 2, e.RowIndex).Value)
+            cntOk = CInt(dgvStatusBackup.Item(e.ColumnIndex - 2, e.RowIndex).Value)
             ' ColumnIndex is always 4 here, so the two cells read are column 2 (success) and
             ' column 3 (failure). For example, 320 successes plus 180 failures make 500, which
             ' asks for confirmation.
-            iLimit = CInt(dgvStatusBackup.Item(e.ColumnIndex - 1, e.RowIndex).Value)
+            cntNg = CInt(dgvStatusBackup.Item(e.ColumnIndex - 1, e.RowIndex).Value)
             'ログ件数が500件以上だったら
-            If iCount + iLimit >= 500 Then
+            If cntOk + cntNg >= 500 Then
                 If MessageBox.Show(Me, "ログ件数が500件を超えているために、" & vbCrLf & "表示に時間が掛かる場合があります。" & vbCrLf & "続行しますか?", "確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 End If

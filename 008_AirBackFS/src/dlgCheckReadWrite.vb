@@ -393,7 +393,7 @@ Partial Public Class dlgCheckReadWrite
             If _tRX77Permission Is Nothing Then
                 Return True
             End If
-            Dim isExists As Boolean = False
+            Dim isAnyMissing As Boolean = False
             With DataGridViewListFrom
                 .SuspendLayout()
                 ' Rows are rebuilt from zero on every call, so cells left blank in the blank case
@@ -424,7 +424,7 @@ Partial Public Class dlgCheckReadWrite
                             .Item(1, idx).Value = "？"
                             Me.DataGridViewListFrom.Item(0, idx).Style.ForeColor = Color.Red
                             Me.DataGridViewListFrom.Item(1, idx).Style.ForeColor = Color.Red
-                            isExists = True
+                            isAnyMissing = True
                         End If
                         idx += 1
                     End If
@@ -474,7 +474,7 @@ Partial Public Class dlgCheckReadWrite
                             Me.DataGridViewListTo.Item(0, idx).Style.ForeColor = Color.Red
                             Me.DataGridViewListTo.Item(1, idx).Style.ForeColor = Color.Red
                             Me.DataGridViewListTo.Item(2, idx).Style.ForeColor = Color.Red
-                            isExists = True
+                            isAnyMissing = True
                         End If
                         idx += 1
                     End If
@@ -482,9 +482,9 @@ Partial Public Class dlgCheckReadWrite
                 .ClearSelection()
                 .ResumeLayout()
             End With
-            ' isExists is set True when any listed folder is missing. In that case the error label
+            ' isAnyMissing is set True when any listed folder is missing. In that case the error label
             ' is shown and the form returns to its full height.
-            If isExists = True Then
+            If isAnyMissing = True Then
                 Me.lblErr.Visible = True
                 Me.lblErr.Height = _heightLblErr
                 Me.Height = _heightForm

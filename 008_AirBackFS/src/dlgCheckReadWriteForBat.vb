@@ -164,27 +164,27 @@ Public Class dlgCheckReadWriteForBat
     Private Function ChangePath(ByVal pathConv As String) As String
 
         Try
-            Dim path1 As Integer = InStr(pathConv, "<")
-            Dim path2 As Integer = InStr(pathConv, ">")
+            Dim posOpen As Integer = InStr(pathConv, "<")
+            Dim posClose As Integer = InStr(pathConv, ">")
 
             ' A path without both "<" and ">" is already local and is returned unchanged.
-            If path1 = 0 Or path2 = 0 Then
+            If posOpen = 0 Or posClose = 0 Then
                 Return pathConv
             End If
 
-            ' InStr is 1-based, so path1 is already the index just past "<". For "<share>\dir",
+            ' InStr is 1-based, so posOpen is already the index just past "<". For "<share>\dir",
             ' InStr gives 1 and 7, and Substring(1, 5) yields "share".
-            Dim nameDrive As String = pathConv.Substring(path1, path2 - path1 - 1)
+            Dim shareName As String = pathConv.Substring(posOpen, posClose - posOpen - 1)
             '< >を取り除く
-            Dim pathCut As String = pathConv.Replace("<" & nameDrive & ">", "")
+            Dim pathCut As String = pathConv.Replace("<" & shareName & ">", "")
             '共有元取得
             Dim searcher As New ManagementClass("Win32_Share")
             Dim pathShare As String = ""
-            For Each findDrive As ManagementObject In searcher.GetInstances()
+            For Each share As ManagementObject In searcher.GetInstances()
                 '検索対象をコレクションすべて取得するメソッドでコレクションに格納する.
                 'このレコードの各プロパティにアクセスします.
-                If CStr(findDrive.Item("Name")) = nameDrive Then
-                    pathShare = CStr(findDrive.Item("path"))
+                If CStr(share.Item("Name")) = shareName Then
+                    pathShare = CStr(share.Item("path"))
                     Exit For
                 Else
                     Continue For

@@ -449,35 +449,35 @@ Public Class frmDispLog
     ''' </summary>
     ''' <remarks>2009/05/28 更新</remarks>
     Private Sub SetRowData()
-        Dim lngCount As Integer
+        Dim rowIndex As Integer
         Try
             '[E_T_0 = 0, E_T_WARNING = 1, E_T_ERROR = 2, _E_T_Exception = 3]
             With ListViewLog
                 ' The new row's index equals the count taken before Add only while no
                 ' ListViewItemSorter is set.
-                lngCount = .Items.Count
+                rowIndex = .Items.Count
                 .Items.Add(ChgMsgLevelToString(Me._tLogBuffVar.MessageLevel, Me._tLogBuffVar.ErrorCode))
                 ' MessageLevel 0 to 3 maps directly onto the image list order: Information, Alert,
                 ' Warning, Error.
-                .Items.Item(lngCount).ImageIndex = CInt(Me._tLogBuffVar.MessageLevel)
-                .Items.Item(lngCount).SubItems.Add(Me._tLogBuffVar.DateEvent)
+                .Items.Item(rowIndex).ImageIndex = CInt(Me._tLogBuffVar.MessageLevel)
+                .Items.Item(rowIndex).SubItems.Add(Me._tLogBuffVar.DateEvent)
                 Select Case Me._eMode
                     Case CommonFunc.enmLogMode.logBackupKind
-                        .Items.Item(lngCount).SubItems.Add(Me._tLogBuffVar.BackupFileName)
-                        .Items.Item(lngCount).SubItems.Add(Me._tLogBuffVar.SrcFileName)
+                        .Items.Item(rowIndex).SubItems.Add(Me._tLogBuffVar.BackupFileName)
+                        .Items.Item(rowIndex).SubItems.Add(Me._tLogBuffVar.SrcFileName)
                     Case CommonFunc.enmLogMode.logRestoreKind
-                        .Items.Item(lngCount).SubItems.Add(Me._tLogBuffVar.SrcFileName)
-                        .Items.Item(lngCount).SubItems.Add(Me._tLogBuffVar.DstFileName)
+                        .Items.Item(rowIndex).SubItems.Add(Me._tLogBuffVar.SrcFileName)
+                        .Items.Item(rowIndex).SubItems.Add(Me._tLogBuffVar.DstFileName)
                 End Select
                 ' In the restore detail view this text fills the fifth column, "詳細". The backup
                 ' views define only four columns.
                 If _isDetail AndAlso _
                     CInt(Me._tLogBuffVar.RunTimeErrCode) <> 0 Then
-                    .Items.Item(lngCount).SubItems.Add(_AccessLog.GetCodeToMsgFromOS(Me._tLogBuffVar.RunTimeErrCode))
+                    .Items.Item(rowIndex).SubItems.Add(_AccessLog.GetCodeToMsgFromOS(Me._tLogBuffVar.RunTimeErrCode))
                 End If
                 ' Tag keeps the position the row had when added, which is the read order, newest
                 ' first.
-                .Items.Item(lngCount).Tag = lngCount.ToString
+                .Items.Item(rowIndex).Tag = rowIndex.ToString
 
             End With
 

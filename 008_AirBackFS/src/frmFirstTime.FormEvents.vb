@@ -297,7 +297,7 @@ Partial Public Class frmFirstTime
                                 Exit Try
                             End If
 
-                            Dim AccountEntryMode As String = ""
+                            Dim AccountDomain As String = ""
                             Dim AccountName As String = ""
                             Dim AccountPass As String = ""
                             Dim AccountIsLocal As Boolean = False
@@ -307,11 +307,11 @@ Partial Public Class frmFirstTime
                             ' passed to the access check.
                             If rdbUseAccount1.Checked Then
                                 AccountIsLocal = True
-                                AccountEntryMode = "localhost"
+                                AccountDomain = "localhost"
                                 AccountName = "SYSTEM"
                                 AccountPass = ""
                             Else
-                                AccountEntryMode = txtDomainName.Text
+                                AccountDomain = txtDomainName.Text
                                 AccountName = txtAccountName.Text
                                 AccountPass = txtAccountPass.Text
                             End If
@@ -319,7 +319,7 @@ Partial Public Class frmFirstTime
 
                             '帳票テストだけでなく、認証テストも
                             'Permission テスト
-                            Dim wfrm As New dlgCheckReadWrite(_SettingMain, _SettingsSeparate, AccountIsLocal, AccountEntryMode, AccountName, AccountPass)
+                            Dim wfrm As New dlgCheckReadWrite(_SettingMain, _SettingsSeparate, AccountIsLocal, AccountDomain, AccountName, AccountPass)
 
                             Dim res As DialogResult
                             res = wfrm.ShowDialog(Me)

@@ -28,14 +28,14 @@ Partial Public Class frmFirstTime
     Private Function GetIniDataAndSet() As Boolean
         Try
             Dim strCommonAppDataFolder As String = ""
-            Dim strModuleName As String = ""
+            Dim strIniFileName As String = ""
             Dim strIniPath As String = ""
             Dim iniData As Integer = 0
 
             strCommonAppDataFolder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI\" & IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
 
-            strModuleName = IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".ini"
-            strIniPath = IO.Path.Combine(strCommonAppDataFolder, strModuleName)
+            strIniFileName = IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".ini"
+            strIniPath = IO.Path.Combine(strCommonAppDataFolder, strIniFileName)
 
             'Serviceセクション
             'UseAccount
@@ -151,15 +151,15 @@ Partial Public Class frmFirstTime
     Private Function UpdateIniFile(ByVal isModeNorm As Boolean) As Boolean
         Try
             Dim strCommonAppDataFolder As String = ""
-            Dim strModuleName As String = ""
+            Dim strIniFileName As String = ""
             Dim strIniPath As String = ""
             Dim btWk() As Byte
 
             'Iniファイル作成
             strCommonAppDataFolder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RI\" & IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath))
 
-            strModuleName = IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".ini"
-            strIniPath = IO.Path.Combine(strCommonAppDataFolder, strModuleName)
+            strIniFileName = IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) & ".ini"
+            strIniPath = IO.Path.Combine(strCommonAppDataFolder, strIniFileName)
 
             If isModeNorm Then
                 'Loggingセクション
@@ -477,14 +477,14 @@ Partial Public Class frmFirstTime
         End Try
     End Sub
 
-    Private Sub AddFolderNode(ByVal TreeViewTmp As TreeView, ByVal txtFolderPath As String, ByVal IsChecked As Boolean)
+    Private Sub AddFolderNode(ByVal TreeViewTmp As TreeView, ByVal folderPath As String, ByVal IsChecked As Boolean)
         Try
             'チェックと同時にツリーにも表示させる
-            If Directory.Exists(AddFolderSlash(txtFolderPath)) = False Then
+            If Directory.Exists(AddFolderSlash(folderPath)) = False Then
                 Return
             End If
             For Each nd As TreeNode In TreeViewTmp.Nodes
-                If nd.Text = "ローカルディスク<" & txtFolderPath & ">" Then
+                If nd.Text = "ローカルディスク<" & folderPath & ">" Then
                     MessageBox.Show(Me, _
                                     "すでに同じフォルダが追加されています。", _
                                     "FileBackup 注意", _
@@ -494,12 +494,12 @@ Partial Public Class frmFirstTime
                 End If
             Next
             With TreeViewTmp
-                .Nodes.Add("ローカルディスク<" & txtFolderPath & ">")
+                .Nodes.Add("ローカルディスク<" & folderPath & ">")
                 '最後にRoot追加している前提（テキトー）
-                If txtFolderPath.EndsWith(":") = True Then
-                    .Nodes(.Nodes.Count - 1).Tag = "1|" & txtFolderPath & "\"
+                If folderPath.EndsWith(":") = True Then
+                    .Nodes(.Nodes.Count - 1).Tag = "1|" & folderPath & "\"
                 Else
-                    .Nodes(.Nodes.Count - 1).Tag = "1|" & txtFolderPath
+                    .Nodes(.Nodes.Count - 1).Tag = "1|" & folderPath
                 End If
                 .Nodes(.Nodes.Count - 1).ImageIndex = 1
                 .Nodes(.Nodes.Count - 1).SelectedImageIndex = 1

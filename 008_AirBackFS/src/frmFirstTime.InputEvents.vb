@@ -832,7 +832,7 @@ Partial Public Class frmFirstTime
                                     , btnSendTest3.Click
 
         Dim result As Boolean
-        Dim EnvSettingsFields As TextBox = Nothing
+        Dim txtRecipient As TextBox = Nothing
 
         Try
             ' A False result ends the test without sending and without touching the _isSettedMail
@@ -877,35 +877,35 @@ Partial Public Class frmFirstTime
             Select Case True
 
                 Case sender Is btnSendTest1
-                    EnvSettingsFields = txtAddrRecv1
+                    txtRecipient = txtAddrRecv1
 
                 Case sender Is btnSendTest2
-                    EnvSettingsFields = txtAddrRecv2
+                    txtRecipient = txtAddrRecv2
 
                 Case sender Is btnSendTest3
-                    EnvSettingsFields = txtAddrRecv3
+                    txtRecipient = txtAddrRecv3
 
             End Select
 
-            If EnvSettingsFields.Text.Trim = "" Then
+            If txtRecipient.Text.Trim = "" Then
                 MessageBox.Show(Me _
                              , "宛先メールアドレスを入力してください。" _
                              , "FileBackup 警告" _
                              , MessageBoxButtons.OK _
                              , MessageBoxIcon.Error)
 
-                EnvSettingsFields.Focus()
+                txtRecipient.Focus()
                 Exit Sub
             End If
 
 
-            If CheckMailAddress(EnvSettingsFields.Text) = False Then
+            If CheckMailAddress(txtRecipient.Text) = False Then
                 MessageBox.Show(Me _
                              , "宛先メールアドレスを正しく入力ください。" _
                              , "FileBackup 警告" _
                              , MessageBoxButtons.OK _
                              , MessageBoxIcon.Error)
-                EnvSettingsFields.Focus()
+                txtRecipient.Focus()
                 Exit Sub
             End If
 
@@ -916,7 +916,7 @@ Partial Public Class frmFirstTime
             result = SendMail(Me.txtServerName.Text _
                             , CInt(Me.txtServerPort.Text) _
                             , Me.txtAddrSend.Text _
-                            , EnvSettingsFields.Text _
+                            , txtRecipient.Text _
                             , Me.chkBoxUseSecurity.Checked _
                             , Me.txtSecurityUser.Text _
                             , Me.txtSecurityPass.Text _

@@ -68,7 +68,7 @@ Partial Public Class frmHome
             '復旧作業確認
             CheckBeforeRestore(strSelectFolder)
 
-            Dim _frmBackupNew As SettingBackup.SettingBackup = New SettingBackup.SettingBackup
+            Dim settingBackupNew As SettingBackup.SettingBackup = New SettingBackup.SettingBackup
 
             'タブに追加される分割ファイル情報の作成
             Dim SeparateFileForBk As typSeparateFile = Nothing
@@ -116,16 +116,16 @@ Partial Public Class frmHome
             Dim newTabPageForBackup As TabPage = New TabPage(strSelectFolder)
 
             '設定タブの初期化
-            _frmBackupNew = New SettingBackup.SettingBackup
-            _frmBackupNew.Init(_SetPath, _selectedDrive, _
+            settingBackupNew = New SettingBackup.SettingBackup
+            settingBackupNew.Init(_SetPath, _selectedDrive, _
                                SettingMainForBk, SettingsSeparateForBk(SettingsSeparateForBk.Length - 1), _
                                _AccessLog, True, _backupSpeed, _autoCompleter, _
                                _timeStampFAT, _driveLetter)    'ﾄﾞﾗｲﾌﾞ対応 CHANGE 20120112
             ' Setting Parent places the control in the tab's Controls collection, which is where
             ' the other methods look for it by type name.
-            _frmBackupNew.Parent = newTabPageForBackup
-            _frmBackupNew.Left = 5
-            _frmBackupNew.Top = 5
+            settingBackupNew.Parent = newTabPageForBackup
+            settingBackupNew.Left = 5
+            settingBackupNew.Top = 5
 
             '設定タブの追加
             TabBackup.TabPages.Add(newTabPageForBackup)

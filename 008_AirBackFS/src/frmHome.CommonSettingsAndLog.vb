@@ -326,15 +326,15 @@ Partial Public Class frmHome
 
             '日付順にソート
             lstDateWork.Sort()
-            For Each Pathname As String In lstDateWork
+            For Each strDate As String In lstDateWork
                 Select Case eLogMode
                     Case CommonFunc.enmLogMode.Bk
                         ' Every name must start with at least eight date digits, yyyyMMdd.
                         ' Characters 0-3, 4-5 and 6-7 become "yyyy/MM/dd". A shorter name makes
                         ' Substring throw.
-                        cmbPanel7SelectDay.Items.Add(Pathname.Substring(0, 4) & "/" & Pathname.Substring(4, 2) & "/" & Pathname.Substring(6, 2))
+                        cmbPanel7SelectDay.Items.Add(strDate.Substring(0, 4) & "/" & strDate.Substring(4, 2) & "/" & strDate.Substring(6, 2))
                     Case CommonFunc.enmLogMode.Rt
-                        cmbPanel8SelectDay.Items.Add(Pathname.Substring(0, 4) & "/" & Pathname.Substring(4, 2) & "/" & Pathname.Substring(6, 2))
+                        cmbPanel8SelectDay.Items.Add(strDate.Substring(0, 4) & "/" & strDate.Substring(4, 2) & "/" & strDate.Substring(6, 2))
                 End Select
             Next
 
@@ -461,8 +461,8 @@ Partial Public Class frmHome
 
             '日付順にソート
             lstDateWork.Sort()
-            For Each Pathname As String In lstDateWork
-                cmbPanel9SelectDay.Items.Add(Pathname.Substring(0, 4) & "/" & Pathname.Substring(4, 2) & "/" & Pathname.Substring(6, 2))
+            For Each strDate As String In lstDateWork
+                cmbPanel9SelectDay.Items.Add(strDate.Substring(0, 4) & "/" & strDate.Substring(4, 2) & "/" & strDate.Substring(6, 2))
             Next
             If cmbPanel9SelectDay.Items.Count > 0 Then
                 'ログの最終日付（最新状態）を表示

@@ -112,15 +112,15 @@ Partial Public Class frmHome
 					SetCommon3Data()
 
 				Case sender Is btnSetProxy
-					Dim xServerName As String = ""
-					Dim xUserName As String = ""
-					Dim xPassword As String = ""
-					Dim xUseProxy As Boolean = False
+					Dim xProxyUser As String = ""
+					Dim xProxyPass As String = ""
+					Dim xProxyHost As String = ""
+					Dim xUseIESetting As Boolean = False
 
-					GetSettingProxy(My.Settings, xServerName, xUserName, xPassword, xUseProxy)
+					GetSettingProxy(My.Settings, xProxyUser, xProxyPass, xProxyHost, xUseIESetting)
 
-					If (UserControlSupport.SetProxy(Me, xServerName, xUserName, xPassword, xUseProxy)) Then
-						SaveSettingProxy(xServerName, xUserName, xPassword, xUseProxy, My.Settings)
+					If (UserControlSupport.SetProxy(Me, xProxyUser, xProxyPass, xProxyHost, xUseIESetting)) Then
+						SaveSettingProxy(xProxyUser, xProxyPass, xProxyHost, xUseIESetting, My.Settings)
 					End If
 			End Select
 			_isOptionChanged(0) = False

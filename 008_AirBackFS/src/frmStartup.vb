@@ -148,7 +148,7 @@ Public Class frmStartup
     Private Sub frmStartup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Dim isOut As Boolean = False
-            Dim isError As Boolean = False
+            Dim isSettingsRead As Boolean = False
             Dim strUserName As String
             Dim strPassword As String
             Dim strDomain As String
@@ -225,9 +225,9 @@ Public Class frmStartup
                 isOut = True
             End If
             _RdWrSettingFiles = New ReadWriteSettingFiles.ReadWriteSettingFiles(_SetPath, _LogPath)
-            ' Read's result is held in isError. False opens the first-time wizard, and True goes
+            ' Read's result is held in isSettingsRead. False opens the first-time wizard, and True goes
             ' on to the drive checks.
-            isError = _RdWrSettingFiles.Read(_SetPath, True, _SettingMain, _SettingsSeparate)
+            isSettingsRead = _RdWrSettingFiles.Read(_SetPath, True, _SettingMain, _SettingsSeparate)
 
             _FromAgent = New FromAgent()
             _ToAgent = New ToAgent()
@@ -237,7 +237,7 @@ Public Class frmStartup
             BackgroundWorkerForMedia.RunWorkerAsync()
             NotifyIconAirBack.Visible = True
 
-            If Not isError Then
+            If Not isSettingsRead Then
                 My.Settings.ActMode = 0
                 _frmFirstTime = New frmFirstTime()
                 _frmFirstTime.Show()
@@ -930,12 +930,12 @@ Public Class frmStartup
             End If
             For cou As Integer = 0 To _SettingMain.tSeparateFile.Count - 1
                 Application.DoEvents()
-                Dim isBackup As Boolean = True
+                Dim isInactive As Boolean = True
                 For couSetting As Integer = 0 To _SettingsSeparate.Length - 1
                     If _SettingMain.tSeparateFile(cou).FileName = _SettingsSeparate(couSetting).FileName Then
                         For couAct As Integer = 0 To _SettingsSeparate(couSetting).tSetting.Count - 1
                             If _SettingsSeparate(couSetting).tSetting(couAct).DoAct = enmActMode.Actt Or _SettingsSeparate(couSetting).tSetting(couAct).DoAct = enmActMode.Restore Then
-                                isBackup = False
+                                isInactive = False
                                 Exit For
                             End If
                         Next
@@ -943,7 +943,7 @@ Public Class frmStartup
                     End If
                 Next
 
-                If isBackup Then
+                If isInactive Then
                     nConNone += 1
                     Continue For
                 End If

@@ -346,12 +346,12 @@ End Function
 Public Function MakeListOfDelete(ByVal pathDel As String, ByRef lstDelete As List(Of String), _
         ByVal pd As ProgressDialog, ByVal frmOwner As Form, _
         Optional ByVal isNotDeleteStartFolder As Boolean = False) As enmRetMakeList
-    Dim retBool As enmRetMakeList
+    Dim retMake As enmRetMakeList
     Try
-        retBool = MakeDeleteItem(pathDel, pd, lstDelete, isNotDeleteStartFolder)
-        If retBool = enmRetMakeList.CANCEL Then
+        retMake = MakeDeleteItem(pathDel, pd, lstDelete, isNotDeleteStartFolder)
+        If retMake = enmRetMakeList.CANCEL Then
             Return enmRetMakeList.CANCEL
-        ElseIf retBool = enmRetMakeList.NG Then
+        ElseIf retMake = enmRetMakeList.NG Then
             Return enmRetMakeList.NG
         Else
             If isNotDeleteStartFolder = False Then
