@@ -221,11 +221,11 @@ Partial Public Class frmFirstTime
 
                 For idx = 0 To _lstDrive.Length - 1
                     ' Each entry is split on commas. Index 0 holds the drive letter and index 1
-                    ' the drive type, and every entry must have at least two fields.
+                    ' the ready flag (1 or 0), and every entry must have at least two fields.
                     shownFields = Split(_lstDrive(idx), ",", , CompareMethod.Binary)
                     currentFields = Split(_lstChgDrives(idx), ",", , CompareMethod.Binary)
 
-                    'ドライブレター・ドライブタイプが異なっていればループを抜ける
+                    'ドライブレター・準備完了フラグ(1/0)が異なっていればループを抜ける
                     If shownFields(0) <> currentFields(0) Then Exit For
                     If (shownFields(0) = currentFields(0)) And (shownFields(1) <> currentFields(1)) Then Exit For
                 Next

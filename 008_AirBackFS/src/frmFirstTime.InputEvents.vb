@@ -1013,7 +1013,7 @@ Partial Public Class frmFirstTime
                     Me.btnRefer.Enabled = True
                     grpBox3.Enabled = True
 
-                    'ミラーモード
+                    'かんたん設定
                 Case sender Is rdbMode2 And rdbMode2.Checked = True
 
                     'フラグに代入

@@ -49,7 +49,7 @@ Partial Public Class frmFirstTime
     Private _ePage As enmPage = enmPage.ManagePanel_01
     ''' <summary>個画面に必要とする情報を持つList</summary>
     Private _DispDriveInfo As List(Of DispDriveInfo.DispDriveInfo)
-    ''' <summary>イージーモード時true</summary>
+    ''' <summary>詳細設定時true（かんたん設定時false）</summary>
     Private _isModeNorm As Boolean = True
     ''' <summary>情報の変更があり再度確定処理必要の時true</summary>
     Private _isFinalSetted As Boolean = False

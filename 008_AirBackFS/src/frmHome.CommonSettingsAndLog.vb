@@ -599,11 +599,11 @@ Partial Public Class frmHome
             Case enmScrMode.OptionMode1 'オプション管理者設定
                 IsChanged = _isOptionChanged(0)
 
-            Case enmScrMode.OptionMode2              'オプションスケジュール設定
-                ' Schedule mode counts as changed when either flag 1 or flag 2 is set.
+            Case enmScrMode.OptionMode2              'オプションセキュリティ設定
+                ' Security mode counts as changed when either flag 1 or flag 2 is set.
                 IsChanged = _isOptionChanged(1) Or _isOptionChanged(2)
 
-            Case enmScrMode.OptionMode3 'オプションセキュリティー設定
+            Case enmScrMode.OptionMode3 'オプションメール送信設定
                 IsChanged = _isOptionChanged(3)
 
             Case Else
