@@ -479,7 +479,7 @@ Partial Public Class frmHome
             ' isNoMsg skips only this confirmation. The warning about deleting backup data after a
             ' compression/encryption change is still shown.
             If Not isNoMsg Then
-                If MessageBox.Show(Me, "この設定でバックアップします。よろしいですか？", "FileBackup 確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = MsgBoxResult.No Then
+                If MessageBox.Show(Me, "この設定でバックアップします。よろしいですか？", "FileBackup 確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                     Return False
                 End If
             End If
