@@ -1,5 +1,4 @@
 Imports System.Data.OleDb
-Imports engFileDialog
 Imports System.Text
 Imports System.IO
 Imports CommonVB
