@@ -681,7 +681,7 @@ Public Class RestoreOrDelete
                             If isDelReadOnly = True Then
                                 'リードオンリー属性解除
                                 Dim dirinfo As New System.IO.DirectoryInfo(CommonFunc.AddFolderSlash(s(2)))
-                                Dim isRetRORemove As Boolean = RemoveReadonlyAttribute(dirinfo)
+                                RemoveReadonlyAttribute(dirinfo)
                             End If
 
                             System.IO.Directory.Delete(CommonFunc.AddFolderSlash(s(2)), True)

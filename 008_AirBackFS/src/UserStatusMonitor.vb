@@ -269,26 +269,21 @@ Public Class UserStatusMonitor
     ''' <remarks></remarks>
     Private Function GetBackupPath(ByVal key As String) As String
 
-        Dim retStr As String
-
         Try
             ' This returns the BackupObject of the first matching key. It returns blank when no
             ' key matches or on any error.
             For i = 0 To _tSettings.Count - 1
                 If _tSettings(i).keyLog = key Then
-                    retStr = _tSettings(i).BackupObject
-                    Return retStr
+                    Return _tSettings(i).BackupObject
                 End If
             Next
 
             'なかったらブランク
-            retStr = ""
+            Return ""
 
         Catch ex As Exception
-            retStr = ""
+            Return ""
         End Try
-
-        Return retStr
 
     End Function
 #End Region

@@ -139,8 +139,6 @@ Partial Public Class dlgCheckReadWrite
             Me.StartPosition = FormStartPosition.CenterScreen
             Me.WindowState = FormWindowState.Normal
         Catch ex As Exception
-            Dim st As New StackTrace
-            Dim sf As StackFrame = st.GetFrame(0)
             MessageBox.Show(Me, (System.Reflection.MethodBase.GetCurrentMethod.Name & ":" & ex.Message), _
                             "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

@@ -318,8 +318,6 @@ Public Class frmDispLog
                 End If
 
                 Dim tLogBuffVar() As AccessLog.AccessLog.typLogRecordVar = Nothing
-                Dim Maindataindex As String = Me._mainIndex
-                Dim DetailDataIndex As String = Me._logKey
 
                 Select Case Me._eMode
                     Case CommonFunc.enmLogMode.logBackupKind
@@ -333,7 +331,7 @@ Public Class frmDispLog
                 ' result ends the load.
                 If Not _AccessLog.ReadLogVarReverse(eLogKind, Me._dtDisp.ToString("yyyyMMdd"), ONE_READ, _
                                             lStartIndex, lNextIndex, tLogBuffVar, _
-                                            Maindataindex, DetailDataIndex) Then
+                                            Me._mainIndex, Me._logKey) Then
                     Exit While
                 End If
 

@@ -137,7 +137,6 @@ Partial Public Class frmHome
                 End If
             Next
 
-            Dim blnAlreadySchData As Boolean = False
             Dim aLstSchedule As New List(Of String)
             Dim strAllErrMessages As String = ""
             For i As Integer = 0 To SettingMainAf.tSeparateFile.Count - 1
@@ -198,7 +197,6 @@ Partial Public Class frmHome
     ''' </summary>
     Private Function CheckPassphraseAndSchedule(ByVal tCheckSet As typSeparateSettings) As Boolean
         Try
-            Dim aLstIndex As New List(Of Integer)
 
             For i As Integer = 0 To tCheckSet.tSetting.Count - 1
                 If tCheckSet.tSetting(i).DoAct <> enmActMode.None Then

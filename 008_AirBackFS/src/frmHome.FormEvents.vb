@@ -29,11 +29,9 @@ Partial Public Class frmHome
     ''' </summary>
     ''' <remarks></remarks>
     Friend Sub ClickBtnLog()
-        Dim cea As New EventArgs
         ' The log screen opens through the button's own Click handler, so it follows the same path
         ' as a user click.
         Me.btnLog.PerformClick()
-        cea = Nothing
     End Sub
 #End Region
 #Region "リストア処理プロパティ"

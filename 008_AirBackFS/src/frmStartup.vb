@@ -545,7 +545,6 @@ Public Class frmStartup
     ''' </summary>
     Private Sub BackgroundWorkerForMedia_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorkerForMedia.DoWork
         Try
-            Dim Dele As New AddDelegateLst(AddressOf DspLstLogMsg)
             Dim lstInsert() As String
             Dim lstRemove() As String
             Dim bw As System.ComponentModel.BackgroundWorker
@@ -772,12 +771,11 @@ Public Class frmStartup
     Private Sub KickAgent()
         Try
             'プロセスへの情報の取得
-            Dim ps As Process
             Dim strAgentPath As String
             strAgentPath = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "AirBackAgent.exe")
 
             'コマンドの実行
-            ps = Process.Start(strAgentPath)
+            Process.Start(strAgentPath)
             ' Blocks the calling thread for 1 second after starting the agent.
             Threading.Thread.Sleep(1000)
 
@@ -1072,7 +1070,7 @@ Public Class frmStartup
             If proc = "0" Or proc = "1" Then
                 flg = False
                 For cou = 0 To _SettingMain.tSeparateFile.Count - 1
-                    sepa = CType(_SettingMain.tSeparateFile(cou), typSeparateFile)
+                    sepa = _SettingMain.tSeparateFile(cou)
                     If sepa.BackupToFolder.IndexOf(afterLetter & ":\") >= 0 Then
                         flg = True
                         Exit For
@@ -1086,7 +1084,7 @@ Public Class frmStartup
             If proc = "2" Then
                 flg = False
                 For cou = 0 To _SettingMain.tSeparateFile.Count - 1
-                    sepa = CType(_SettingMain.tSeparateFile(cou), typSeparateFile)
+                    sepa = _SettingMain.tSeparateFile(cou)
                     If sepa.BackupToFolder.IndexOf(beforeLetter & ":\") >= 0 Then
                         flg = True
                         Exit For
@@ -1312,7 +1310,7 @@ Public Class frmStartup
 
                 If strNewDrives(1) = "1" Then
                     ReDim Preserve lstInsert(cou)
-                    lstInsert(cou) = CType(lstDrivesNow(couNewDrives).Clone, String)
+                    lstInsert(cou) = lstDrivesNow(couNewDrives)
                     cou += 1
                 End If
             Next
@@ -1336,7 +1334,7 @@ Public Class frmStartup
                 End If
                 If strOldDrives(1) = "1" Then
                     ReDim Preserve lstRemove(cou)
-                    lstRemove(cou) = CType(lstDrivesBak(couOldDrives).Clone, String)
+                    lstRemove(cou) = lstDrivesBak(couOldDrives)
                     cou += 1
                 End If
             Next
@@ -1413,7 +1411,7 @@ Public Class frmStartup
             '同じならいいよ
             For cou = 0 To _SettingsSeparate.Length - 1
                 If _SettingMain.tSeparateFile(cou).BackupToFolder.ToUpper.IndexOf(fromLetter & ":\") >= 0 Then
-                    sepaFile = CType(_SettingMain.tSeparateFile(cou).CloneCopy, typSeparateFile)
+                    sepaFile = _SettingMain.tSeparateFile(cou).CloneCopy
                     sepaFile.BackupToFolder = sepaFile.BackupToFolder.Replace(fromLetter & ":\", toLetter & ":\")
 
                     Dim objDestDrive As New System.IO.DriveInfo(System.IO.Path.GetPathRoot(sepaFile.BackupToFolder))
@@ -1481,9 +1479,9 @@ Public Class frmStartup
             ' it.
             For cou = 0 To _SettingsSeparate.Length - 1
                 If _SettingMain.tSeparateFile(cou).BackupToFolder.ToUpper.IndexOf(fromLetter & ":\") >= 0 Then
-                    sepaFile = CType(_SettingMain.tSeparateFile(cou).CloneCopy, typSeparateFile)
+                    sepaFile = _SettingMain.tSeparateFile(cou).CloneCopy
                     sepaFile.BackupToFolder = sepaFile.BackupToFolder.Replace(fromLetter & ":\", toLetter & ":\")
-                    _SettingMain.tSeparateFile(cou) = CType(sepaFile.CloneCopy, typSeparateFile)
+                    _SettingMain.tSeparateFile(cou) = sepaFile.CloneCopy
 
                     Dim objDestDrive As New System.IO.DriveInfo(System.IO.Path.GetPathRoot(sepaFile.BackupToFolder))
                     If Not objDestDrive.IsReady Then
@@ -1491,7 +1489,7 @@ Public Class frmStartup
                     End If
 
                     For i = 0 To _SettingMain.RejectFolderName.Count - 1
-                        lstFolderReject.Add(CType(_SettingMain.RejectFolderName(i).Clone, String).ToString)
+                        lstFolderReject.Add(_SettingMain.RejectFolderName(i))
                     Next
                     _SettingMain.RejectFolderName.Clear()
                     For i = 0 To lstFolderReject.Count - 1
