@@ -647,7 +647,7 @@ Public Class RestoreOrDelete
                     Return cntOK
                 End If
 
-                ' s(1) is the type (1 for a file, 0 for a folder) and s(2) is the path. A
+                ' s(1) is the SyncObjectKind (File = 1, Folder = 0) and s(2) is the path. A
                 ' non-numeric s(1) makes CInt throw and aborts the whole delete. Any other number
                 ' is counted as neither success nor failure.
                 Dim s() As String = Split(lstDelete(i), "|")
@@ -658,7 +658,7 @@ Public Class RestoreOrDelete
                 End If
 
                 Select Case CInt(s(1))
-                    Case 1
+                    Case SyncObjectKind.File
                         Try
                             'ファイル
                             If isDelReadOnly = True Then
@@ -673,7 +673,7 @@ Public Class RestoreOrDelete
                                 GetLastError, s(2), "", " ", "", "")
                             cntNG += 1
                         End Try
-                    Case 0
+                    Case SyncObjectKind.Folder
                         Try
                             ' A recursive Directory.Delete fails on read-only contents. The result
                             ' of clearing is ignored, so a partial clear shows up as a delete

@@ -916,7 +916,7 @@ Public Class frmStartup
     End Sub
 
     ''' <summary>
-    ''' Counts only destinations whose separate settings contain an Actt or Restore act. The others
+    ''' Counts only destinations whose separate settings contain an OP or Restore act. The others
     ''' are counted in nConNone and skipped.
     ''' </summary>
     Private Function CheckActiveDrive() As enmAllDriveStatus
@@ -932,7 +932,7 @@ Public Class frmStartup
                 For couSetting As Integer = 0 To _SettingsSeparate.Length - 1
                     If _SettingMain.tSeparateFile(cou).FileName = _SettingsSeparate(couSetting).FileName Then
                         For couAct As Integer = 0 To _SettingsSeparate(couSetting).tSetting.Count - 1
-                            If _SettingsSeparate(couSetting).tSetting(couAct).DoAct = enmActMode.Actt Or _SettingsSeparate(couSetting).tSetting(couAct).DoAct = enmActMode.Restore Then
+                            If _SettingsSeparate(couSetting).tSetting(couAct).DoAct = enmActMode.OP Or _SettingsSeparate(couSetting).tSetting(couAct).DoAct = enmActMode.Restore Then
                                 isInactive = False
                                 Exit For
                             End If

@@ -45,7 +45,6 @@ Public Class ReadWriteSettingFiles
         ' 008 の呼び名 (None・eMonitoringMode: 動作なし、Actt・Active・Auto: バックアップ、Restore: 変更あり、System: 削除したタブの設定)
         None = NOP
         eMonitoringMode = NOP
-        Actt = OP
         Active = OP
         Auto = OP
         Restore = SUBPAR
