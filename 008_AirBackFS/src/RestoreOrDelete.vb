@@ -146,7 +146,7 @@ Public Class RestoreOrDelete
             Dim retNG As Long = 0
             Select Case eActMode
                 Case enmActModeUI.Restore
-                    '新規リストア処理SL-16'14-0030
+                    '新規リストア処理
                     MakeRestoreStatusFile()
                     Select Case _emode
                         Case enmModeRestore.AirBack
@@ -164,7 +164,7 @@ Public Class RestoreOrDelete
                 Return True
             End If
             If eActMode = enmActModeUI.Restore Then
-                '新規リストア処理SL-16'14-0030
+                '新規リストア処理
                 DelRestoreStatusFile()
             End If
 
@@ -188,7 +188,7 @@ Public Class RestoreOrDelete
             Throw New ApplicationException(MethodBase.GetCurrentMethod.Name & ":" & ex.Message)
         End Try
     End Function
-    '新規リストア処理SL-16'14-0030
+    '新規リストア処理
     Private Sub MakeRestoreStatusFile()
         Try
             Dim strStatuFolderPath As String
@@ -210,7 +210,7 @@ Public Class RestoreOrDelete
             Throw New ApplicationException(MethodBase.GetCurrentMethod.Name & ":" & ex.Message)
         End Try
     End Sub
-    '新規リストア処理SL-16'14-0030
+    '新規リストア処理
     Private Sub DelRestoreStatusFile()
         Try
             Dim strStatuFolderPath As String
@@ -263,7 +263,7 @@ Public Class RestoreOrDelete
             Dim IsOverWriteReadonly As Boolean = False
             Dim strPrevFileName As String = ""
             Dim cntOKTotal As Long = 0
-            '新規リストア処理SL-16'14-0030
+            '新規リストア処理
             Dim strNameK As String = ""
             Dim strNameF As String = ""
 
@@ -287,13 +287,13 @@ Public Class RestoreOrDelete
             pd.TopMost = True
 
             For i = 0 To lstRestore.Count - 1
-                '新規リストア処理SL-16'14-0030 ※■■
+                '新規リストア処理 ※■■
                 Dim s() As String = lstRestore(i).Split("|".ToCharArray)
                 ' A change in s(2) starts a new group. The previous group's summary is logged with
                 ' the names from its last entry, its successes are added to the total, and both
                 ' per-group counters restart.
                 If strPrevFileName <> "" AndAlso strPrevFileName <> s(2) Then
-                    '新規リストア処理SL-16'14-0030
+                    '新規リストア処理
                     _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Summary, Now(), _
                         AccessLog.AccessLog.enmMessageLevel.Level0, _
                         "RestoreOrDelete", "GoRestore", 0, 0, 0, _
@@ -314,7 +314,7 @@ Public Class RestoreOrDelete
                         AccessLog.AccessLog.enmMessageLevel.Level0, _
                         "RestoreOrDelete", "GoRestore", 0, 0, 0, _
                         FolderBackupTo, EditSuccessString(cntOK, cntNG), , s(0), s(1))
-                    '新規リストア処理SL-16'14-0030
+                    '新規リストア処理
                     WriteStatusFile(tCounts, FolderBackupTo)
                     retNG = cntNG
                     Return cntOK
@@ -338,7 +338,7 @@ Public Class RestoreOrDelete
                 ' keep bRet True and are logged and counted as successes.
                 Select Case ctRestoreType
                     Case CommonFunc.enmRestoreType.Folder
-                        '新規リストア処理SL-16'14-0030
+                        '新規リストア処理
                         '空フォルダを作成する
                         If System.IO.Directory.Exists(CommonFunc.AddFolderSlash(s(5))) = False Then
                             System.IO.Directory.CreateDirectory(CommonFunc.AddFolderSlash(s(5)))
@@ -384,7 +384,7 @@ Public Class RestoreOrDelete
                                 Case enmDlgRet.NO
                                     bRet = False
                                 Case enmDlgRet.CANCEL
-                                    '新規リストア処理SL-16'14-0030f
+                                    '新規リストア処理
                                     Return cntOK
                             End Select
 
@@ -430,7 +430,7 @@ Public Class RestoreOrDelete
                 "RestoreOrDelete", "GoRestore", 0, 0, 0, _
                 FolderBackupTo, EditSuccessString(cntOK, cntNG), " ", strNameK, strNameF)
             cntOKTotal += cntOK
-            '新規リストア処理SL-16'14-0030
+            '新規リストア処理
             WriteStatusFile(tCounts, FolderBackupTo)
             retNG = cntNG
             Return cntOKTotal
@@ -632,7 +632,6 @@ Public Class RestoreOrDelete
                 ' returned through retNG and the result.
                 If pd.Canceled = True Then
                     isCanceled = True
-                    '[ISSUED-SL-12'14-0006]
                     '※削除中断時に処理をそれ以降続けないよう修正
                     retNG = cntNG
                     Return cntOK
@@ -643,7 +642,7 @@ Public Class RestoreOrDelete
                 pd.Message = i.ToString & "/" & lstDelete.Count.ToString & " 削除処理中..."
                 If pd.Canceled = True Then
                     isCanceled = True
-                    retNG = cntNG  '[ISSUED-SL-12'14-0006]
+                    retNG = cntNG
                     Return cntOK
                 End If
 

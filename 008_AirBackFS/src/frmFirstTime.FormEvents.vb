@@ -45,7 +45,7 @@ Partial Public Class frmFirstTime
             Dim proxyHost As String = ""
             Dim proxyEnable As Boolean = False
 
-            'プロキシ設定を iniファイルから取得　#7740
+            'プロキシ設定を iniファイルから取得
             '1回目
             Dim IsCreatedNew As Boolean = False
             ' Proxy values come from the application settings first. Init may replace them and
@@ -186,7 +186,7 @@ Partial Public Class frmFirstTime
             ' The layout is resumed in Finally, so every Exit Try path above still resumes it.
             Me.SuspendLayout()
 
-            'バックアップ先フォルダの変更を監視　#7895
+            'バックアップ先フォルダの変更を監視
             If _pathOld = "" Then _pathOld = Me.Tag.ToString
 
             If _pathOld <> Me.Tag.ToString Then

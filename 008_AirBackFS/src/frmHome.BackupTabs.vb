@@ -296,7 +296,7 @@ Partial Public Class frmHome
                             Return False
                         End If
                         '-----
-                        'BEGIN ADD Syoumu No.22 プログラム動作設定 2009/02/16
+                        'BEGIN ADD プログラム動作設定 2009/02/16
                         'バックアップ前処理・後処理設定が存在する場合、プログラムパスが有効か確認
                         '-----
                         For idx As Integer = 0 To Separatesetting.tSetting.Count - 1
@@ -325,7 +325,7 @@ Partial Public Class frmHome
                             End If
                         Next
                         '-----
-                        'END ADD Syoumu No.22 プログラム動作設定 2009/02/16
+                        'END ADD プログラム動作設定 2009/02/16
                         '-----
                         maxForm += 1
                     End If
