@@ -1,5 +1,3 @@
-Imports CommonVB.LibFunction
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmFirstTime
     Inherits System.Windows.Forms.Form

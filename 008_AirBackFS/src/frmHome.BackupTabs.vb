@@ -5,7 +5,6 @@ Imports SettingBackup.SettingBackup
 Imports SettingRestore.SettingRestore
 Imports System.IO
 Imports AccessLog.AccessLog
-Imports PanelController.PanelController
 Imports Microsoft.Win32
 Imports System.Management
 Imports CommonVB.CommonFunc

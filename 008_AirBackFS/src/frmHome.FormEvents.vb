@@ -1,5 +1,4 @@
 Imports LogMesageLvl = AccessLog.AccessLog.enmMessageLevel
-Imports CmnGUIFunc = PanelController.CmnGUIFunc
 Imports System.Configuration
 Imports System.Reflection
 Imports AirBackSupport

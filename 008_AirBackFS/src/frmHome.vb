@@ -1,18 +1,11 @@
 Option Explicit On
 Option Strict On
 
-Imports CommonVB.CommonAPI
-Imports CommonVB.CommonDialog
-Imports CommonVB.CommonLogger
-Imports CommonVB.CommonStatusMonitor
-
 Imports ReadWriteSettingFiles.ReadWriteSettingFiles
 Imports ReadWriteSettingFiles.ReadWriteSettingFiles.typSettingMain
 Imports ReadWriteSettingFiles.ReadWriteSettingFiles.typSeparateSettings
-Imports ReadWriteSettingFiles.ReadWriteSettingFiles.typStockSettings
 Imports SettingRestore.RestoreOrDelete
 Imports AirBackSupport
-Imports AirBackSupport.CommonSupport
 Imports PanelController.Controls
 
 Imports System.Threading
