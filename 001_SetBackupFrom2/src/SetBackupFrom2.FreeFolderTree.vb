@@ -252,7 +252,6 @@ Partial Public Class SetBackupFrom2
                     Continue For
                 End If
                 For Each nodeScan As TreeNode In treeViewTmp.Nodes(idxNode).Nodes
-                    ''fix bug
                     Dim tmpFolderName As String = GetShareNameFromNick(nodeScan.Name).ToLower
                     Dim tmpBackupObject As String = tSeparateSetting.tSetting(idxSetting).BackupObject.ToLower
                     If tmpBackupObject = tmpFolderName Then

@@ -345,7 +345,7 @@ Public Class clsWebAPI
             responseStream.Close()
 
             '' レスポンスをハッシュテーブルに
-            resTable = ConvertToJaonHashTable(responseText)
+            resTable = ConvertJsonToHashTable(responseText)
 
             Return True
 
@@ -499,7 +499,7 @@ Public Class clsWebAPI
         End Try
     End Function
 
-    Private Function ConvertToJaonHashTable(json As String) As Hashtable
+    Private Function ConvertJsonToHashTable(json As String) As Hashtable
         Try
             ' The outer braces are stripped and ": " is turned into ":". Example: {"status": "ok"}
             ' becomes "status":"ok" before splitting on commas.

@@ -24,7 +24,7 @@ Public Class frmSelectFile
 
 #Region " イベント処理 "
 
-  Private Sub frmSelectFolderAndFile_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+  Private Sub frmSelectFile_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Try
       ' The form stays disabled until the timer fills the list after it is shown.
       Me.Enabled = False

@@ -1740,11 +1740,11 @@ FORMATTING_LIST:
         Try
 
             '対象フォルダに含まれるものをアイテムに追加
-            Dim retItems As modRestore.enmRetMakeList =
+            Dim retMake As modRestore.enmRetMakeList =
                 MakeDeleteItem(pathDel, pd, lstDelete, cntF, cntD)
-            If retItems = enmRetMakeList.CANCEL Then
+            If retMake = enmRetMakeList.CANCEL Then
                 Return enmRetMakeList.CANCEL
-            ElseIf retItems = enmRetMakeList.NG Then
+            ElseIf retMake = enmRetMakeList.NG Then
                 Return enmRetMakeList.NG
             End If
             ' The folder itself comes after its contents, so a consumer working in order empties

@@ -81,7 +81,7 @@ Public Class dlgCheckReadWriteForBat
         _parentForm = parentForm
     End Sub
 #Region "フォームロード"
-    Private Sub dlgCheckReadWrite_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub dlgCheckReadWriteForBat_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             If _eModeProg = enmModeProg.LBFileBackup Then
                 Me.Icon = DirectCast(_rm.GetObject("iconLB"), System.Drawing.Icon)

@@ -16,7 +16,7 @@ Public Class dlgSelectNewDrive
     Private _sing As CommonVB.SingletonDrives
     Dim strTagBackup As String
 
-    Private Sub frmSelectNewDrive_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub dlgSelectNewDrive_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             _sing = CommonVB.SingletonDrives.GetInstance
 

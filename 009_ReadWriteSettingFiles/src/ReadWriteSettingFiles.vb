@@ -42,7 +42,7 @@ Public Class ReadWriteSettingFiles
         backuponly = DEL
         NO_BACKUP = DEL
         Delete = DEL
-        ' 008 の呼び名 (None・eMonitoringMode: 動作なし、Actt・Active・Auto: バックアップ、Restore: 変更あり、System: 削除したタブの設定)
+        ' 008 の呼び名 (None・eMonitoringMode: 動作なし、Active・Auto: バックアップ、Restore: 変更あり、System: 削除したタブの設定)
         None = NOP
         eMonitoringMode = NOP
         Active = OP

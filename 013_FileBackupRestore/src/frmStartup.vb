@@ -84,7 +84,7 @@ Public Class frmStartup
             ' From here agent events can arrive before the restore window is created below.
             _FromAgent.StartServer(_HostName, _PortAgentToAR)
 
-            '(最後のバックアップデータを作成する)
+            '(設定フォルダを作成する)
             ' A failure ends up in the Catch below, which shows the message and exits.
             If Not CreateSettingFolder() Then Throw New DirectoryNotFoundException("操作に必要なディレクトリが生成できませんでした。")
 
