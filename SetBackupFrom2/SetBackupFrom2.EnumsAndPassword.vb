@@ -121,9 +121,10 @@ Partial Public Class SetBackupFrom2
         'ノードの背景を塗りつぶす
         Dim b As Brush
         b = New SolidBrush(nodeBackColor)
-        If e.Node.Level > 0 Then
+        If e.Node.Level = 0 Then
             e.Graphics.FillRectangle(b, rect)
         End If
+        b.Dispose()
 
         '線の色とスタイルを指定する
         Dim p As New System.Drawing.Pen(Color.FromArgb(128, 128, 128))
@@ -183,6 +184,7 @@ Partial Public Class SetBackupFrom2
             End Try
 
         End If
+        p.Dispose()
 
         ' The glyph is drawn only for nodes with children. With linePosX 6 and a middle of 48, the
         ' box is 16x16 at (5, 41).
@@ -231,7 +233,9 @@ Partial Public Class SetBackupFrom2
             ' Each cell reaches to the right edge of the row, and NoWrap keeps a long column on
             ' one line.
             Dim rPointCell As Rectangle = New Rectangle(rPointpItem.X, rPointpItem.Y, rect.Right - rPointpItem.X, rect.Bottom - rPointpItem.Y)
-            e.Graphics.DrawString(itmList(x), drawFont, New SolidBrush(nodeForeColor), rPointCell, format)
+            Using fb As New SolidBrush(nodeForeColor)
+                e.Graphics.DrawString(itmList(x), drawFont, fb, rPointCell, format)
+            End Using
             rPointpItem.X += mColumnWidthList(x)
         Next
     End Sub
