@@ -79,7 +79,7 @@ Partial Public Class SetBackupFrom2
                         End If
                         If KeySet1 = KeySet2 Then ' メイン分のBackupObjectがシークレットフォルダーにもあればマージ対象待避
                             DoMerge = True : Exit For
-                        ElseIf (KeySet2.IndexOf(KeySet1)) >= 0 Then ' メイン分のBackupObjectがシークレットフォルダーに含まれる場合
+                        ElseIf KeySet2.StartsWith(If(KeySet1.EndsWith("\"), KeySet1, KeySet1 & "\"), StringComparison.Ordinal) Then ' メイン分のBackupObjectがシークレットフォルダーに含まれる場合
                             IsOverlap = True
                         End If
                     Next
@@ -210,13 +210,17 @@ Partial Public Class SetBackupFrom2
                     Dim parentOverlapIndex As Integer = 0
                     Dim logPrefix As String = ""
                     Dim ObjectKeySet2 As String = ""
+                    ' t is the node's own Tag, so the added backslash stays on the node's setting.
+                    ' The keys below are taken after this step, so a bare "C:" is compared as
+                    ' "c:\".
+                    If t.BackupObject.Length = 2 AndAlso t.BackupObject.EndsWith(":") Then t.BackupObject &= "\"
                     If t.isNetworkDrive Then
                         ObjectKeySet2 = GetUNCFromFullPath(t.BackupObject).ToLower
                     Else
                         ObjectKeySet2 = t.BackupObject.ToLower
                     End If
                     For c2 = 0 To tSeparateSetting.tSetting.Count - 1
-                        If tSeparateSetting.tSetting(c2).BackupObject.ToLower = ObjectKeySet2 Then
+                        If If(tSeparateSetting.tSetting(c2).isNetworkDrive AndAlso Not tSeparateSetting.tSetting(c2).BackupObject.StartsWith("\\"), GetUNCFromFullPath(tSeparateSetting.tSetting(c2).BackupObject), tSeparateSetting.tSetting(c2).BackupObject).ToLower = ObjectKeySet2 Then
                             isParentOverlap = True
                             parentOverlapIndex = c2
                             Exit For
@@ -226,16 +230,12 @@ Partial Public Class SetBackupFrom2
                     ' saved before keeps its prefix when it is added again. SetUpdateInfo must
                     ' therefore run before this.
                     For c1 = 0 To _tSeparateSettingS.tSetting.Count - 1
-                        If _tSeparateSettingS.tSetting(c1).BackupObject.ToLower = ObjectKeySet2 Then
+                        If If(_tSeparateSettingS.tSetting(c1).isNetworkDrive AndAlso Not _tSeparateSettingS.tSetting(c1).BackupObject.StartsWith("\\"), GetUNCFromFullPath(_tSeparateSettingS.tSetting(c1).BackupObject), _tSeparateSettingS.tSetting(c1).BackupObject).ToLower = ObjectKeySet2 Then
                             isParentOverlapSet2 = True
                             logPrefix = _tSeparateSettingS.tSetting(c1).logPrefix
                             Exit For
                         End If
                     Next
-                    ' t is the node's own Tag, so the added backslash stays on the node's setting.
-                    ' The keys above were taken before this step, so a bare "C:" is compared as
-                    ' "c:".
-                    If t.BackupObject.Length = 2 AndAlso t.BackupObject.EndsWith(":") Then t.BackupObject &= "\"
                     If isParentOverlap Then
                         ' An entry already in the list is replaced whether or not this node is
                         ' ticked. Only new entries depend on IsDoAct.
@@ -277,7 +277,7 @@ Partial Public Class SetBackupFrom2
                 ' "C:\Data\Sub\a.txt" becomes "Sub\a.txt". Only the first occurrence is removed,
                 ' and Replace compares case-sensitively by default.
                 str = tSetSrc.BackupObject & "\" & tSetSrc.RejectFile(c)
-                str = Replace(str, tSetDst.BackupObject & "\", "", 1, 1)
+                str = Replace(str, If(tSetDst.BackupObject.EndsWith("\"), tSetDst.BackupObject, tSetDst.BackupObject & "\"), "", 1, 1)
                 isEq = False
                 For cc As Integer = 0 To tSetDst.RejectFile.Count - 1
                     ' Duplicates are found case-insensitively, so an exclude already present in
