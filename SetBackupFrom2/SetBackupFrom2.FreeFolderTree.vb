@@ -477,7 +477,7 @@ lblSkipSecretFolder:
                 Exit Sub
             End If
             Dim isFind As Boolean = False
-            Dim tSet As clsSetting = SearchSettingByBackupKind(eKind, Nothing, "")
+            Dim tSet As clsSetting = SearchSettingByBackupKind(eKind, Nothing, nodeText)
 
             If tSet IsNot Nothing Then
                 SetSettings(tSet)
