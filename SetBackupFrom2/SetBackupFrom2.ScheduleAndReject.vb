@@ -531,6 +531,7 @@ Partial Public Class SetBackupFrom2
                 Dim tSetting As clsSetting = node.Tag
                 Dim blnIsExists As Boolean = False
                 Dim strRejectAppendFolder As String = strCompValue.ToLower.Replace(strBasePath.ToLower, "")
+                Dim strExistFolder As String = strRejectAppendFolder
                 If strRejectAppendFolder.StartsWith("\") Then
                     strRejectAppendFolder = strRejectAppendFolder.Substring(1, strRejectAppendFolder.Length - 1)
                 End If
@@ -538,16 +539,17 @@ Partial Public Class SetBackupFrom2
                 For intCnt As Integer = 0 To _tSeparateSetting.tSetting(intIndex).RejectFolder.Count - 1
                     If _tSeparateSetting.tSetting(intIndex).RejectFolder(intCnt).ToLower = strRejectAppendFolder Then
                         blnIsExists = True
+                        strExistFolder = _tSeparateSetting.tSetting(intIndex).RejectFolder(intCnt)
                     End If
                 Next
                 If blnIsExists Then
                     ' The folder node's check state decides the exclusion. Checked removes it,
                     ' unchecked adds it, and a state that already matches changes nothing.
                     If node.Checked Then
-                        _tSeparateSetting.tSetting(intIndex).RejectFolder.Remove(strRejectAppendFolder)
+                        _tSeparateSetting.tSetting(intIndex).RejectFolder.Remove(strExistFolder)
                     End If
                 Else
-                    If node.Checked = False Then
+                    If node.Checked = False AndAlso strRejectAppendFolder <> "" Then
                         _tSeparateSetting.tSetting(intIndex).RejectFolder.Add(strRejectAppendFolder)
                     End If
                 End If
