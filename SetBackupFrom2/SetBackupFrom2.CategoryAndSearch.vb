@@ -245,7 +245,7 @@ Partial Public Class SetBackupFrom2
             Dim tSet As clsSetting = Nothing
             ' The returned setting is a clone. Edits below reach _tSeparateSetting only through
             ' the write-back at the end.
-            tSet = SearchSettingByBackupKind(backupKind, index)
+            tSet = SearchSettingByBackupKind(backupKind, index, _pathSrc)
             ' A category with no stored setting starts switched off with mode NONE and is appended
             ' at the end of the list.
             If tSet Is Nothing Then
