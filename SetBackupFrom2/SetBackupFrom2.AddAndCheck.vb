@@ -26,9 +26,6 @@ Partial Public Class SetBackupFrom2
     Private Sub btnSubordination_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles btnSubordination.Click
         Try
-            '追加先のツリー選択ノードが存在しない → 選択せずにボタンを押した時には異常終了
-            If Me.TreeViewFolder.SelectedNode Is Nothing = True Then Return
-
             Dim tv As TreeView = Nothing
             Dim tnSub As TreeNode = Nothing
             Dim tnParent As TreeNode = Nothing
@@ -39,6 +36,9 @@ Partial Public Class SetBackupFrom2
                 Case SetBackupFrom2.KeywordFolder
                     tv = Me.TreeViewFolder
             End Select
+
+            '追加先のツリー選択ノードが存在しない → 選択せずにボタンを押した時には異常終了
+            If tv.SelectedNode Is Nothing = True Then Return
 
             tnSub = tv.SelectedNode
 
