@@ -18,6 +18,7 @@ Public Class TreeViewEx
             End If
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
