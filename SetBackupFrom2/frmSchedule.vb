@@ -104,7 +104,7 @@ Public Class frmSchedule
                     Next
                 Next
             End With
-            Me.ResumeLayout()
+            DataGridViewWeek.ResumeLayout()
         Catch ex As Exception
             MessageBox.Show(Me, Reflection.MethodInfo.GetCurrentMethod().ReflectedType.Name & ":" & Reflection.MethodInfo.GetCurrentMethod().Name & vbCrLf & ex.Message, CommonFunc.TITLE_ERROR, _
                          MessageBoxButtons.OK, MessageBoxIcon.Error)
