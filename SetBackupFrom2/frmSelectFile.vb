@@ -102,7 +102,11 @@ Public Class frmSelectFile
     Private Sub tmrOneShot_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrOneShot.Tick
         ' Stopped first so the scan runs only once.
         tmrOneShot.Enabled = False
-        DispItems()
+        Try
+            DispItems()
+        Catch ex As Exception
+            MessageBox.Show(Me, System.Reflection.MethodBase.GetCurrentMethod().ReflectedType.Name & ":" & System.Reflection.MethodBase.GetCurrentMethod().Name & vbCrLf & ex.Message, TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
         Me.Cursor = Cursors.Default
         Me.Enabled = True
     End Sub
