@@ -168,7 +168,12 @@ Public Class frmSelectFolderAndFile
         ' The timer is stopped first so that the listing runs only once.
         tmrOneShot.Enabled = False
 
-        DispItems()
+        Try
+            DispItems()
+        Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            MessageBox.Show(Me, System.Reflection.MethodBase.GetCurrentMethod.ReflectedType.Name & ":" & System.Reflection.MethodBase.GetCurrentMethod.Name & vbCrLf & ex.Message, CommonVB.CommonFunc.TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
 
         Me.Cursor = Cursors.Default
         Me.Enabled = True
@@ -222,13 +227,15 @@ Public Class frmSelectFolderAndFile
 
                 aryPath = TargetFolder.Split("\"c)
                 target = New System.Net.NetworkInformation.Ping
-                targetres = target.Send(aryPath(2))
+                Try
+                    targetres = target.Send(aryPath(2))
+                Finally
+                    target.Dispose()
+                End Try
                 If Not targetres.Status = System.Net.NetworkInformation.IPStatus.Success Then
                     Cursor = Cursors.Default
                     MessageBox.Show(Me, "ネットワーク接続ができませんでした。", CommonVB.CommonFunc.TITLE_ATTENTION, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
-                Else
-                    target.Dispose()
                 End If
             End If
 
