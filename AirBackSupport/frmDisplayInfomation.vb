@@ -146,6 +146,7 @@ Public Class frmDisplayInfomation
             ' deleting leaves 2 files and index 1. Deleting at index 0 clamps to 0.
             _tFileInfo.index -= 1
             If _tFileInfo.index < 0 Then _tFileInfo.index = 0
+            _isDisplayed = False
             ReadFileInfoFromRI(_tFileInfo)
 
             tmrReturn.Enabled = True
@@ -169,7 +170,7 @@ Public Class frmDisplayInfomation
     End Sub
 
     ''' <summary>
-    ''' The result is the number of notice files found. A result of 0 leaves every button as it was.
+    ''' The result is the number of notice files found. A result of 0 changes no button here.
     ''' A result of 1 enables only refresh and delete, since there is nothing to step to.
     ''' </summary>
     Private Sub DispHistoryFilesAndChangeButton()
@@ -234,7 +235,15 @@ Public Class frmDisplayInfomation
             ' too.
             arrFiles = System.IO.Directory.GetFiles(strScanPath, "*_*.html", System.IO.SearchOption.AllDirectories)
             If arrFiles Is Nothing OrElse arrFiles.Length = 0 Then
+                lblVar1.Text = ""
+                lblVar2.Text = ""
+                lblVar3.Text = ""
                 webBrowser.DocumentText = ""
+                _tFileInfo.lstFileInfo = New List(Of String)
+                _tFileInfo.index = -1
+                btnUp.Enabled = False
+                btnDw.Enabled = False
+                btnDel.Enabled = False
 
                 Return 0
             End If
@@ -317,7 +326,8 @@ Public Class frmDisplayInfomation
 
         Catch ex As Exception
             WriteLogForSupport(Reflection.MethodBase.GetCurrentMethod.Name & ":" & ex.Message)
-            Throw New Exception(ex.Message)
+            MessageBox.Show(Me, Reflection.MethodBase.GetCurrentMethod.ReflectedType.Name() & ":" & Reflection.MethodBase.GetCurrentMethod.Name() & vbCrLf & _
+                             ex.Message, CommonFunc.TITLE_ERROR, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
