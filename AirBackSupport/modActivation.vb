@@ -234,11 +234,12 @@ Module modActivation
                 Return False
             End If
 
+            HwebResponse = TryCast(ex.Response, HttpWebResponse)
             If HwebResponse Is Nothing Then
                 Return False
             End If
 
-            If (CType(HwebRequest.GetResponse(), HttpWebResponse)).StatusCode <> HttpStatusCode.ProxyAuthenticationRequired Then
+            If HwebResponse.StatusCode = HttpStatusCode.ProxyAuthenticationRequired Then
                 Dim dlg As New dlgProxy
                 Select Case dlg.ShowDialog()
                     Case DialogResult.OK
