@@ -668,9 +668,12 @@ Partial Public Class ReadWriteConfigXML
             If tComp.IgnoreSyncGenDelete <> IgnoreSyncGenDelete Then Return False
             If tComp.SchduleMode <> SchduleMode Then Return False
             If tComp.DayOfWeek.Length <> DayOfWeek.Length Then Return False
-            ' Only the number of times per day is compared, not the times themselves.
+            ' The number of times per day and the times themselves are compared in order.
             For i As Integer = 0 To tComp.DayOfWeek.Length - 1
                 If tComp.DayOfWeek(i).Count <> DayOfWeek(i).Count Then Return False
+                For j As Integer = 0 To tComp.DayOfWeek(i).Count - 1
+                    If tComp.DayOfWeek(i)(j) <> DayOfWeek(i)(j) Then Return False
+                Next
             Next
 
             '//Script/**************************************************************
@@ -703,8 +706,7 @@ Partial Public Class ReadWriteConfigXML
     End Class
 
     ''' <summary>
-    ''' Set only in Read and only to True. After one server-edition file, a later Read on the same
-    ''' instance still takes per-task compression, encryption and scripts.
+    ''' Set in Read from the edition of the file being read; each Read starts it at False.
     ''' </summary>
     Private _isTypeFS As Boolean = False
 
@@ -762,6 +764,8 @@ Partial Public Class ReadWriteConfigXML
         Try
 
             Dim IsUpdated As Boolean = False             'いかにバックアップ元設定データに重複部分があった場合の設定ファイルの更新が必要かどうか
+            _isTypeFS = False
+            Dim hasDefaultTasks As Boolean = False         '標準フォルダーの設定が用意されているか (セパレート毎)
 
             Dim tRtnSettingMain As New clsSettingMain               'main初期化(두 클래스에서 같은 파일을 쓰는데 구분을 어떻게 할까 )
             Dim tRtnSeparateFile As New clsSeparateFile
@@ -898,6 +902,7 @@ Partial Public Class ReadWriteConfigXML
                 ' below overwrite them.
                 ' 読むだけの場合はファイルの版に合わせる (サーバー版のファイルには標準フォルダーを用意しない)
                 tRtnSettingsSeparate(tRtnSettingsSeparate.Length - 1).Initialize(If(_eMode = enmMode.READ_ONLY AndAlso _isTypeFS, enmMode.ForFS, _eMode))
+                hasDefaultTasks = tRtnSettingsSeparate(tRtnSettingsSeparate.Length - 1).tSetting.Count > 0
                 tRtnSeparateFile = New clsSeparateFile
                 tRtnSeparateFile.Initialize()
 
@@ -976,7 +981,12 @@ Partial Public Class ReadWriteConfigXML
                                                     ' clsSeparateSettings.Initialize seeds at the
                                                     ' indexes GetKindIndex returns. Server editions seed
                                                     ' none.
-                                                    task = tRtnSettingsSeparate(tRtnSettingsSeparate.Length - 1).tSetting(GetKindIndex(targetType)).CloneCopy
+                                                    If hasDefaultTasks Then
+                                                        task = tRtnSettingsSeparate(tRtnSettingsSeparate.Length - 1).tSetting(GetKindIndex(targetType)).CloneCopy
+                                                    Else
+                                                        Dim stdKinds() As CommonFunc.enmBackupKind = {CommonFunc.enmBackupKind.Desktop, CommonFunc.enmBackupKind.Document, CommonFunc.enmBackupKind.Music, CommonFunc.enmBackupKind.Pictures, CommonFunc.enmBackupKind.Video}
+                                                        task.Initialize(stdKinds(GetKindIndex(targetType)), False)
+                                                    End If
                                                 Case "OE"       '20131220追加
                                                     task.Initialize(CommonFunc.enmBackupKind.Outlook_Express, False)
                                                 Case "OL"       'outlook 20130204改
@@ -1158,12 +1168,12 @@ Partial Public Class ReadWriteConfigXML
                                 End If
                             Next
 
-                            ' The five standard folders replace their seeded entry at a fixed
-                            ' index and never set IsUpdated. Every other source is matched by
+                            ' When entries are seeded, the five standard folders replace their
+                            ' seeded entry at a fixed index and never set IsUpdated. Every other source is matched by
                             ' BackupObject, ignoring case, against all entries of this
                             ' destination, the seeded ones included. So a folder task whose path
                             ' equals the desktop path replaces the desktop entry.
-                            If targetType = "DT" Or targetType = "MD" Or targetType = "MM" Or targetType = "MP" Or targetType = "MV" Then
+                            If hasDefaultTasks AndAlso (targetType = "DT" Or targetType = "MD" Or targetType = "MM" Or targetType = "MP" Or targetType = "MV") Then
                                 tRtnSettingsSeparate(tRtnSettingsSeparate.Length - 1).tSetting(GetKindIndex(targetType)) = task.CloneCopy  ' 同じタイプがある場合:設定値の上書き
                             ElseIf targetType <> "" Then
                                 '設定内容の追加（고유한 설정 프로세스）
@@ -1200,8 +1210,8 @@ Partial Public Class ReadWriteConfigXML
             ' objects as they were passed.
             tSettingMain = tRtnSettingMain                                  'main取得
 
-            ' When IsReadSeparate is False, the caller's array is left as passed, and the
-            ' write-back below uses that array.
+            ' When IsReadSeparate is False, the caller's array is left as passed; the
+            ' write-back below uses the array read here.
             If IsReadSeparate = True Then                                   'セパレート取得（Subでは取得する）
                 tSettingsSeparate = tRtnSettingsSeparate
             End If
@@ -1214,7 +1224,7 @@ Partial Public Class ReadWriteConfigXML
                 ' The global settings are written first, then each destination by index. Failures
                 ' are only logged, errMsg holds the last Write message, and Read still returns
                 ' True.
-                IsOK = Write(SettingPath, tSettingMain, tSettingsSeparate, errMsg, False, -1)
+                IsOK = Write(SettingPath, tSettingMain, tRtnSettingsSeparate, errMsg, False, -1)
                 If _Log IsNot Nothing Then
                     If IsOK = True Then
                         _Log.WriteLog(AccessLog.AccessLog.enmLogKind.SystemInformation, Now(), AccessLog.AccessLog.enmMessageLevel.Information, System.Reflection.MethodBase.GetCurrentMethod.DeclaringType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", "バックアップ元設定に重複が見つかったので主設定をマージしました。", "", "", "")         '20140113追加
@@ -1223,8 +1233,8 @@ Partial Public Class ReadWriteConfigXML
                     End If
                 End If
                 'つぎに各バックアップ先の設定を更新する
-                For j As Integer = 0 To tSettingsSeparate.Length - 1
-                    IsOK = Write(SettingPath, tSettingMain, tSettingsSeparate, errMsg, True, j)
+                For j As Integer = 0 To tRtnSettingsSeparate.Length - 1
+                    IsOK = Write(SettingPath, tSettingMain, tRtnSettingsSeparate, errMsg, True, j)
                     If _Log IsNot Nothing Then
                         If IsOK = True Then
                             _Log.WriteLog(AccessLog.AccessLog.enmLogKind.SystemInformation, Now(), AccessLog.AccessLog.enmMessageLevel.Information, System.Reflection.MethodBase.GetCurrentMethod.DeclaringType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", "バックアップ元設定に重複が見つかったので、バックアップ先の設定更新しました。", "", "", "")         '20140113追加
