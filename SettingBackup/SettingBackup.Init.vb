@@ -107,7 +107,7 @@ Partial Public Class SettingBackup
             If tSrc.tSetting(Loop1).SchduleMode <> tDst.tSetting(Loop1).SchduleMode Then Return True
             ' Only the source's DayOfWeek length is walked; both sides must have the same length.
             For Loop2 = 0 To tSrc.tSetting(Loop1).DayOfWeek.Length - 1
-                If tSrc.tSetting(Loop1).DayOfWeek(Loop2).ToString() <> tDst.tSetting(Loop1).DayOfWeek(Loop2).ToString() Then Return True
+                If String.Join(",", tSrc.tSetting(Loop1).DayOfWeek(Loop2).ToArray()) <> String.Join(",", tDst.tSetting(Loop1).DayOfWeek(Loop2).ToArray()) Then Return True
             Next
 
             If tSrc.tSetting(Loop1).IsEncryption <> tDst.tSetting(Loop1).IsEncryption Then Return True
@@ -400,6 +400,7 @@ Partial Public Class SettingBackup
 
             ' Removal walks lstHit from the end; its indices must be ascending for each RemoveAt
             ' to hit the intended entry.
+            lstHit.Sort()
             For Loop1 = lstHit.Count - 1 To 0 Step -1
                 _tNowSetting.RejectFile.RemoveAt(lstHit(Loop1))
             Next

@@ -461,8 +461,8 @@ Public Class AirBackFSTests
             Sub(f)
                 If TypeOf f Is SettingBackup.frmSchedule Then
                     Dim frm As SettingBackup.frmSchedule = CType(f, SettingBackup.frmSchedule)
-                    ' 月曜 (列 2) の 7 時 15 分
-                    frm.DataGridViewWeek.Item(2, 7).Value = "15"
+                    ' 月曜 (列 2) の 7 時 15 分 (二度目は 20 分)
+                    frm.DataGridViewWeek.Item(2, 7).Value = If(CStr(frm.DataGridViewWeek.Item(2, 7).Value) = "15", "20", "15")
                     frm.btnCommit.PerformClick()
                 Else
                     PassCheck(f)
@@ -482,6 +482,13 @@ Public Class AirBackFSTests
             Dim sepa() As typSeparateSettings = Nothing
             ReadSettings(t, sepa)
             Assert.Equal({"07:15"}, sepa(0).tSetting(0).DayOfWeek(1))
+
+            ' 時刻だけを変えても、ほかの画面へ移る前に破棄するかを尋ねる
+            sb = BackupTab(home)
+            SelectFolder(sb, t.Dir.Path)
+            sb.btnSchedule.PerformClick()
+            home.btnOption.PerformClick()
+            Assert.Contains("設定が完了していません。破棄しますか？", t.Driver.Messages)
         End Using
     End Sub
 
