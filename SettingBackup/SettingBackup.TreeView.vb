@@ -533,7 +533,7 @@ nextline:
             Dim sharePathChange As String = sharePath.ToLower
             ' The pattern needs a trailing backslash, so the share root itself is returned
             ' unchanged. For example "\\PC1\docs\a" with share "docs" becomes "<docs>\a".
-            sharePathChange = sharePathChange.Replace("\\" & System.Environment.MachineName.ToLower & "\" & sharePoint & "\", "<" & sharePoint & ">\")
+            sharePathChange = sharePathChange.Replace("\\" & System.Environment.MachineName.ToLower & "\" & sharePoint.ToLower & "\", "<" & sharePoint.ToLower & ">\")
 
             Return sharePathChange
         Catch ex As Exception
