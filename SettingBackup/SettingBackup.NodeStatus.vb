@@ -97,8 +97,8 @@ Partial Public Class SettingBackup
 
                     End If
 
-                    If (typNowTag.isTopSet) AndAlso (typParentNodeTag.index >= 0) Then
-                        _tSeparateSettingsBk.tSetting(typParentNodeTag.index).RejectFolder.Clear()
+                    If (typNowTag.isTopSet) AndAlso (typNowTag.index >= 0) Then
+                        _tSeparateSettingsBk.tSetting(typNowTag.index).RejectFolder.Clear()
                     End If
 
                 Case Else   '除外以外

@@ -492,6 +492,30 @@ Public Class AirBackFSTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BackupPanelExcludesAFolderWithItsOwnSettingAndKeepsTheSourcesOtherExclusions()
+        Using t As New Tray(True, True, AddressOf PassCheck)
+            Directory.CreateDirectory(Path.Combine(t.Dir.Path, "x"))
+            Directory.CreateDirectory(Path.Combine(t.Dir.Path, "a"))
+            Dim home As frmHome = Nothing
+            Dim sb As SettingBackup.SettingBackup = OpenBackupPanel(home)
+            ' x は「バックアップしない」、a は圧縮する自分の設定を持ってから「バックアップしない」
+            SelectFolder(sb, Path.Combine(t.Dir.Path, "x"))
+            sb.cmbBackupMethod.SelectedIndex = 2
+            SelectFolder(sb, Path.Combine(t.Dir.Path, "a"))
+            sb.rdbCompression2.Checked = True
+            sb.cmbBackupMethod.SelectedIndex = 2
+            home.btnCommit.PerformClick()
+            WaitFor(Function() t.AgentLines.Any(Function(l) l.StartsWith("受信: WRF")))
+
+            Dim sepa() As typSeparateSettings = Nothing
+            ReadSettings(t, sepa)
+            Dim rejects As List(Of String) = sepa(0).tSetting.First(Function(s) s.BackupObject = t.Dir.Path).RejectFolder
+            Assert.Contains(rejects, Function(r) r.EndsWith("x"))
+            Assert.Contains(rejects, Function(r) r.EndsWith("a"))
+        End Using
+    End Sub
+
     Private Shared Function OpenHome() As frmHome
         Return Application.OpenForms.OfType(Of frmHome).First(Function(f) f.Visible)
     End Function
