@@ -117,7 +117,7 @@ Partial Public Class SettingBackup
             For Each node As TreeNode In nodeTop.Nodes
                 ' Tags must hold a typNodeTag. Otherwise CType throws, and the error is rethrown
                 ' as an ApplicationException.
-                nodeTag = CType(nodeTop.Tag, typNodeTag)
+                nodeTag = CType(node.Tag, typNodeTag)
                 If nodeReject IsNot Nothing Then
                     nodeTagReject = CType(nodeReject.Tag, typNodeTag)
                 End If
@@ -190,7 +190,7 @@ Partial Public Class SettingBackup
                 pos = searchPath.IndexOf(GetRealPath(node.FullPath) & "\")
                 If pos >= 0 Then
                     If pos = 0 Then
-                        If searchPath = node.FullPath & "\" Then
+                        If searchPath = GetRealPath(node.FullPath) & "\" Then
                             Return True
                         End If
                         ' Each ancestor on the way is expanded, so the tree opens down to the
