@@ -131,7 +131,7 @@ Public Class frmSchedule
                     Next
                 Next
             End With
-            Me.ResumeLayout()
+            DataGridViewWeek.ResumeLayout()
 
             If bolHavingError Then
                 MessageBox.Show(Me, "設定時刻データに不正な値を持つものがありました。" & vbNewLine _
