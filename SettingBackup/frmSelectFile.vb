@@ -117,7 +117,11 @@ Public Class frmSelectFile
   Private Sub tmrOneShot_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrOneShot.Tick
     ' Disabled first so the tick runs once, even if DispItems is slow.
     Me.tmrOneShot.Enabled = False
-    DispItems()
+    Try
+      DispItems()
+    Catch ex As Exception
+      MessageBox.Show(Me, System.Reflection.MethodInfo.GetCurrentMethod.Name + ":" + ex.Message, "FileBackup エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+    End Try
 
     Application.UseWaitCursor = False
     Me.Enabled = True
@@ -156,6 +160,7 @@ Public Class frmSelectFile
           ResizeCnt += 1
         End If
       Next
+      If lvItem Is Nothing Then Exit Sub
       If ResizeCnt > 0 Then
         ' Drops the last ResizeCnt slots, one per file skipped above. For example, length 10 with
         ' 3 skipped keeps indices 0 to 6.
