@@ -95,6 +95,7 @@ Public Class RestoreOrDelete
     Private _emode As enmModeRestore = enmModeRestore.AirBack
     Private _logPath As String = ""
     Private _pd As ProgressDialog = Nothing
+    Private _isCanceledByUser As Boolean = False
 
     Public Enum enmActModeUI
         Restore
@@ -154,6 +155,8 @@ Public Class RestoreOrDelete
                              , Optional ByRef isCanceled As Boolean = False) As Boolean
         Try
             Me._logPath = pathLog
+            _pd = Nothing
+            _isCanceledByUser = False
 
             Dim cntOkF As Long = 0
             Dim cntNgF As Long = 0
@@ -178,6 +181,7 @@ Public Class RestoreOrDelete
                     GoDelete(lstActions, ParentForm, cntOkF, cntNgF, cntOkD, cntNgD, IsDelReadOnly)
 
             End Select
+            isCanceled = _isCanceledByUser OrElse (_pd IsNot Nothing AndAlso _pd.Canceled)
 
             If eActMode = enmActModeUI.Restore Then
                 DelRestoreStatusFile()
@@ -327,7 +331,7 @@ Public Class RestoreOrDelete
                 If preGroup <> "" Then
                     If preGroup <> sp(2) Then
                         '!!! キーが変わった場合にログを出力
-                        _AccessLog.WriteLog(enmLogKind.AllUser, Now, enmMessageLevel.Infomation, "RestoreOrDelete", "GoRestore", 0, 0, 0, FolderBackupTo, EditSuccessString(cntOkF, cntNgF, cntOkD, cntNgD), "", sp(0), sp(1))
+                        _AccessLog.WriteLog(enmLogKind.AllUser, Now, enmMessageLevel.Infomation, "RestoreOrDelete", "GoRestore", 0, 0, 0, FolderBackupTo, EditSuccessString(cntOkF, cntNgF, cntOkD, cntNgD), "", preKey, preLogKey)
                     End If
                 End If
 
@@ -482,6 +486,7 @@ Public Class RestoreOrDelete
                                 ' Cancel in the overwrite prompt returns at once. The counts
                                 ' gathered so far are not written to the status file and no
                                 ' summary is logged. Finally still closes the progress dialog.
+                                _isCanceledByUser = True
                                 Return True
                         End Select
                 End Select
@@ -745,7 +750,7 @@ Public Class RestoreOrDelete
                                                   , ByVal destinationHandle As IntPtr _
                                                   , ByVal lpData As Int32) As Int32
 
-    <DllImport("AirBackCommons.dll", EntryPoint:="RX77Restore", CharSet:=CharSet.Unicode)> _
+    <DllImport("AirBackCommons.dll", EntryPoint:="RX77Restore", CharSet:=CharSet.Unicode, SetLastError:=True)> _
     Private Shared Function RX77Restore(ByVal lpExistingFileName As String _
                                         , ByVal lpNewFileName As String _
                                         , ByVal LPPROGRESS_ROUTINE As Rx77ProgressRoutine _
@@ -756,12 +761,14 @@ Public Class RestoreOrDelete
                                         , ByVal key() As Byte) As Boolean
     End Function
 
-    <DllImport("AirBackCommons.dll", EntryPoint:="RX77CopyDACL", CharSet:=CharSet.Unicode)> _
+    <DllImport("AirBackCommons.dll", EntryPoint:="RX77CopyDACL", CharSet:=CharSet.Unicode, SetLastError:=True)> _
     Private Shared Function RX77CopyDACL(ByVal source As String _
                                          , ByVal destination As String) As Boolean
     End Function
 
-    Private Declare Function GetLastError Lib "kernel32.dll" () As Int32
+    Private Shared Function GetLastError() As Int32
+        Return Marshal.GetLastWin32Error()
+    End Function
 
 #End Region
 
@@ -790,6 +797,8 @@ Public Class RestoreOrDelete
             _pd.Message = "削除中です"
 
             For iLoop As Integer = 0 To lstDelete.Count - 1
+                _pd.Value = iLoop
+                _pd.Message = iLoop.ToString & "/" & lstDelete.Count.ToString & "件 削除完了..."
                 '!!! キャンセルされた場合は終了する
                 If _pd.Canceled Then
                     Return True
@@ -936,9 +945,9 @@ Public Class RestoreOrDelete
                 End Select
 
                 '!!! カウントアップ
-                _pd.Value = iLoop
-                ' The progress value and message use the loop index.
-                _pd.Message = iLoop.ToString & "/" & lstDelete.Count.ToString & "件 削除完了..."
+                _pd.Value = iLoop + 1
+                ' The progress value and message use the number of items done.
+                _pd.Message = (iLoop + 1).ToString & "/" & lstDelete.Count.ToString & "件 削除完了..."
 
             Next iLoop
             Return True
