@@ -46,7 +46,7 @@ Module modRestore
             If SettingSeparete.tSetting(indexSetSetting).IsEncryption <> True Then
                 Return True
             Else
-                Dim dlg As New dlgInputPassPhrase
+                Using dlg As New dlgInputPassPhrase
                 dlg.SetMode = eMode
                 dlg.SetOnedayPassword = onedayPassword
                 ' The dialog receives both this PC's passphrase and the passphrase recorded on the
@@ -57,6 +57,7 @@ Module modRestore
                 If dlg.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
                     Return False
                 End If
+                End Using
             End If
             Return True
         Catch ex As Exception
