@@ -112,9 +112,11 @@ Public Class clsCopySupportFiles
                 End If
 
             End If
-            ' A log path that starts with the cfg path (ignoring case) was already copied under
-            ' cfg and is not copied again. For example, cfg "C:\AB" and log "C:\AB\log" stop here.
-            If logFolder.ToLower.IndexOf(cfgFolder.ToLower) = 0 Then
+            ' A log path equal to or inside an existing cfg folder (ignoring case) was already copied
+            ' under cfg and is not copied again. For example, cfg "C:\AB" and log "C:\AB\log" stop here.
+            If System.IO.Directory.Exists(cfgFolder) AndAlso _
+               (logFolder.ToLower = cfgFolder.ToLower OrElse _
+                logFolder.ToLower.StartsWith(cfgFolder.ToLower.TrimEnd(System.IO.Path.DirectorySeparatorChar) & System.IO.Path.DirectorySeparatorChar)) Then
                 Return True
             End If
             If System.IO.Directory.Exists(logFolder) Then
@@ -176,8 +178,10 @@ Public Class clsCopySupportFiles
                 If System.IO.Path.GetFileName(folder).ToLower = "installer" Then
                 Else
                     'フォルダの場合は、再帰的にコピーを実施
-                    Me.CopyDirectory(folder, _
-                     destDirName & System.IO.Path.GetFileName(folder))
+                    If Not Me.CopyDirectory(folder, _
+                     destDirName & System.IO.Path.GetFileName(folder), msg) Then
+                        Return False
+                    End If
                 End If
             Next folder
             Return True
