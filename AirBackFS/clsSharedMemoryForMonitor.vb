@@ -187,9 +187,9 @@ Public Class clsSharedMemoryForMonitor
                 If CloseHandle(hFileMap) Then hFileMap = IntPtr.Zero
             End If
             If Not UnmapViewOfFile(lpFileMap) Then
-                lpFileMap = IntPtr.Zero
                 Return False
             End If
+            lpFileMap = IntPtr.Zero
             Return True
         Catch ex As Exception
             errMsg = ex.Message()
