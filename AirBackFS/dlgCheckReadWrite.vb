@@ -366,10 +366,10 @@ Partial Public Class dlgCheckReadWrite
                 _tRX77Permission(i).result = tRX77PermissionChk(i).result
             Next
             For i As Integer = 0 To _tRX77Permission.Length - 1
-                ' Next is blocked only by a folder that exists and whose result is exactly 0.
+                ' Next is blocked only by a folder that exists and whose result lacks a requested bit.
                 ' Missing folders never block here. They are reported through the "？" marks
                 ' instead.
-                If _tRX77Permission(i).result = 0 And _tChkDirInfor(i).isExists = True Then
+                If (_tRX77Permission(i).result And _tRX77Permission(i).perm) <> _tRX77Permission(i).perm And _tChkDirInfor(i).isExists = True Then
                     Return False
                 End If
             Next
@@ -488,7 +488,7 @@ Partial Public Class dlgCheckReadWrite
                 Me.Height = _heightForm
             Else
                 Me.lblErr.Visible = False
-                Me.Height = _heightForm - Me.lblErr.Height
+                Me.Height = _heightForm - _heightLblErr
             End If
             Return True
         Catch ex As Exception
