@@ -84,6 +84,17 @@ Public Class dlgMonitor
             End If
             ' The timers stay off here. The Activated handler turns them back on once slots exist
             ' again.
+            Dim strErrMsg As String = ""
+            If (_tChildMemory Is Nothing) = False Then
+                For i As Integer = 0 To _tChildMemory.Length - 1
+                    If (_tChildMemory(i).sm Is Nothing) = False Then
+                        _tChildMemory(i).sm.CloseFileMap(_tChildMemory(i).hFileMap, _tChildMemory(i).lpFileMap, strErrMsg)
+                    End If
+                Next
+            End If
+            If (_smParent Is Nothing) = False Then
+                _smParent.CloseFileMap(_hFileMap, _lpFileMap, "")
+            End If
             _tChildMemory = Nothing
             _numMax = 0
             _idxUseLog = 0
@@ -186,15 +197,15 @@ Public Class dlgMonitor
                     Return False
                 End If
                 If smChild.MakeFileMap(MONITORMAP_NAME_BASE & (i + 1).ToString("0") & MONITORMAP_NAME_EXT, hFileMap, lpFileMap, strErrMsg) = False Then
-                    ' A map that cannot be opened leaves its slot as Initialize set it, with seqNo
-                    ' "", and does not count toward lngRtn.
+                    ' A map that cannot be opened fills no slot and does not count toward
+                    ' lngRtn.
                     Continue For
                 End If
 
-                _tChildMemory(i).sm = smChild
-                _tChildMemory(i).hFileMap = hFileMap
-                _tChildMemory(i).lpFileMap = lpFileMap
-                _tChildMemory(i).seqNo = (i + 1).ToString("00000")
+                _tChildMemory(lngRtn).sm = smChild
+                _tChildMemory(lngRtn).hFileMap = hFileMap
+                _tChildMemory(lngRtn).lpFileMap = lpFileMap
+                _tChildMemory(lngRtn).seqNo = (i + 1).ToString("00000")
                 lngRtn += 1
             Next
 
