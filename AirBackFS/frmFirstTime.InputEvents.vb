@@ -226,6 +226,8 @@ Partial Public Class frmFirstTime
                            , MessageBoxButtons.OK _
                            , MessageBoxIcon.Error)
             Exit Sub
+        Finally
+            dlg.Dispose()
         End Try
 
     End Sub
