@@ -54,7 +54,14 @@ Partial Public Class frmFirstTime
             txtAccountName.Text = ReadStringFromIni(strIniPath, "Service", "Account", "")
 
             'Passwd
-            txtAccountPass.Text = ReadStringFromIni(strIniPath, "Service", "Passwd", "")
+            Dim strAccountCrypt As String = ReadStringFromIni(strIniPath, "Service", "Passwd", "")
+            If strAccountCrypt = "" Then
+                txtAccountPass.Text = ""
+            Else
+                Dim btAccountPass(strAccountCrypt.Length - 1) As Byte
+                EzCrypt(strAccountCrypt, btAccountPass(0))
+                txtAccountPass.Text = System.Text.Encoding.ASCII.GetString(btAccountPass).TrimEnd(ControlChars.NullChar)
+            End If
 
             'Loggingセクション
             'Loggingレベル
@@ -370,7 +377,9 @@ Partial Public Class frmFirstTime
             If drviFolder.DriveType = DriveType.Network Then
                 Dim strNetName As String = ""
                 GetUNCPath(drviFolder.Name, strNetName)
-                _SettingMain.AddRejectFolder(strNetName & "LB")
+                Dim strSubFolder As String = txtFolder.Text.TrimEnd().Replace(drviFolder.Name, "")
+                If strSubFolder <> "" AndAlso Not strSubFolder.EndsWith("\") Then strSubFolder &= "\"
+                _SettingMain.AddRejectFolder(strNetName & strSubFolder & "LB")
             Else
                 If txtFolder.Text.EndsWith("\") = True Then
                     _SettingMain.AddRejectFolder(txtFolder.Text.TrimEnd() & "LB")
