@@ -146,6 +146,8 @@ Partial Public Class frmHome
                 For i As Integer = 0 To _SettingsSeparate.Length - 1
                     _SettingsSeparateForBk(i) = _SettingsSeparate(i).CloneCopy
                 Next
+            Else
+                _SettingsSeparateForBk = Nothing
             End If
             _SettingMainForBk = _SettingMain.CloneCopy
 
