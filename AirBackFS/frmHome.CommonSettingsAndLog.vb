@@ -181,10 +181,11 @@ Partial Public Class frmHome
                 Case "1"
                     chkBoxAttestation.Checked = True
             End Select
-            ' CInt of the stored KindAttestation value throws when the key is missing or empty;
-            ' the empty Catch below then leaves the addresses, report level and send time as they
-            ' were.
-            cmbSelAttestation.SelectedIndex = CInt(CommonFunc.ReadStringFromIni(sIniFileNamepath, "Mail", "KindAttestation", ""))
+            ' When the KindAttestation key is missing or empty, the selection is left as it was.
+            Dim sKindAttestation As String = CommonFunc.ReadStringFromIni(sIniFileNamepath, "Mail", "KindAttestation", "")
+            If sKindAttestation <> "" Then
+                cmbSelAttestation.SelectedIndex = CInt(sKindAttestation)
+            End If
 
             'メール送信アドレス
             txtAddrSend.Text = CommonFunc.ReadStringFromIni(sIniFileNamepath, "Mail", "FromAddr", "")
@@ -204,14 +205,15 @@ Partial Public Class frmHome
             Dim sTime As String = CommonFunc.ReadStringFromIni(sIniFileNamepath, "Mail", "Sendtime", "00:00")
             Dim sSplTime() As String
             ' Sendtime must be "HH:MM". A value without a colon makes sSplTime(1) throw, which is
-            ' swallowed, so the minute box keeps its previous text.
+            ' logged and passed on, so the minute box keeps its previous text.
             sSplTime = Split(sTime, ":")
             cmbSendHH.Text = sSplTime(0)
             cmbSendMM.Text = sSplTime(1)
 
 
         Catch ex As Exception
-
+            _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.Sys, Now, AccessLog.AccessLog.enmMessageLevel.Err, Me.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, 0, 0, 0, "", ex.Message, "", "", "")
+            Throw New ApplicationException(System.Reflection.MethodBase.GetCurrentMethod.Name & ":" & ex.Message)
         End Try
 
     End Sub
@@ -316,13 +318,8 @@ Partial Public Class frmHome
                     End Select
                 End If
             Next
-            If lstDateWork.Count = 0 Then
-                ' With no dated files the method returns here. The monitors are already cleared,
-                ' but the old tabs stay, and the Prev/Next buttons are not disabled as they are
-                ' further down.
-                Exit Sub
-
-            End If
+            ' With no dated files the steps below still rebuild the tabs and disable the
+            ' Prev/Next buttons.
 
             '日付順にソート
             lstDateWork.Sort()
