@@ -171,9 +171,10 @@ Partial Public Class frmHome
             ' The LB\$AFS path is quoted so that a destination containing spaces arrives as one
             ' argument.
             psi.Arguments = "1 " + """" + New DirectoryInfo(Path.Combine(setToPath, "LB\$AFS")).FullName + """"
-            Dim proc As Process = Process.Start(psi)
-            ' This blocks the UI thread until the restore program ends.
-            proc.WaitForExit()
+            Using proc As Process = Process.Start(psi)
+                ' This blocks the UI thread until the restore program ends.
+                proc.WaitForExit()
+            End Using
 
         Catch ex As Exception
             Throw New System.ApplicationException(Reflection.MethodBase.GetCurrentMethod.Name & ":" & ex.Message)
@@ -236,9 +237,9 @@ Partial Public Class frmHome
                         For Each page As TabPage In _tabDelete.TabPages
                             page.Select()
                             If page.Text.ToLower = TabBackup.SelectedTab.Text.ToLower Then
-                                ' The index is read from SelectedIndex after page.Select(), not
+                                ' The index is read with IndexOf on the matching page, not
                                 ' from a loop counter.
-                                SelectedTabIndex = _tabDelete.SelectedIndex
+                                SelectedTabIndex = _tabDelete.TabPages.IndexOf(page)
                             End If
                         Next
 
@@ -414,13 +415,14 @@ Partial Public Class frmHome
             ' only when the user answers OK in dlgNotInstallMedia.
             If UnInstallFolder.Count = 0 Then Return True
 
-            Dim frm As dlgNotInstallMedia = New dlgNotInstallMedia
-            frm.SetNotInstall = UnInstallFolder
-            If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Return True
-            Else
-                Return False
-            End If
+            Using frm As dlgNotInstallMedia = New dlgNotInstallMedia
+                frm.SetNotInstall = UnInstallFolder
+                If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    Return True
+                Else
+                    Return False
+                End If
+            End Using
 
         Catch ex As Exception
             Throw New System.ApplicationException(Reflection.MethodBase.GetCurrentMethod.Name & ":" & ex.Message)
