@@ -278,6 +278,7 @@ Partial Class frmHome
         '
         Me.MenuStripHome.BackColor = System.Drawing.Color.PeachPuff
         Me.MenuStripHome.BackgroundImage = CType(resources.GetObject("MenuStripHome.BackgroundImage"), System.Drawing.Image)
+        Me.MenuStripHome.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem_File, Me.ToolStripMenuItem_Backup, Me.ToolStripMenuItem_Restore, Me.ToolStripMenuItem_Option, Me.ToolStripMenuItem_Log, Me.ToolStripMenuItem_ChgMode, Me.ToolStripMenuItem_Help})
         Me.MenuStripHome.Location = New System.Drawing.Point(0, 0)
         Me.MenuStripHome.Name = "MenuStripHome"
         Me.MenuStripHome.Size = New System.Drawing.Size(789, 24)
