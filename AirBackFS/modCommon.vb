@@ -182,15 +182,16 @@ Public Function SendMail(ByVal serverName As String, ByVal serverPort As Integer
         psi.Arguments = argments
 
         ' WaitForExit blocks the calling thread, normally the UI thread, until the helper exits.
-        Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(psi)
+        Using p As System.Diagnostics.Process = System.Diagnostics.Process.Start(psi)
 
-        p.WaitForExit()
-        Dim iRet As Integer = p.ExitCode
-        If iRet <> 0 Then
-            Return False
-        End If
+            p.WaitForExit()
+            Dim iRet As Integer = p.ExitCode
+            If iRet <> 0 Then
+                Return False
+            End If
 
-        Return True
+            Return True
+        End Using
     Catch ex As Exception
         _AccessLog.WriteLog(AccessLog.AccessLog.enmLogKind.SYS_LOG, Now, AccessLog.AccessLog.enmMessageLevel.ERR, _
                 "modCommon", System.Reflection.MethodBase.GetCurrentMethod.Name, , , , , ex.Message)
@@ -394,7 +395,10 @@ Private Function MakeDeleteItem(ByVal pathRoot As String, ByVal pd As ProgressDi
                 ' The FileBackupRestore exclusion is case-insensitive and only applies at this
                 ' level, because the recursive call does not pass the flag on.
                 If isNotDeleteStartFolder = False Or (objSubItem.Name.ToLower <> "FileBackupRestore".ToLower) Then
-                    MakeDeleteItem(objSubItem.FullName, pd, lstDelete)
+                    Dim retSub As enmRetMakeList = MakeDeleteItem(objSubItem.FullName, pd, lstDelete)
+                    If retSub <> enmRetMakeList.OK Then
+                        Return retSub
+                    End If
                     lstDelete.Add("|" & SyncObjectKind.Folder & "|" & objSubItem.FullName)
                     pd.CountUp()
                     pd.Message = "削除リスト作成中... " & pd.Total.ToString
