@@ -258,6 +258,7 @@ Public Class AccessLog
                         Optional ByVal OtherDst As String = "", _
                         Optional ByVal mainIndex As String = "", _
                         Optional ByVal logKey As String = "")
+        Dim LastErr As Integer = Marshal.GetLastWin32Error()
         Dim sw As IO.StreamWriter = Nothing
         Try
             ' BACKUP entries are never written here.
@@ -278,7 +279,7 @@ Public Class AccessLog
             OutString &= CorrespondCode.ToString("0000") & vbTab
             'セットされていなければオペレーションシステムにて取得
             If MessageLevel = enmMessageLevel.ERR AndAlso RunTimeErrCode = 0 Then
-                RunTimeErrCode = GetLastError()
+                RunTimeErrCode = LastErr
             End If
             OutString &= RunTimeErrCode.ToString("00000") & vbTab
             OutString &= BackupSet.Trim & vbTab
@@ -425,7 +426,21 @@ Public Class AccessLog
                 End While
             End If
 
-            Dim sr As New IO.StreamReader(fs, sEncoding)     ' 出力ファイルの文字コード1.3.1対応
+            ' Only the bytes present when the length was taken are read, up to the last complete
+            ' line, so records appended meanwhile are left for the next call.
+            Dim ChunkStart As Long = fs.Position
+            Dim Remain As Integer = CInt(Math.Max(fi.Length - ChunkStart, 0))
+            Dim Chunk As Byte() = New Byte(Remain - 1) {}
+            Dim Got As Integer = 0
+            While Got < Remain
+                Dim n As Integer = fs.Read(Chunk, Got, Remain - Got)
+                If n <= 0 Then Exit While
+                Got = Got + n
+            End While
+            While Got > 0 AndAlso Chunk(Got - 1) <> LF
+                Got = Got - 1
+            End While
+            Dim sr As New IO.StreamReader(New IO.MemoryStream(Chunk, 0, Got), sEncoding)     ' 出力ファイルの文字コード1.3.1対応
             Dim line As String = ""
             While sr.EndOfStream = False
                 line = sr.ReadLine()
@@ -491,9 +506,9 @@ Public Class AccessLog
                 End Select
                 j = j + 1
             Next
-            ' This is the file length minus one, measured before reading. Pass it back as
-            ' StartPosition to read only newer records.
-            LastPosition = fi.Length - 1
+            ' This is the offset of the last byte read. Pass it back as StartPosition to read
+            ' only newer records.
+            LastPosition = ChunkStart + Got - 1
             Exit Sub
 
         Catch ex As Exception
@@ -630,7 +645,7 @@ Public Class AccessLog
                 If SeekPointer <= 0 Then
                     ReadBuff = New Byte(4095) {}
                     fs.Read(ReadBuff, 0, CInt(LastPointer))
-                    ListBuff.Add(Encoding.UTF8.GetString(ReadBuff).TrimEnd(strNull))
+                    ListBuff.Add(Encoding.UTF8.GetString(ReadBuff).TrimEnd(strNull).TrimStart(ChrW(&HFEFF)))
                     ' -1 marks that the file start was reached. Passed back as ReadStart, the Seek
                     ' from Begin throws and the call returns False.
                     ReadLast = -1

@@ -24,6 +24,8 @@ Public Class AccessLogTests
             Assert.True(log.ReadLogVarReverse(enmLogKind.OPERATION, day.ToString("yyyyMMdd"), 10, 0, readLast, rev))
             Assert.Equal({"third", "second", "first"}, rev.Select(Function(r) r.GeneratedPart))
             Assert.Equal("失敗", rev(0).SrcFileName)
+            ' ファイルの先頭 (BOM の後) の記録の日時も、ほかの記録と同じ形で読める
+            Assert.Equal(rev(0).DateEvent, rev(2).DateEvent)
         End Using
     End Sub
 
