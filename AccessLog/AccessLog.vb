@@ -175,8 +175,6 @@ Public Class AccessLog
     End Enum
     Public rm As System.Resources.ResourceManager
 
-    Private Declare Function GetLastError Lib "kernel32.dll" () As Integer
-
     Private Declare Function FormatMessage Lib "Kernel32.dll" Alias "FormatMessageA" (ByVal dwFlags As FormatMessageOptions, ByRef lpSource As IntPtr, ByVal dwMessageId As Integer, ByVal dwLanguageId As Integer,
                                           ByVal lpBuffer As StringBuilder, ByVal nSize As Integer,
                                           ByRef Arguments As IntPtr) As Integer
