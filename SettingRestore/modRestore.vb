@@ -47,16 +47,16 @@ Module modRestore
                 Return True
             Else
                 Using dlg As New dlgInputPassPhrase
-                dlg.SetMode = eMode
-                dlg.SetOnedayPassword = onedayPassword
-                ' The dialog receives both this PC's passphrase and the passphrase recorded on the
-                ' media for the same setting index.
-                dlg.SetPassPhrase = SettingSeparetePC.tSetting(indexSetSetting).PassPhrase
-                dlg.SetPassPhraseMedia = SettingSeparete.tSetting(indexSetSetting).PassPhrase
-                ' Any dialog result other than Cancel is treated as accepted.
-                If dlg.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
-                    Return False
-                End If
+                    dlg.SetMode = eMode
+                    dlg.SetOnedayPassword = onedayPassword
+                    ' The dialog receives both this PC's passphrase and the passphrase recorded on the
+                    ' media for the same setting index.
+                    dlg.SetPassPhrase = SettingSeparetePC.tSetting(indexSetSetting).PassPhrase
+                    dlg.SetPassPhraseMedia = SettingSeparete.tSetting(indexSetSetting).PassPhrase
+                    ' Any dialog result other than Cancel is treated as accepted.
+                    If dlg.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
+                        Return False
+                    End If
                 End Using
             End If
             Return True
