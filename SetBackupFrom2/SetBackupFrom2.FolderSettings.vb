@@ -166,7 +166,8 @@ Partial Public Class SetBackupFrom2
     ''' isParent, with nodeParent set to that ancestor. The node's own tag is never checked. Returns
     ''' Nothing at level 0, on a detached node, on an ancestor without a tag, or on an excluded
     ''' ancestor. In the last case pathCombine becomes that ancestor's BackupObject and isReject is
-    ''' set. isReject is only ever set to True, so the caller must start it at False.
+    ''' set. Otherwise pathCombine is the node's path below the returned ancestor, joined from the
+    ''' node texts ("a\b"). isReject is only ever set to True, so the caller must start it at False.
     ''' </summary>
     Private Function GetParentSetting(ByVal node As TreeNode, _
                                         ByRef nodeParent As TreeNode, _
@@ -174,7 +175,7 @@ Partial Public Class SetBackupFrom2
                                         Optional ByRef isReject As Boolean = False) As clsSetting
         '親の設定を取得
         nodeParent = Nothing
-        pathCombine = node.Name             'ノードのパスから検索パスを作る
+        pathCombine = node.Text             'ノードのパスから検索パスを作る
         While (node.Level > 0)
             If node.Parent Is Nothing Then Exit While                           ' 2010.12.16ターゲットだけのノードのときにおかしくならないように！！！
 

@@ -131,6 +131,20 @@ Public Class SetBackupFrom2Tests
     End Sub
 
     <Fact>
+    Public Sub AFolderTwoLevelsBelowASourceGetsItsOwnSettingAndTheSourceExcludesIt()
+        Using t As New Example
+            Directory.CreateDirectory(Path.Combine(t.Dir.Path, "src1", "a", "b"))
+            t.SelectFolder("src1/a/b")
+            t.Ctl.chbCompress.Checked = Not t.Ctl.chbCompress.Checked
+            t.Frm.btnSave.PerformClick()
+
+            Dim saved As List(Of clsSetting) = t.Saved
+            Assert.Equal({Path.Combine(t.Dir.Path, "src1"), Path.Combine(t.Dir.Path, "src1", "a", "b")}, saved.Select(Function(s) s.BackupObject))
+            Assert.Equal({"a\b"}, saved(0).RejectFolder)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ResetRestoresTheLoadedSettings()
         Using t As New Example
             Dim loaded As List(Of clsSetting) = t.Saved
