@@ -371,6 +371,7 @@ Public Class clsWebAPI
                                       Optional ByRef errmsg As String = "") As Boolean
 
         Try
+            Me._pd = Nothing          ' 失敗時に閉じるのは、この呼び出しで開いたダイアログだけ
 
             ' Any existing file is removed first, so a failed download leaves no old copy behind.
             If System.IO.File.Exists(Savefilename) Then
@@ -436,6 +437,10 @@ Public Class clsWebAPI
         Catch ex As Exception
             WriteLogForSupport(System.Reflection.MethodBase.GetCurrentMethod().Name & ":" & ex.Message)
             errmsg = ex.Message
+            '' プログレスバー閉じる
+            If Me._pd IsNot Nothing Then
+                Me._pd.Close()
+            End If
             Return False
         End Try
 

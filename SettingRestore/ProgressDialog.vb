@@ -248,6 +248,8 @@ Public Class ProgressDialog
     End Sub
 
     Public Sub Dispose() Implements System.IDisposable.Dispose
+        ' After Close, Run disposes the form itself once ShowDialog returns.
+        If closing Then Return
         form.Invoke(New MethodInvoker(AddressOf form.Dispose))
     End Sub
 

@@ -135,4 +135,21 @@ Public Class AirBackSupportTests
             Assert.Contains("Response Get", log)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DownloadThroughAProxyThatFailsClosesItsProgressDialog()
+        Using dir As New TestFolder
+            Dim web As New clsWebAPI("", False)
+            Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            ' このマシンの開いていないポートをプロキシにする
+            Dim args() As Object = {"http://localhost/x.zip", Path.Combine(dir.Path, "x.zip"), "", "", "localhost:1", False, ""}
+            Assert.False(CBool(GetType(clsWebAPI).GetMethod("DownLoadFile2", flags).Invoke(web, args)))
+            Assert.NotEqual("", CStr(args(6)))
+            Dim pd As ProgressDialog = CType(GetType(clsWebAPI).GetField("_pd", flags).GetValue(web), ProgressDialog)
+            Dim dlg As Form = CType(GetType(ProgressDialog).GetField("form", flags).GetValue(pd), Form)
+            ModalDriver.WaitFor(Function() dlg.IsDisposed)
+            ' 閉じた後の Dispose (Using の終わりなど) は何もしない
+            pd.Dispose()
+        End Using
+    End Sub
 End Class
