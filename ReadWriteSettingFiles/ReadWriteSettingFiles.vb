@@ -457,9 +457,7 @@ Public Class ReadWriteSettingFiles
 
             If Me.BackupKindFolder = enmBackupKindFolder.BACKUP_TO_SCHEDULE Then
                 For i As Integer = 0 To Me.DayOfWeek.Length - 1
-                    For j As Integer = 0 To tSet.DayOfWeek.Length - 1
-                        If Me.DayOfWeek(i).ToString <> tSet.DayOfWeek(j).ToString Then Return False
-                    Next j
+                    If String.Join(",", Me.DayOfWeek(i).ToArray()) <> String.Join(",", tSet.DayOfWeek(i).ToArray()) Then Return False
                 Next i
             End If
 
@@ -649,10 +647,9 @@ Public Class ReadWriteSettingFiles
         Dim sw As System.IO.StreamWriter = Nothing
 
         Try
-            ' Creates the folder GetDirectoryName gives for SettingPath: SettingPath itself
-            ' when it ends with a separator, otherwise its parent.
-            If System.IO.Directory.Exists(AddFolderSlash(System.IO.Path.GetDirectoryName(SettingPath))) = False Then
-                System.IO.Directory.CreateDirectory(AddFolderSlash(System.IO.Path.GetDirectoryName(SettingPath)))
+            ' Creates the SettingPath folder, with or without a trailing separator.
+            If System.IO.Directory.Exists(AddFolderSlash(SettingPath)) = False Then
+                System.IO.Directory.CreateDirectory(AddFolderSlash(SettingPath))
             End If
             '登録ファイルを削除 2016.05.06
             If listNotDelete Is Nothing Then
@@ -1328,7 +1325,7 @@ NEXT_I:
                 Dim pathTemp As String = System.IO.Path.GetTempPath()
                 pathCfg = System.IO.Path.Combine(pathTemp, "common.cfg")
                 pathMedia = pathCfg
-                sw = New System.IO.StreamWriter(System.IO.File.OpenWrite(pathCfg), System.Text.Encoding.UTF8)
+                sw = New System.IO.StreamWriter(System.IO.File.Create(pathCfg), System.Text.Encoding.UTF8)
                 'M,Fの設定情報をCommonに書き込む
                 Call WriteRecordM_C(sw, SettingM)
                 Call WriteRecordM_E(sw, SettingM)
@@ -1351,7 +1348,7 @@ NEXT_I:
 
                 pathCfg = System.IO.Path.Combine(pathTemp, SettingM.tSeparateFile(index).FileName)
                 pathMedia = pathCfg
-                sw = New System.IO.StreamWriter(System.IO.File.OpenWrite(pathCfg), System.Text.Encoding.UTF8)
+                sw = New System.IO.StreamWriter(System.IO.File.Create(pathCfg), System.Text.Encoding.UTF8)
                 'Sの設定情報をSepareteに書き込む
                 If isOnlyMedia = False Then
                     '設定のメディアへの書き込みをした数を書き込む

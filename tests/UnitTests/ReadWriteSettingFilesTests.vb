@@ -40,10 +40,12 @@ Public Class ReadWriteSettingFilesTests
             Dim main As New typSettingMain, sepa() As typSeparateSettings = Nothing
             MakeSettings(Path.Combine(dir.Path, "dst"), main, sepa)
             Dim rw As New ReadWriteSettingFiles.ReadWriteSettingFiles(dir.Path, dir.Path)
-            Assert.True(rw.Write(dir.Path, True, main, sepa))
+            ' まだない設定フォルダ (区切りで終わらない) はそれ自体が作られる
+            Dim setPath As String = Path.Combine(dir.Path, "set")
+            Assert.True(rw.Write(setPath, True, main, sepa))
 
             Dim rMain As New typSettingMain, rSepa() As typSeparateSettings = Nothing
-            Assert.True(rw.Read(dir.Path, True, rMain, rSepa))
+            Assert.True(rw.Read(setPath, True, rMain, rSepa))
             Assert.Equal(14, rMain.SaveLogInterval)
             Assert.True(rMain.IsOneGeneration)
             Assert.Contains("*.tmp", rMain.RejectFileName)
@@ -57,6 +59,9 @@ Public Class ReadWriteSettingFilesTests
             Assert.Equal("secret", DoDecryptPassphrase(r.PassPhrase))
             Assert.Equal({"cache"}, r.RejectFolder)
             Assert.Equal({"09"}, r.DayOfWeek(1))
+            ' スケジュールの時刻が違えば同じ設定ではない
+            r.DayOfWeek(1)(0) = "10"
+            Assert.False(r.Compare(s, True))
             Assert.Equal("/opt/before.sh", r.ScriptBefore)
             Assert.Equal("-v", r.ArgBefore)
             ' スクリプト実行ユーザーのパスワードは EzCrypt で戻る
@@ -81,6 +86,10 @@ Public Class ReadWriteSettingFilesTests
             Dim rw As New ReadWriteSettingFiles.ReadWriteSettingFiles(dir.Path, dir.Path)
             Dim key() As String = {"AAAA", "BBBB", "CCCC", "DDDD"}
             rw.LicenceKey = key
+            ' 前に失敗したときの長い一時ファイルが残っていても、その後ろは残らない
+            For Each strName As String In {"common.cfg", sepa(0).FileName}
+                File.WriteAllText(Path.Combine(Path.GetTempPath(), strName), String.Concat(Enumerable.Repeat("F|gone.cfg|/mnt/x|9" & vbCrLf, 200)))
+            Next
 
             Assert.True(rw.WriteMediaSettings(0, main, sepa, "LB\$AFS"))
             Assert.Equal(1, sepa(0).TotalUpdate)
