@@ -330,7 +330,8 @@ Public Class AccessLog
     End Sub
     ''' <summary>
     ''' Reads one day's log into tBuff, either from the start, from StartPosition + 1, or from the
-    ''' last ReadFromEnd records. UPDATE returns without reading.
+    ''' last ReadFromEnd records. UPDATE returns without reading. BACKUP and RESTORE files are
+    ''' named by logKey, as in WriteLog.
     ''' </summary>
     Public Sub ReadLogVar(ByVal LogKind As enmLogKind, _
                           ByVal ReadFromEnd As Integer, _
@@ -338,7 +339,8 @@ Public Class AccessLog
                           ByRef LastPosition As Long, _
                           Optional ByVal StartPosition As Long = -1, _
                           Optional ByVal ReadDate As String = "", _
-                          Optional ByVal StrExtract As String = "")
+                          Optional ByVal StrExtract As String = "", _
+                          Optional ByVal logKey As String = "")
 
         Dim sEncoding As System.Text.Encoding = System.Text.Encoding.UTF8        ' 出力ファイルの文字コード1.3.1対応
         Dim fs As IO.FileStream = Nothing
@@ -348,7 +350,7 @@ Public Class AccessLog
             End If
             ' An empty ReadDate means today's file.
             If ReadDate = "" Then ReadDate = Now.ToString("yyyyMMdd")
-            Dim LogFileName As String = MakeFileName(LogKind, ReadDate, "")
+            Dim LogFileName As String = MakeFileName(LogKind, ReadDate, logKey)
             Dim i As Integer = 0
             While (True)
                 Try

@@ -45,6 +45,8 @@ Public Class AccessLogTests
             log.ReadLogVar(enmLogKind.OPERATION, 0, recs, last, , today.AddDays(-1).ToString("yyyyMMdd"))
             Assert.Equal({"yesterday"}, recs.Select(Function(r) r.GeneratedPart))
             Assert.True(File.Exists(Path.Combine(dir.Path, "rt_0001_" & today.ToString("yyyyMMdd") & ".log")))
+            log.ReadLogVar(enmLogKind.RESTORE, 0, recs, last, logKey:="LD0001")
+            Assert.Equal({"restore"}, recs.Select(Function(r) r.GeneratedPart))
             Assert.Equal(3, Directory.GetFiles(dir.Path).Length)
             ' 読み終えた位置から先は新しい行だけ
             log.ReadLogVar(enmLogKind.OPERATION, 0, recs, last)
