@@ -486,8 +486,9 @@ Public Class frmSearch
 #Region " txtUpdate_LostFocus "
     Private Sub txtUpdate_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtYearS.LostFocus, txtMonthS.LostFocus, txtDayS.LostFocus, txtYearE.LostFocus, txtMonthE.LostFocus, txtDayE.LostFocus
         Dim val As String = DirectCast(sender, TextBox).Text
-        ' Empty fields stay empty, meaning that end of the range is open.
-        If val.Trim = "" Then Exit Sub
+        ' Empty fields stay empty, meaning that end of the range is open. Other text that is not a
+        ' number stays as it is, and 検索開始 refuses it as a date.
+        If val.Trim = "" OrElse Not IsNumeric(val) Then Exit Sub
         Select Case True
             Case sender Is txtYearS Or sender Is txtYearE
                 ' Padding keeps the concatenated date at eight digits. Without it, 2024, 3, 5
@@ -824,13 +825,13 @@ Public Class frmSearch
     Private Sub SearchFile(ByVal SearchPath As String, _
                            ByVal findStart As String, _
                            ByVal findEnd As String, _
-                           ByVal StrDiv As String)
+                           ByVal StrDiv As String, _
+                           Optional ByVal savePath As String = "")
         Try
-            ' Static locals live as long as the form, so savePath keeps the first SearchPath ever
-            ' passed here. Later calls do not change it, whether from recursion, other generations
-            ' or repeat searches. Folder paths checked against RejectFolder and the keyword are
-            ' relative to that first root.
-            Static savePath As String = SearchPath
+            ' savePath is the generation folder this search started from; the recursion hands it
+            ' on, written as FullName writes it. Folder paths checked against RejectFolder and the
+            ' keyword are relative to it.
+            If savePath = "" Then savePath = New System.IO.DirectoryInfo(AddFolderSlash(SearchPath)).FullName
             Dim viewName As String = ""
             Dim sourceDir As String = ""
             Dim viewGeneration As String = ""
@@ -865,10 +866,9 @@ Public Class frmSearch
                 sKey = sKey.Replace(".", "\.")
                 sKey = sKey.Replace("*", ".*")
                 ' The keyword is lowercased, its dots escaped and each * turned into .*, then
-                ' wrapped as ^.*(key).*$. This makes it a substring match on the whole lowercased
-                ' full path, backup root included; "*.txt" becomes .*\.txt. Other regex characters
-                ' pass through unescaped.
-                If System.Text.RegularExpressions.Regex.IsMatch(fInfo.FullName.ToLower, "^.*(" & sKey & ").*$") Then
+                ' wrapped as ^.*(key).*$. This makes it a substring match on the lowercased file
+                ' name; "*.txt" becomes .*\.txt. Other regex characters pass through unescaped.
+                If System.Text.RegularExpressions.Regex.IsMatch(fInfo.Name.ToLower, "^.*(" & sKey & ").*$") Then
                     Searching = True
                 End If
                 If Searching Then
@@ -911,8 +911,8 @@ Public Class frmSearch
                 sKey = StrDiv.ToLower
                 sKey = sKey.Replace(".", "\.")
                 sKey = sKey.Replace("*", ".*")
-                ' Folders are matched on dirPath, their path relative to savePath, not on the full
-                ' path as files are.
+                ' Folders are matched on dirPath, their path relative to savePath, not on the name
+                ' alone as files are.
                 If System.Text.RegularExpressions.Regex.IsMatch(dirPath.ToLower, "^.*(" & sKey & ").*$") Then
                     Searching = True
                 End If
@@ -955,7 +955,7 @@ Public Class frmSearch
                 End If
                 ' Recursion goes into every folder that is not rejected, whether or not the folder
                 ' itself matched.
-                SearchFile(diInfo.FullName, findStart, findEnd, StrDiv)
+                SearchFile(diInfo.FullName, findStart, findEnd, StrDiv, savePath)
 skipProcess:
             Next
         Catch ex As Exception

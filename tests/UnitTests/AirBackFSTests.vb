@@ -775,10 +775,18 @@ Public Class AirBackFSTests
         Dim found As New List(Of String)
         Using t As New Tray(True, False, Sub(f)
                                              If f.GetType.Name = "frmSearch" Then
-                                                 ModalDriver.Find(Of TextBox)(f, "txtFreeWord").Text = "invoice"
-                                                 ModalDriver.Find(Of Button)(f, "btnDoSearch").PerformClick()
-                                                 For Each i As ListViewItem In ModalDriver.Find(Of ListView)(f, "ListViewResult").Items
-                                                     found.Add(i.Text & " " & i.SubItems(4).Text)
+                                                 ' 日付の欄に数字でないものを貼り付けて離れても、そのまま残る
+                                                 Dim txtYear As TextBox = ModalDriver.Find(Of TextBox)(f, "txtYearS")
+                                                 txtYear.Text = "ab"
+                                                 GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(txtYear, {EventArgs.Empty})
+                                                 found.Add(txtYear.Text)
+                                                 ' 二度目の検索: バックアップ先の決まったフォルダ名 ($AFS) はどの世代でも当たらない
+                                                 For Each strWord As String In {"invoice", "afs"}
+                                                     ModalDriver.Find(Of TextBox)(f, "txtFreeWord").Text = strWord
+                                                     ModalDriver.Find(Of Button)(f, "btnDoSearch").PerformClick()
+                                                     For Each i As ListViewItem In ModalDriver.Find(Of ListView)(f, "ListViewResult").Items
+                                                         found.Add(i.Text & " " & i.SubItems(4).Text)
+                                                     Next
                                                  Next
                                                  f.Close()
                                              ElseIf f.Modal Then
@@ -787,7 +795,7 @@ Public Class AirBackFSTests
                                          End Sub)
             Dim sr As SettingRestore.SettingRestore = OpenRestorePanel(t)
             ModalDriver.Find(Of Button)(sr, "btnSearch").PerformClick()
-            Assert.Equal({"invoice2020.txt 01"}, found)
+            Assert.Equal({"ab", "invoice2020.txt 01"}, found)
         End Using
     End Sub
 
