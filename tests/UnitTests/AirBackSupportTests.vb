@@ -139,6 +139,9 @@ Public Class AirBackSupportTests
     <Fact>
     Public Sub DownloadThroughAProxyThatFailsClosesItsProgressDialog()
         Using dir As New TestFolder
+            ' Mono の WindowsFormsSynchronizationContext は、最初にそれを作ったスレッドへ以後の通知を送る。
+            ' 進捗画面のスレッドがその最初にならないよう、このスレッドで先に作る (後のテストの画面が通知を受けられるように)
+            Dim ctx As New WindowsFormsSynchronizationContext()
             Dim web As New clsWebAPI("", False)
             Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
             ' このマシンの開いていないポートをプロキシにする
